@@ -1,0 +1,57 @@
+Partial Class frmParameter
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents vw As System.Windows.Forms.TabControl
+    Friend WithEvents vx As System.Windows.Forms.TabPage
+    Friend WithEvents vy As System.Windows.Forms.TabPage
+    Friend WithEvents vz As System.Windows.Forms.TabPage
+    Friend WithEvents wa As System.Windows.Forms.TabPage
+    Friend WithEvents wb As System.Windows.Forms.TabPage
+    Friend WithEvents wc As System.Windows.Forms.TabPage
+    Friend WithEvents wd As System.Windows.Forms.Button
+    Friend WithEvents we As System.Windows.Forms.Button
+    Friend WithEvents wf As System.Windows.Forms.Label
+    Friend WithEvents wg As System.Windows.Forms.ListView
+    Friend WithEvents wh As System.Windows.Forms.Button
+    Friend WithEvents wi As System.Windows.Forms.GroupBox
+    Friend WithEvents wj As System.Windows.Forms.Label
+    Friend WithEvents wk As System.Windows.Forms.TextBox
+    Friend WithEvents wl As System.Windows.Forms.Label
+    Friend WithEvents wm As System.Windows.Forms.TextBox
+    Friend WithEvents wn As System.Windows.Forms.Label
+    Friend WithEvents wo As System.Windows.Forms.Button
+    Friend WithEvents wp As System.Windows.Forms.TextBox
+    Friend WithEvents wq As System.Windows.Forms.Label
+    Friend WithEvents wr As System.Windows.Forms.TextBox
+    Friend WithEvents ws As System.Windows.Forms.Label
+    Friend WithEvents wt As System.Windows.Forms.TextBox
+    Friend WithEvents wu As System.Windows.Forms.Label
+    Friend WithEvents wv As System.Windows.Forms.TextBox
+    Friend WithEvents ww As System.Windows.Forms.Label
+    Friend WithEvents wx As System.Windows.Forms.TextBox
+    Friend WithEvents wy As System.Windows.Forms.Label
+    Friend WithEvents wz As System.Windows.Forms.TextBox
+    Friend WithEvents xa As System.Windows.Forms.TextBox
+    Friend WithEvents xb As System.Windows.Forms.Label
+    Friend WithEvents xc As System.Windows.Forms.CheckBox
+    Friend WithEvents xd As System.Windows.Forms.CheckBox
+    Friend WithEvents xe As System.Windows.Forms.TextBox
+    Friend WithEvents xf As System.Windows.Forms.Label
+    Friend WithEvents xg As System.Windows.Forms.GroupBox
+    Friend WithEvents xh As System.Windows.Forms.Label
+    Friend WithEvents xi As System.Windows.Forms.Label
+    Friend WithEvents xj As System.Windows.Forms.CheckBox
+    Friend WithEvents xk As System.Windows.Forms.TextBox
+    Friend WithEvents xl As System.Windows.Forms.CheckBox
+    Friend WithEvents xm As System.Windows.Forms.CheckBox
+    Friend WithEvents xn As System.Windows.Forms.TextBox
+    Friend WithEvents xo As System.Windows.Forms.ComboBox
+    Friend WithEvents xp As System.Windows.Forms.Label
+    Friend WithEvents xq As System.Windows.Forms.Label
+    Friend WithEvents xr As System.Windows.Forms.Label
+    Friend WithEvents xs As System.Windows.Forms.Label
+    Friend WithEvents xt As System.Windows.Forms.Label
+    Friend WithEvents xu As System.Windows.Forms.Label
+    Friend WithEvents xv As System.Windows.Forms.CheckBox
+    Friend WithEvents xw As System.Windows.Forms.ComboBox
+End Class

@@ -1,0 +1,54 @@
+Partial Class frmParameter
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents labelMenuPrint As System.Windows.Forms.Label
+    Friend WithEvents grbParaAutoOrder As System.Windows.Forms.GroupBox
+    Friend WithEvents labelOrderAutoExeMaxLowBalance As System.Windows.Forms.Label
+    Friend WithEvents labelTraderAutoSendOrderRateLimit As System.Windows.Forms.Label
+    Friend WithEvents labelAutoOrderStartTime As System.Windows.Forms.Label
+    Friend WithEvents txtAutoOrderRateLimit As System.Windows.Forms.TextBox
+    Friend WithEvents labelTraderAutoSendOrderBatchSize As System.Windows.Forms.Label
+    Friend WithEvents labelAutoOrderMinTime As System.Windows.Forms.Label
+    Friend WithEvents labelAutoOrderMaxTime As System.Windows.Forms.Label
+    Friend WithEvents labelAutoOrderMaxPriceFactor As System.Windows.Forms.Label
+    Friend WithEvents txtTraderAutoOrderBatchSize As System.Windows.Forms.TextBox
+    Friend WithEvents txtAutoOrderMaxTime As System.Windows.Forms.TextBox
+    Friend WithEvents txtAutoOrderOverBatchSize As System.Windows.Forms.TextBox
+    Friend WithEvents txtAutoOrderHoursBack As System.Windows.Forms.TextBox
+    Friend WithEvents txtOrderAutoEndTime As System.Windows.Forms.TextBox
+    Friend WithEvents chkUseAutoOrderRateLimit As System.Windows.Forms.CheckBox
+    Friend WithEvents grbParaAutoOrderExecute As System.Windows.Forms.GroupBox
+    Friend WithEvents label102 As System.Windows.Forms.Label
+    Friend WithEvents txtOrderAutoStartTime As System.Windows.Forms.TextBox
+    Friend WithEvents labelAutoOrderExecuteHoursBack As System.Windows.Forms.Label
+    Friend WithEvents labelOrderAutoMaxPriceFactor As System.Windows.Forms.Label
+    Friend WithEvents labelOrderAutoMaxExecute As System.Windows.Forms.Label
+    Friend WithEvents label98 As System.Windows.Forms.Label
+    Friend WithEvents labelNearBarChartMaxNumBar As System.Windows.Forms.Label
+    Friend WithEvents txtOrderAutoMaxPriceFactor As System.Windows.Forms.TextBox
+    Friend WithEvents txtOrderAutoMinTime As System.Windows.Forms.TextBox
+    Friend WithEvents txtOrderAutoLowBalanceMaxExecute As System.Windows.Forms.TextBox
+    Friend WithEvents txtOrderAutoMaxExecute As System.Windows.Forms.TextBox
+    Friend WithEvents txtTraderOrderAdjustBatchSize As System.Windows.Forms.TextBox
+    Friend WithEvents chkEnableOrderHedgeCheck As System.Windows.Forms.CheckBox
+    Friend WithEvents cmdOrderMaxOrderAdjust As System.Windows.Forms.Label
+    Friend WithEvents txtTraderAutoOrderMaxAdjust As System.Windows.Forms.TextBox
+    Friend WithEvents cmdOrderBatchSize As System.Windows.Forms.Label
+    Friend WithEvents label95 As System.Windows.Forms.Label
+    Friend WithEvents chkClientOrderAutoRouter As System.Windows.Forms.CheckBox
+    Friend WithEvents txtTraderServerAutoOrderMaxExecute As System.Windows.Forms.TextBox
+    Friend WithEvents labelOrderAdjustBatchSize As System.Windows.Forms.Label
+    Friend WithEvents txtTraderServerAutoOrderLowBalanceMaxExecute As System.Windows.Forms.TextBox
+    Friend WithEvents labeTraderAutoOrderMaxAdjust As System.Windows.Forms.Label
+    Friend WithEvents labelClientAutoOrderMaxExecute As System.Windows.Forms.Label
+    Friend WithEvents labelClientAutoOrderLowBalanceMaxExecute As System.Windows.Forms.Label
+    Friend WithEvents labelOrderAutoExeLowBalance As System.Windows.Forms.Label
+    Friend WithEvents cmdOrderAutoExeLowBalance As System.Windows.Forms.Label
+    Friend WithEvents label92 As System.Windows.Forms.Label
+    Friend WithEvents chkClientEnableOrderAutoSend As System.Windows.Forms.CheckBox
+    Friend WithEvents labelBarChartMaxNumBar As System.Windows.Forms.Label
+    Friend WithEvents txtBarChartMaxNumBar As System.Windows.Forms.TextBox
+    Friend WithEvents labelClientAutoOrderSource As System.Windows.Forms.Label
+    Friend WithEvents labelTraderAutoOrderHoursInterval As System.Windows.Forms.Label
+    Friend WithEvents labelTraderAutoOrderLowBalanceMaxExecute As System.Windows.Forms.Label
+End Class
