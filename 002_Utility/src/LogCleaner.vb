@@ -8,6 +8,10 @@ Imports System.Runtime.InteropServices
 <ComVisible(False)>
 Public Class LogCleaner
     Inherits Service
+    Public Sub New()
+        MyBase.New("LogCleaner", "Deletes the old log files")
+    End Sub
+
     Protected Overrides Sub Run()
         Dim objDirectory As New DirectoryInfo(IniConfig.Instance.PathLog)
         For Each objFile As FileInfo In objDirectory.GetFiles

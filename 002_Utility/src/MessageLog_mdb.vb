@@ -191,6 +191,10 @@ Public Module MessageLog_mdb
     ''' </summary>
     Public Class MessageLogCleaner
         Inherits Service
+        Public Sub New()
+            MyBase.New("MessageLogCleaner", "Deletes the old rows of the message log")
+        End Sub
+
         Protected Overrides Sub Run()
             SyncLock mySyncRoot
                 Try

@@ -21,7 +21,6 @@ Public NotInheritable Class ServiceCollection
         Enabled = True
         Runnable = True
         WaitTime = 1000
-        StartService()
     End Sub
 #End Region
 
@@ -44,6 +43,7 @@ Public NotInheritable Class ServiceCollection
                     Dim objInstance As New ServiceCollection
                     m_Instance = objInstance
                     m_Instance.CreateServices()
+                    m_Instance.StartService()
                 End If
                 Return m_Instance
             End SyncLock

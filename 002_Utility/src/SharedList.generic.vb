@@ -18,6 +18,10 @@ Imports System.Runtime.InteropServices
     Public Event ItemRemoved(ByVal objKeyIdentifiable As TKeyIdentifiable)
     Public Event Cleared()
 
+    Public Sub New()
+        MyBase.New(Nothing)
+    End Sub
+
     ''' -----------------------------------------------------------------------------
     ''' <summary>
     ''' Adds a new item to this collection and raises an event to signal its addition

@@ -167,7 +167,7 @@ Public Module Utilities
             ConvertIPToAddress = longValue
         Catch oExc As Exception
             WriteToLogFile(oExc)
-            ConvertIPToAddress = Convert.ToInt64("&H100000000", 16)
+            ConvertIPToAddress = Convert.ToInt64("100000000", 16)
         End Try
     End Function
 
