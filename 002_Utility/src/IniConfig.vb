@@ -1295,7 +1295,7 @@ Public Class IniConfig
         Dim lngRetVal As Long
         Dim oIni As IniFileManager
 
-        oIni = New IniFileManager(System.Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) + "\SMSCVS.ini")
+        oIni = New IniFileManager(System.Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) + "\SMSCVS\SMSCVS.INI")
         ' Called once before the key writes, with the same first argument that every SetIniString
         ' call below passes.
         lngRetVal = oIni.SetIniStringMaxLen("Data/Ora/Camp")

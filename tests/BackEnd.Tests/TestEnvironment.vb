@@ -1,0 +1,37 @@
+Imports System.IO
+
+<Assembly: Xunit.CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Points the program's settings folder (%APPDATA%, on Mono $XDG_CONFIG_HOME) at a temporary
+''' folder once for the whole test run, so that no test touches the user's settings.
+''' </summary>
+Public Module TestEnvironment
+    Private m_strAppData As String
+
+    Public Function AppDataFolder() As String
+        If m_strAppData Is Nothing Then
+            m_strAppData = Path.Combine(Path.GetTempPath(), "backend-tests-" & Process.GetCurrentProcess().Id)
+            Directory.CreateDirectory(Path.Combine(m_strAppData, "SMSCVS"))
+            Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", m_strAppData)
+        End If
+        Return m_strAppData
+    End Function
+
+    ''' <summary>
+    ''' The program loads its string resources from Components beside the program
+    ''' (Application.StartupPath), which under the test host is the host's folder: the built
+    ''' resources are copied there.
+    ''' </summary>
+    Public Sub InstallComponents()
+        Dim strTarget As String = Path.Combine(Application.StartupPath, "Components")
+        Directory.CreateDirectory(strTarget)
+        For Each strFile As String In Directory.GetFiles(Path.Combine(Path.GetDirectoryName(GetType(TestEnvironment).Assembly.Location), "Components"))
+            File.Copy(strFile, Path.Combine(strTarget, Path.GetFileName(strFile)), True)
+        Next
+    End Sub
+
+    Public Function SettingsFolder() As String
+        Return Path.Combine(AppDataFolder(), "SMSCVS")
+    End Function
+End Module
