@@ -77,7 +77,7 @@ Public Class CtApi
     ' Execute a Cicode control command 
     <DllImport("CtApi.dll", ExactSpelling:=True, CharSet:=CharSet.Ansi, SetLastError:=True)> _
     Public Shared Function ctCicode(ByVal hCtApi As Integer, <MarshalAs(UnmanagedType.VBByRefStr)> ByRef sCmd As String, ByVal hWin As Integer, ByVal nMode As Integer, <MarshalAs(UnmanagedType.VBByRefStr)> ByRef sResult As String, ByVal dwLength As Integer, _
-                                    <MarshalAs(UnmanagedType.VBByRefStr)> ByRef pctOverlapped As String) As Integer
+                                    ByVal pctOverlapped As String) As Integer
     End Function
 
     ' List searching
@@ -111,9 +111,9 @@ Public Class CtApi
     ' Looking at variables
     'int DLLEXPORT WINAPI ctTagWrite(HCTAPI hCtApi, const char CT_FAR *sTag, const char CT_FAR *sValue);
 
-    Declare Function ctTagWrite Lib "CtApi.dll" (ByVal hCtApi As Integer, ByRef sTag As String, ByRef sValue As String) As Integer
+    Declare Function ctTagWrite Lib "CtApi.dll" (ByVal hCtApi As Integer, ByVal sTag As String, ByVal sValue As String) As Integer
 
-    Declare Function ctTagRead Lib "CtApi.dll" (ByVal hCtApi As Integer, ByRef sTag As String, ByRef sValue As String, ByVal dwLength As Integer) As Integer
+    Declare Function ctTagRead Lib "CtApi.dll" (ByVal hCtApi As Integer, ByVal sTag As String, ByVal sValue As String, ByVal dwLength As Integer) As Integer
 
     'HCTLIST DLLEXPORT WINAPI ctListNew(HCTAPI hCtApi, DWORD dwMode);
 
