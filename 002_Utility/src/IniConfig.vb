@@ -1057,7 +1057,7 @@ Public Class IniConfig
         ' Built from DataSource, which uses m_strDatasourcePath, so the path must already be
         ' assigned above. ReadParamPasswords reads this through Instance, so it must also be set
         ' before the password reads below.
-        m_ConnectionRubrica = "Driver={Microsoft Access Driver (*.mdb)};Dbq=" & DataSource & ";Pwd="""""
+        m_ConnectionRubrica = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & DataSource
 
         ' ---------------------------------
 

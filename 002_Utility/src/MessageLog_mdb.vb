@@ -116,7 +116,7 @@ Public Module MessageLog_mdb
                         ' Named LogType, but it binds to MessageType because it is first in
                         ' position.
                         objCommand.Parameters.AddWithValue("LogType", Type)
-                        objCommand.Parameters.AddWithValue("Body", Body)
+                        objCommand.Parameters.AddWithValue("Body", Left(Body, 255))
                         objCommand.Parameters.AddWithValue("Receiver", Receiver)
                         objCommand.Parameters.AddWithValue("Retry", Retry)
                         objCommand.Parameters.AddWithValue("Date", Format(DateTime, "yyyy-MM-dd HH:mm:ss"))

@@ -60,6 +60,30 @@ Public Module Rubrica
                 objCommand.CommandText = "ALTER TABLE tblRubrica ADD COLUMN [workerzipcode] TEXT(10)"
                 objCommand.ExecuteNonQuery()
 
+                ' The tables of the phonebook (People), the calendar (Calendar), the passwords (IniConfig,
+                ' frmParameter) and the clusters (ClusterCollection, frmParameter).
+                For Each strTable As String In New String() {
+                    "CREATE TABLE Gruppi ([ID] COUNTER, [Nome] TEXT(50), [Descrizione] TEXT(255), [Colore] TEXT(50), CONSTRAINT PrimaryKey PRIMARY KEY([ID]))",
+                    "CREATE TABLE Persone ([ID] COUNTER, [Nome] TEXT(50), [Descrizione] TEXT(255), [Colore] TEXT(50), [Telefono] TEXT(50), [Email] TEXT(255), " _
+                        & "[Cat_Filter_Logic] YESNO, [Area_Filter_Logic] YESNO, CONSTRAINT PrimaryKey PRIMARY KEY([ID]))",
+                    "CREATE TABLE GruppoPersona ([IDGruppo] LONG, [IDPersona] LONG, [Priorita] LONG)",
+                    "CREATE TABLE Categoria ([IDPersona] LONG, [Nome] TEXT(50))",
+                    "CREATE TABLE Area ([IDPersona] LONG, [Nome] TEXT(50))",
+                    "CREATE TABLE [Interval] ([id] COUNTER, [startDate] DATETIME, [stopDate] DATETIME, [contactId] LONG, [contactType] LONG, " _
+                        & "[enableSMS] YESNO, [enableEmail] YESNO, CONSTRAINT PrimaryKey PRIMARY KEY([id]))",
+                    "CREATE TABLE [Password] ([tipo] TEXT(50), [Password] LONGBINARY)",
+                    "CREATE TABLE [Options] ([Type] TEXT(50), [Data] LONGBINARY)",
+                    "CREATE TABLE [Server] ([ID] COUNTER, [Nome] TEXT(50), [Virtuale] YESNO, [ConnectionType] YESNO, [RedundancyEnabled] YESNO, " _
+                        & "[SendFromActiveClusterOnly] YESNO, [PS_Nome] TEXT(255), [PS_HostName] TEXT(255), [PS_Data_IPEndPoint] LONGBINARY, " _
+                        & "[SS_Nome] TEXT(255), [SS_HostName] TEXT(255), [SS_Data_IPEndPoint] LONGBINARY, CONSTRAINT PrimaryKey PRIMARY KEY([ID]))",
+                    "CREATE TABLE [CLUSTER] ([ID] COUNTER, [NAME] TEXT(50), [CONNECT_TO_ACTIVESERVER] YESNO, [REDUNDANCY_ENABLED] YESNO, " _
+                        & "[SEND_ONLY_FROM_ACTIVE_SERVER] YESNO, [PRIMARY_IP_ADDRESS] TEXT(255), [PRIMARY_USER] TEXT(255), [PRIMARY_PWD] LONGBINARY, " _
+                        & "[SECONDARY_IP_ADDRESS] TEXT(255), [SECONDARY_USER] TEXT(255), [SECONDARY_PWD] LONGBINARY, CONSTRAINT PrimaryKey PRIMARY KEY([ID]))"}
+                    objCommand = objConnection.CreateCommand()
+                    objCommand.CommandText = strTable
+                    objCommand.ExecuteNonQuery()
+                Next
+
                 objConnection.Close()
 
                 ' Releases the catalog's connection to the new file before the catalog reference
