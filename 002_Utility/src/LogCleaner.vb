@@ -10,6 +10,8 @@ Public Class LogCleaner
     Inherits Service
     Public Sub New()
         MyBase.New("LogCleaner", "Deletes the old log files")
+        Runnable = True
+        WaitTime = 3600000
     End Sub
 
     Protected Overrides Sub Run()

@@ -193,6 +193,8 @@ Public Module MessageLog_mdb
         Inherits Service
         Public Sub New()
             MyBase.New("MessageLogCleaner", "Deletes the old rows of the message log")
+            Runnable = True
+            WaitTime = 3600000
         End Sub
 
         Protected Overrides Sub Run()

@@ -72,13 +72,9 @@ Public Module Rubrica
                     "CREATE TABLE [Interval] ([id] COUNTER, [startDate] DATETIME, [stopDate] DATETIME, [contactId] LONG, [contactType] LONG, " _
                         & "[enableSMS] YESNO, [enableEmail] YESNO, CONSTRAINT PrimaryKey PRIMARY KEY([id]))",
                     "CREATE TABLE [Password] ([tipo] TEXT(50), [Password] LONGBINARY)",
-                    "CREATE TABLE [Options] ([Type] TEXT(50), [Data] LONGBINARY)",
                     "CREATE TABLE [Server] ([ID] COUNTER, [Nome] TEXT(50), [Virtuale] YESNO, [ConnectionType] YESNO, [RedundancyEnabled] YESNO, " _
                         & "[SendFromActiveClusterOnly] YESNO, [PS_Nome] TEXT(255), [PS_HostName] TEXT(255), [PS_Data_IPEndPoint] LONGBINARY, " _
-                        & "[SS_Nome] TEXT(255), [SS_HostName] TEXT(255), [SS_Data_IPEndPoint] LONGBINARY, CONSTRAINT PrimaryKey PRIMARY KEY([ID]))",
-                    "CREATE TABLE [CLUSTER] ([ID] COUNTER, [NAME] TEXT(50), [CONNECT_TO_ACTIVESERVER] YESNO, [REDUNDANCY_ENABLED] YESNO, " _
-                        & "[SEND_ONLY_FROM_ACTIVE_SERVER] YESNO, [PRIMARY_IP_ADDRESS] TEXT(255), [PRIMARY_USER] TEXT(255), [PRIMARY_PWD] LONGBINARY, " _
-                        & "[SECONDARY_IP_ADDRESS] TEXT(255), [SECONDARY_USER] TEXT(255), [SECONDARY_PWD] LONGBINARY, CONSTRAINT PrimaryKey PRIMARY KEY([ID]))"}
+                        & "[SS_Nome] TEXT(255), [SS_HostName] TEXT(255), [SS_Data_IPEndPoint] LONGBINARY, CONSTRAINT PrimaryKey PRIMARY KEY([ID]))"}
                     objCommand = objConnection.CreateCommand()
                     objCommand.CommandText = strTable
                     objCommand.ExecuteNonQuery()

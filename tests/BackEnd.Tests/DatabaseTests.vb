@@ -1,7 +1,6 @@
 Imports System.Data.OleDb
 Imports System.IO
 Imports System.Reflection
-Imports System.Runtime.Serialization
 Imports Utility
 Imports Utility.MessageLog_mdb
 Imports Xunit
@@ -47,7 +46,7 @@ Public Class DatabaseTests
     <Fact>
     Public Sub CreateDatabase_OnNoFile_MakesEveryTable()
         Rubrica.CreateDatabase()
-        For Each strTable As String In {"tblRubrica", "Gruppi", "Persone", "GruppoPersona", "Categoria", "Area", "Interval", "Password", "Options", "Server", "CLUSTER"}
+        For Each strTable As String In {"tblRubrica", "Gruppi", "Persone", "GruppoPersona", "Categoria", "Area", "Interval", "Password", "Server"}
             Assert.Equal(0L, CLng(Scalar("SELECT COUNT(*) FROM [" & strTable & "]")))
         Next
         Assert.Null(Scalar("SELECT [workerzipcode] FROM tblRubrica"))
@@ -97,9 +96,8 @@ Public Class DatabaseTests
             WriteMessageLog("SMS", "received", "+39111", "0", Now.AddDays(-intDays), MessageLogType.Received)
         Next
 
-        ' Run is Protected, and the Service constructor reads the service's INI settings through
-        ' kernel32, so the cleaner's own Run is called on an object made without the constructor.
-        Dim objCleaner As Object = FormatterServices.GetUninitializedObject(GetType(MessageLogCleaner))
+        ' One cycle of the service (Run is Protected).
+        Dim objCleaner As New MessageLogCleaner()
         GetType(MessageLogCleaner).GetMethod("Run", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(objCleaner, Nothing)
 
         For Each enmType As MessageLogType In {MessageLogType.BothSentAndNot, MessageLogType.Received}

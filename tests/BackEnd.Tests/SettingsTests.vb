@@ -5,6 +5,25 @@ Imports Xunit
 Public Class SettingsTests
 
     <Fact>
+    Public Sub LeggiFileIni_ReadsTheSettingsFileAndScriviFileIniWritesItBack()
+        Dim strIni As String = Path.Combine(TestEnvironment.SettingsFolder(), "SMSCVS.INI")
+        File.WriteAllText(strIni, "[General]" & vbCrLf & "Language=ENGLISH" & vbCrLf & "LogMemoryDays=12" & vbCrLf &
+                          "[COM]" & vbCrLf & "ComPortBaudRate=19200" & vbCrLf)
+        IniConfig.Instance.LeggiFileIni()
+        Assert.Equal("ENGLISH", IniConfig.Instance.Language)
+        Assert.Equal(12, IniConfig.Instance.LogMemoryDays)
+        Assert.Equal(1, CInt(IniConfig.Instance.ComPortNumber))
+        Assert.Equal(TestEnvironment.SettingsFolder(), IniConfig.Instance.PathLog.Replace("\", "/"))
+
+        IniConfig.Instance.LogMemoryDays = 21
+        IniConfig.Instance.ScriviFileIni()
+        IniConfig.Instance.LogMemoryDays = 0
+        IniConfig.Instance.LeggiFileIni()
+        Assert.Equal(21, IniConfig.Instance.LogMemoryDays)
+        Assert.Equal("ENGLISH", IniConfig.Instance.Language)
+    End Sub
+
+    <Fact>
     Public Sub IniFileManager_GivesTheDefaultOrNothingForAMissingFile()
         Dim objIni As New IniFileManager(Path.Combine(Path.GetTempPath(), "none\missing.ini"))
         Assert.Equal("7", objIni.GetIniString("General", "Key", "7"))

@@ -30,4 +30,21 @@ Public Class UtilityTests
         DataTable2CSV(table, strFile, ";")
         Assert.Equal({"Name;Text", "a;one two-x"}, File.ReadAllLines(strFile))
     End Sub
+
+    <Fact>
+    Public Sub LogCleaner_DeletesLogsOlderThanLogMemoryDays()
+        Dim strFolder As String = Path.Combine(TestEnvironment.AppDataFolder(), "cleaner")
+        Directory.CreateDirectory(strFolder)
+        IniConfig.Instance.PathLog = strFolder
+        IniConfig.Instance.LogMemoryDays = 7
+        For Each intDays As Integer In {10, 1}
+            Dim strFile As String = Path.Combine(strFolder, intDays & ".log")
+            File.WriteAllText(strFile, "x")
+            File.SetLastWriteTime(strFile, Now.AddDays(-intDays))
+        Next
+        ' One cycle of the service (Run is Protected).
+        GetType(LogCleaner).GetMethod("Run", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(New LogCleaner(), Nothing)
+        Assert.False(File.Exists(Path.Combine(strFolder, "10.log")))
+        Assert.True(File.Exists(Path.Combine(strFolder, "1.log")))
+    End Sub
 End Class
