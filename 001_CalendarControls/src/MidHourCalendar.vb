@@ -592,7 +592,7 @@ Public Class MidHourCalendar
                     r.SetColor(i, Color.White)
                     r.SetContactName(i, String.Empty)
                     r.SetContactId(i, 0)
-                    r.SetContactType(i, Calendar.ContactTypeEnum.nessuno)
+                    r.SetContactType(i, Calendar.ContactTypeEnum.None)
 
                 Next
 
@@ -609,7 +609,7 @@ Public Class MidHourCalendar
                         r.SetColor(Color.White)
                         r.SetContactName(String.Empty)
                         r.SetContactId(0)
-                        r.SetContactType(Calendar.ContactTypeEnum.nessuno)
+                        r.SetContactType(Calendar.ContactTypeEnum.None)
 
                     End If
 
@@ -626,8 +626,8 @@ Public Class MidHourCalendar
 
                         r.SetColor(i, Color.White)
                         r.SetContactName(i, String.Empty)
-                        r.SetContactId(i, Calendar.ContactTypeEnum.nessuno)
-                        r.SetContactType(i, Calendar.ContactTypeEnum.nessuno)
+                        r.SetContactId(i, Calendar.ContactTypeEnum.None)
+                        r.SetContactType(i, Calendar.ContactTypeEnum.None)
 
                     Next
 
@@ -650,7 +650,7 @@ Public Class MidHourCalendar
                     r.SetColor(i, Color.White)
                     r.SetContactName(i, String.Empty)
                     r.SetContactId(i, 0)
-                    r.SetContactType(i, Calendar.ContactTypeEnum.nessuno)
+                    r.SetContactType(i, Calendar.ContactTypeEnum.None)
 
                 Next
 
@@ -741,7 +741,7 @@ Public Class MidHourCalendar
                     rec.SelectCell(CalendarCell.SelectPosition.None, -1)
                     rec.SetContactId(String.Empty)
                     rec.SetContactName(String.Empty)
-                    rec.SetContactType(Calendar.ContactTypeEnum.nessuno)
+                    rec.SetContactType(Calendar.ContactTypeEnum.None)
 
                 End If
 

@@ -27,7 +27,7 @@ Public Class frmCalendar
     Private oIniFile As IniConfig
     ''' <summary>
     ''' Interval shown in the details panel and targeted by Edit and Delete; a ContactType of
-    ''' NotDefined means nothing is selected.
+    ''' None means nothing is selected.
     ''' </summary>
     Private newInterval As Interval
     ''' <summary>
@@ -151,7 +151,7 @@ Public Class frmCalendar
 
         ' This is true only when the lookup above found a stored interval covering nextdate.
         ' Otherwise a new interval is offered, starting at the clicked slot.
-        If newInterval.ContactType <> ContactTypeEnum.NotDefined Then
+        If newInterval.ContactType <> ContactTypeEnum.None Then
             'chiamo il modifyInterval in automatico
             ModifyInterval(newInterval)
         Else
@@ -194,7 +194,7 @@ Public Class frmCalendar
         currentDayRecord = myRecordDay.Parent
 
         ' A cell with no contact type clears the panel and disables Edit, Delete and Copy.
-        If [CType] <> SchedulerLib.Calendar.ContactTypeEnum.NotDefined Then
+        If [CType] <> SchedulerLib.Calendar.ContactTypeEnum.None Then
 
             If [CType] = ContactTypeEnum.Person Then
                 LabelDetailContact.Text = ResourceManagerContainer.Instance.Resourcer.GetString("SempreDisponSMS") & ": "
@@ -259,7 +259,7 @@ Public Class frmCalendar
         StripButtonDelete.Enabled = True
     End Sub
     Private Sub StripButtonEdit_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles StripButtonEdit.Click
-        If newInterval.ContactType <> ContactTypeEnum.NotDefined Then
+        If newInterval.ContactType <> ContactTypeEnum.None Then
 
             ModifyInterval(newInterval)
 
@@ -331,7 +331,7 @@ Public Class frmCalendar
                 conn.ConnectionString = IniConfig.Instance.ConnectionRubrica
                 conn.Open()
 
-                If newInterval.ContactType = ContactTypeEnum.NotDefined Then
+                If newInterval.ContactType = ContactTypeEnum.None Then
                     Exit Sub
                 End If
 
