@@ -63,6 +63,8 @@ Public Class MidHourCalendar
                 If Not rec Is Nothing Then
                     AddHandler rec.MouseClick, AddressOf CorridorMouseClickHanlder
                     AddHandler rec.MouseDoubleClick, AddressOf CorridorDoubleClickHandler
+                    AddHandler rec.RecordCopy, AddressOf RecordCopyFeedbackHandler
+                    AddHandler rec.EventDeleteInterval, AddressOf IntervalDeleteRequestedHandler
 
                 End If
 
@@ -88,6 +90,31 @@ Public Class MidHourCalendar
 
         ' Year 2000 is a leap year, so the date stays valid on 29 February.
         Initialize(calendar, people, New Date(2000, Now.Date.Month, Now.Date.Day))
+
+    End Sub
+
+    ''' <summary>
+    ''' Shows the window of twenty days whose tenth row is dtmMiddle and paints the intervals of
+    ''' calendar in it.
+    ''' </summary>
+    Public Sub Initialize(ByVal calendar As SchedulerLib.Calendar, ByVal people As SchedulerLib.People, ByVal dtmMiddle As Date)
+
+        Dim i As Integer
+        Dim rec As MidHourCalendarRecord
+
+        _mCalendar = calendar
+        _mPeople = people
+        _Middle = dtmMiddle
+        _IterStartDate = _Middle.Date.AddDays(-9)
+        _IterEndDate = _IterStartDate.AddDays(20)
+
+        For i = 1 To 20
+            rec = DirectCast(Me.Controls.Find("MidHourCalendarRecord" & CType(i, String), True)(0), MidHourCalendarRecord)
+            rec.RecordDate = _IterStartDate.AddDays(i - 1)
+            rec.DateText.Text = New ShortDate(rec.RecordDate).ToShortDateString()
+        Next
+
+        UpdateCalendarControl()
 
     End Sub
 
@@ -439,11 +466,11 @@ Public Class MidHourCalendar
                     ' image box.
                     If dtmCellDate = dtmCurrentDate.Date Then
 
-                        tmp.ImageBox.Visible = True
+                        tmp.PictureBox1.Visible = True
 
                     Else
 
-                        tmp.ImageBox.Visible = False
+                        tmp.PictureBox1.Visible = False
 
                     End If
 
@@ -672,7 +699,7 @@ Public Class MidHourCalendar
 
     End Function
 
-    Private Sub RecordCopyFeedbackHandler(ByVal sender As Object)
+    Private Sub RecordCopyFeedbackHandler(ByVal sender As Object, ByVal direction As MidHourCalendarRecord.CopyDirection)
 
         RaiseEvent RecordCopy(sender)
 
@@ -752,11 +779,11 @@ Public Class MidHourCalendar
                 ' A row counts as today only when its RecordDate equals today's date at midnight.
                 If recDate = dtmNow.Date Then
 
-                    rec.Label2.BackColor = Color.Azure
+                    rec.DateText.BackColor = Color.Azure
 
                 Else
 
-                    rec.Label2.BackColor = Color.Silver
+                    rec.DateText.BackColor = Color.Silver
 
                 End If
 
