@@ -74,10 +74,10 @@ Public Class SelectionCalendar
     Private Sub ParentLocation(ByRef obj As Object, ByRef objParent As Object, ByVal x As Integer, ByVal y As Integer)
         If obj.GetType.IsSubclassOf(GetType(Form)) Then
             objParent.Parent = obj
-            objParent.x = x
-            objParent.y = y
+            objParent.Left = x
+            objParent.Top = y
         Else
-            ParentLocation(obj.Parent, objParent, x + obj.x, y + obj.y)
+            ParentLocation(obj.Parent, objParent, x + obj.Left, y + obj.Top)
         End If
     End Sub
 
