@@ -60,8 +60,10 @@ Public Class CalendarCell
     End Sub
 
     Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
-        Dim w As Integer = Me.Width - 1
-        Dim h As Integer = Me.Height - 1
+        ' The next cell covers this one's last column and the row shows only its client height, so
+        ' the lines are drawn inside the part that stays visible.
+        Dim w As Integer = Me.Width - 2
+        Dim h As Integer = Math.Min(Me.Height, Me.Parent.ClientSize.Height - Me.Top) - 1
         e.Graphics.Clear(_Color)
         If DrawBorder Then e.Graphics.DrawRectangle(Pens.Gray, 0, 0, w, h)
         ' A selected interval is framed: top and bottom on every cell, the left side on its first
