@@ -699,7 +699,7 @@ Public Class MidHourCalendar
 
     End Function
 
-    Private Sub RecordCopyFeedbackHandler(ByVal sender As Object, ByVal direction As MidHourCalendarRecord.CopyDirection)
+    Public Sub RecordCopyFeedbackHandler(ByVal sender As Object, ByVal direction As MidHourCalendarRecord.CopyDirection)
 
         RaiseEvent RecordCopy(sender)
 

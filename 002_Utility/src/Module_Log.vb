@@ -153,6 +153,14 @@ Public Module Module_Log
   End Function
 
   ''' <summary>
+  ''' A numbered text resource. Its text is not held here, so, like the hidden strings, it gives the
+  ''' number as text.
+  ''' </summary>
+  Public Function getResourceString(ByVal intId As Integer) As String
+    Return CStr(intId)
+  End Function
+
+  ''' <summary>
   ''' Wraps the public field mstrStartUpPath, so writing either one changes both.
   ''' </summary>
   Public Property ApplicationPath() As String

@@ -154,7 +154,7 @@ Public Class COMPort
 		oPort.Write(text)
 	End Sub
 
-	Protected Sub AsyncClose()
+	Public Sub AsyncClose()
 		oPort.Close()
 	End Sub
 End Class

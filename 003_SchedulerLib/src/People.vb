@@ -86,6 +86,40 @@ Public Class People
     End Property
 
     ''' <summary>
+    ''' Sets the current on-call entry, and what it is sent, from the calendar period that holds the
+    ''' present time. With no such period the entry is empty (ID 0) and nothing is sent.
+    ''' </summary>
+    Public Sub AggiornaListaReperibili()
+        Dim objAvailable As New Available(0, String.Empty, False)
+        Dim enmAction As AvailableActions = AvailableActions.None
+        Dim dtmNow As DateTime = Now
+        Try
+            If Calendar.Instance.Intervals IsNot Nothing Then
+                For Each objInterval As Calendar.Interval In Calendar.Instance.Intervals
+                    If objInterval.StartDate <= dtmNow AndAlso dtmNow < objInterval.StopDate Then
+                        If objInterval.ContactType = Calendar.ContactTypeEnum.Group Then
+                            Dim objGroup As Group = FindGroupById(CInt(Trim(objInterval.ContactId)))
+                            If objGroup.ID = 0 Then Continue For
+                            objAvailable = New Available(objGroup.ID, objGroup.Name, True)
+                        Else
+                            Dim objPerson As Person = FindPersonById(CInt(Trim(objInterval.ContactId)))
+                            If objPerson.ID = 0 Then Continue For
+                            objAvailable = New Available(objPerson.ID, objPerson.Name, False)
+                        End If
+                        If objInterval.EnableSMS Then enmAction = enmAction Or AvailableActions.Sms
+                        If objInterval.EnableEmail Then enmAction = enmAction Or AvailableActions.Email
+                        Exit For
+                    End If
+                Next
+            End If
+        Catch ex As Exception
+            WriteToLogFile(ex)
+        End Try
+        mCurrentAvailable = objAvailable
+        mSendAction = enmAction
+    End Sub
+
+    ''' <summary>
     ''' Rebuilds both lists from the database, replacing any in-memory state. Groups load first and
     ''' people second because the GruppoPersona, Categoria and Area passes look both up by ID. Any
     ''' exception is logged and ends the load, leaving the lists partly filled.

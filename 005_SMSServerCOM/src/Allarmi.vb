@@ -282,7 +282,7 @@ Public Module Allarmi
         'determina la differenza in minuti tra l'ultimo allarme ricevuto dallo SMS e quello attuale
         deltaTime = CInt(DateDiff(DateInterval.Minute, dDataOraTimeout, Now))
         If bPrintDeltaTime Then
-            WriteToLogFile(v.fr(1478921244) & deltaTime & v.fr(1478921248), New StackTrace().GetFrame(0).GetMethod.Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.LOG_LEVEL1)
+            WriteToLogFile(v.fr(1478921244) & deltaTime & v.fr(1478921248), New StackTrace().GetFrame(0).GetMethod.Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.EventLog)
         End If
         'verifica della differenza tra i due allarmi
         'se l'SMS server e' down, interrompe il processo
@@ -387,13 +387,13 @@ Public Module Allarmi
             If Len(sDate) < 8 Then Return -1
 
             dDateTime = DateTime.ParseExact(sDate, strShortDateFormat, Nothing)
-            If IniConfig.Instance.m_bDebugParsingDateTime Then WriteToLogFile(v.fr(1478921433) & dDateTime, New StackTrace().GetFrame(0).GetMethod.Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.LOG_LEVEL3)
+            If IniConfig.Instance.m_bDebugParsingDateTime Then WriteToLogFile(v.fr(1478921433) & dDateTime, New StackTrace().GetFrame(0).GetMethod.Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.EventLog)
             day = dDateTime.Day
-            If IniConfig.Instance.m_bDebugParsingDateTime Then WriteToLogFile(v.fr(1478921451) & day, New StackTrace().GetFrame(0).GetMethod.Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.LOG_LEVEL3)
+            If IniConfig.Instance.m_bDebugParsingDateTime Then WriteToLogFile(v.fr(1478921451) & day, New StackTrace().GetFrame(0).GetMethod.Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.EventLog)
             month = dDateTime.Month
-            If IniConfig.Instance.m_bDebugParsingDateTime Then WriteToLogFile(v.fr(1478921470) & month, New StackTrace().GetFrame(0).GetMethod.Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.LOG_LEVEL3)
+            If IniConfig.Instance.m_bDebugParsingDateTime Then WriteToLogFile(v.fr(1478921470) & month, New StackTrace().GetFrame(0).GetMethod.Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.EventLog)
             year = dDateTime.Year
-            If IniConfig.Instance.m_bDebugParsingDateTime Then WriteToLogFile(v.fr(1478921359) & year, New StackTrace().GetFrame(0).GetMethod.Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.LOG_LEVEL3)
+            If IniConfig.Instance.m_bDebugParsingDateTime Then WriteToLogFile(v.fr(1478921359) & year, New StackTrace().GetFrame(0).GetMethod.Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.EventLog)
 
             Dim lgSeconds As Double = 0.0#
 
@@ -401,7 +401,7 @@ Public Module Allarmi
             While lgYearStart < year
                 If IniConfig.Instance.m_bDebugParsingDateTime Then
 
-                    WriteToLogFile(v.fr(1478921345) & lgYearStart, New StackTrace().GetFrame(0).GetMethod.Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.LOG_LEVEL3)
+                    WriteToLogFile(v.fr(1478921345) & lgYearStart, New StackTrace().GetFrame(0).GetMethod.Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.EventLog)
                 End If
                 If IsBisestile(lgYearStart) Then
                     iYear = 366
@@ -409,12 +409,12 @@ Public Module Allarmi
                     iYear = 365
                 End If
                 If IniConfig.Instance.m_bDebugParsingDateTime Then
-                    WriteToLogFile(v.fr(1478921360) & iYear, New StackTrace().GetFrame(0).GetMethod.Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.LOG_LEVEL3)
+                    WriteToLogFile(v.fr(1478921360) & iYear, New StackTrace().GetFrame(0).GetMethod.Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.EventLog)
                 End If
                 ' iYear is Long, so the product is Long and does not overflow Integer.
                 lgSeconds += iYear * 24 * 60 * 60
                 If IniConfig.Instance.m_bDebugParsingDateTime Then
-                    WriteToLogFile(v.fr(1478921376) & lgSeconds, New StackTrace().GetFrame(0).GetMethod.Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.LOG_LEVEL3)
+                    WriteToLogFile(v.fr(1478921376) & lgSeconds, New StackTrace().GetFrame(0).GetMethod.Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.EventLog)
                 End If
                 lgYearStart += 1
             End While
@@ -423,7 +423,7 @@ Public Module Allarmi
             While lgMonthStart < month
 
                 If IniConfig.Instance.m_bDebugParsingDateTime Then
-                    WriteToLogFile(v.fr(1478921394) & lgMonthStart, New StackTrace().GetFrame(0).GetMethod.Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.LOG_LEVEL3)
+                    WriteToLogFile(v.fr(1478921394) & lgMonthStart, New StackTrace().GetFrame(0).GetMethod.Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.EventLog)
                 End If
 
                 Select Case lgMonthStart
@@ -442,13 +442,13 @@ Public Module Allarmi
                 End Select
 
                 If IniConfig.Instance.m_bDebugParsingDateTime Then
-                    WriteToLogFile(v.fr(1478921360) & iYear, New StackTrace().GetFrame(0).GetMethod.Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.LOG_LEVEL3)
+                    WriteToLogFile(v.fr(1478921360) & iYear, New StackTrace().GetFrame(0).GetMethod.Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.EventLog)
                 End If
 
                 lgSeconds += iYear * 24 * 60 * 60
 
                 If IniConfig.Instance.m_bDebugParsingDateTime Then
-                    WriteToLogFile(v.fr(1478921376) & lgSeconds, New StackTrace().GetFrame(0).GetMethod.Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.LOG_LEVEL3)
+                    WriteToLogFile(v.fr(1478921376) & lgSeconds, New StackTrace().GetFrame(0).GetMethod.Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.EventLog)
                 End If
 
                 lgMonthStart += 1
@@ -457,11 +457,11 @@ Public Module Allarmi
             ' Only day - 1 days are added, because the first of the month counts as day zero.
             While lgDayStart < day
                 If IniConfig.Instance.m_bDebugParsingDateTime Then
-                    WriteToLogFile(v.fr(1478921536) & lgDayStart, New StackTrace().GetFrame(0).GetMethod.Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.LOG_LEVEL3)
+                    WriteToLogFile(v.fr(1478921536) & lgDayStart, New StackTrace().GetFrame(0).GetMethod.Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.EventLog)
                 End If
                 lgSeconds += 24 * 60 * 60
                 If IniConfig.Instance.m_bDebugParsingDateTime Then
-                    WriteToLogFile(v.fr(1478921376) & lgSeconds, New StackTrace().GetFrame(0).GetMethod.Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.LOG_LEVEL3)
+                    WriteToLogFile(v.fr(1478921376) & lgSeconds, New StackTrace().GetFrame(0).GetMethod.Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.EventLog)
                 End If
                 lgDayStart += 1
             End While
@@ -470,11 +470,11 @@ Public Module Allarmi
             Dim iOffset As Integer = CInt(DateDiff(DateInterval.Minute, DateTime.UtcNow, DateTime.Now) / 30) 'offset from UTC in half hours
             If iOffset <> 0 Then
                 If IniConfig.Instance.m_bDebugParsingDateTime Then
-                    WriteToLogFile(v.fr(1478921552) & iOffset, New StackTrace().GetFrame(0).GetMethod.Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.LOG_LEVEL3)
+                    WriteToLogFile(v.fr(1478921552) & iOffset, New StackTrace().GetFrame(0).GetMethod.Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.EventLog)
                 End If
                 lgSeconds -= iOffset * 1800
                 If IniConfig.Instance.m_bDebugParsingDateTime Then
-                    WriteToLogFile(v.fr(1478921376) & lgSeconds, New StackTrace().GetFrame(0).GetMethod.Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.LOG_LEVEL3)
+                    WriteToLogFile(v.fr(1478921376) & lgSeconds, New StackTrace().GetFrame(0).GetMethod.Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.EventLog)
                 End If
             End If
 
@@ -603,11 +603,11 @@ Public Module Allarmi
         iOffset = CInt(DateDiff(DateInterval.Minute, DateTime.UtcNow, DateTime.Now) / 30) 'offset from UTC in half hours
         If iOffset <> 0 Then
             If IniConfig.Instance.m_bDebugParsingDateTime Then
-                WriteToLogFile(v.fr(1478921552) & iOffset, New StackTrace().GetFrame(0).GetMethod.Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.LOG_LEVEL3)
+                WriteToLogFile(v.fr(1478921552) & iOffset, New StackTrace().GetFrame(0).GetMethod.Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.EventLog)
             End If
             dtResult = dtResult.AddSeconds(iOffset * 1800)
             If IniConfig.Instance.m_bDebugParsingDateTime Then
-                WriteToLogFile(v.fr(1478921376) & dtResult.ToLocalTime, New StackTrace().GetFrame(0).GetMethod.Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.LOG_LEVEL3)
+                WriteToLogFile(v.fr(1478921376) & dtResult.ToLocalTime, New StackTrace().GetFrame(0).GetMethod.Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.EventLog)
             End If
         End If
 

@@ -314,10 +314,10 @@ Public Class Cluster
                 ' closed.
                 m_iCtAPI_Found = CtApi.ctOpen(m_strActiveServer, m_strActiveServerUser, m_strActiveServerPassword, 0)
 
-                WriteToLogFile("Connecting to " + m_strActiveServer, New System.Diagnostics.StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.LogPrimary)
+                WriteToLogFile("Connecting to " + m_strActiveServer, New System.Diagnostics.StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.CommunicationLog)
 
                 If m_iCtAPI_Found > 0 Then
-                    WriteToLogFile("Connection to " + ResourceManagerContainer.Instance.Resourcer.GetString("MessageControlSystemFound") + " " + m_strActiveServer, New System.Diagnostics.StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.LogPrimary)
+                    WriteToLogFile("Connection to " + ResourceManagerContainer.Instance.Resourcer.GetString("MessageControlSystemFound") + " " + m_strActiveServer, New System.Diagnostics.StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.CommunicationLog)
 
                     RaiseEvent DoVerbose(Me, "Connection to " + m_strActiveServer + " established")
 
@@ -326,7 +326,7 @@ Public Class Cluster
                     ierrorcode = CtApi.ctCicode(m_iCtAPI_Found, "GetLastError()", strCitectMessage)
 
                     If PulisciStringa(strCitectMessage) <> String.Empty Then
-                        WriteToLogFile("ctCicode error: " + PulisciStringa(strCitectMessage), New System.Diagnostics.StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.LogPrimary)
+                        WriteToLogFile("ctCicode error: " + PulisciStringa(strCitectMessage), New System.Diagnostics.StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.CommunicationLog)
 
                         RaiseEvent DoVerbose(Me, "ctCicode error: " + PulisciStringa(strCitectMessage))
                     End If
@@ -392,11 +392,11 @@ Public Class Cluster
             ' Debugging only
             '
             If IniConfig.Instance.m_bDebugCitect Then
-                WriteToLogFile("****Checking Cluster Status****", New System.Diagnostics.StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.LogSecondary)
+                WriteToLogFile("****Checking Cluster Status****", New System.Diagnostics.StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.CommunicationLog)
             End If
 
             If IniConfig.Instance.m_bDebugCitect Then
-                WriteToLogFile("Redundancy Enabled : " & mblnRedundancyEnabled & " and Citect Active : " & mblnCitectActive, New System.Diagnostics.StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.LogSecondary)
+                WriteToLogFile("Redundancy Enabled : " & mblnRedundancyEnabled & " and Citect Active : " & mblnCitectActive, New System.Diagnostics.StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.CommunicationLog)
             End If
 
             '
@@ -422,7 +422,7 @@ Public Class Cluster
                     End If
 
                     If IniConfig.Instance.m_bDebugCitect Then
-                        WriteToLogFile("ctCicode return value: " & ierrorcode & ", result: " & strCitectMessage, New System.Diagnostics.StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.LogSecondary)
+                        WriteToLogFile("ctCicode return value: " & ierrorcode & ", result: " & strCitectMessage, New System.Diagnostics.StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.CommunicationLog)
                     End If
 
                     ' A ctCicode return of 1 means the call itself succeeded. The server
@@ -442,7 +442,7 @@ Public Class Cluster
 
                         If mblnCitectActive Then
                             objPrompt = New frmMessage
-                            WriteToLogFile("Connection error: " + ResourceManagerContainer.Instance.Resourcer.GetString("MessageControlSystemNotFound"), New System.Diagnostics.StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.LogPrimary)
+                            WriteToLogFile("Connection error: " + ResourceManagerContainer.Instance.Resourcer.GetString("MessageControlSystemNotFound"), New System.Diagnostics.StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.CommunicationLog)
                         End If
 
                         ' Attempt a connection
@@ -463,7 +463,7 @@ Public Class Cluster
                 itotalcount = CtApi.ctCicode(m_iCtAPI_Found, strCommand, strCitectMessage)
 
                 If IniConfig.Instance.m_bDebugCitect Then
-                    WriteToLogFile("ctCicode return value: " & itotalcount & ", result: " & strCitectMessage, New System.Diagnostics.StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.LogSecondary)
+                    WriteToLogFile("ctCicode return value: " & itotalcount & ", result: " & strCitectMessage, New System.Diagnostics.StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.CommunicationLog)
                 End If
 
                 ' Redundant mode. The same status query is sent, but there is no fallback to
@@ -484,7 +484,7 @@ Public Class Cluster
 
                         ' Prova a connettersi all'altro server
                         If mblnCitectActive Then
-                            WriteToLogFile("Alarms active : " + ResourceManagerContainer.Instance.Resourcer.GetString("MessageComputingAvaliableActiveServer"), New System.Diagnostics.StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.LogPrimary)
+                            WriteToLogFile("Alarms active : " + ResourceManagerContainer.Instance.Resourcer.GetString("MessageComputingAvaliableActiveServer"), New System.Diagnostics.StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.CommunicationLog)
                         End If
 
                         ' Swaps both the target flag and the credentials, so the next ctOpen
@@ -506,7 +506,7 @@ Public Class Cluster
                     End If
                 Else
                     objPrompt = New frmMessage
-                    WriteToLogFile("Connection error: " + ResourceManagerContainer.Instance.Resourcer.GetString("MessageControlSystemNotFound"), New System.Diagnostics.StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.LogPrimary)
+                    WriteToLogFile("Connection error: " + ResourceManagerContainer.Instance.Resourcer.GetString("MessageControlSystemNotFound"), New System.Diagnostics.StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.CommunicationLog)
 
                     CtApi.ctClose(m_iCtAPI_Found)
                     m_iCtAPI_Found = 0
@@ -551,7 +551,7 @@ Public Class Cluster
             End If
 
             If IniConfig.Instance.m_bDebugCitect Then
-                WriteToLogFile("Stop Checking Cluster...", New System.Diagnostics.StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.LogSecondary)
+                WriteToLogFile("Stop Checking Cluster...", New System.Diagnostics.StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.CommunicationLog)
             End If
 
             System.Threading.Thread.Sleep(IniConfig.Instance.SleepTime)
@@ -559,7 +559,7 @@ Public Class Cluster
             ' Rilegge gli allarmi solo se è funzionante il cluster
             If mblnCitectActive Then
                 If IniConfig.Instance.m_bDebug Then
-                    WriteToLogFile("Reading Current Alarms ", New System.Diagnostics.StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.LogSecondary)
+                    WriteToLogFile("Reading Current Alarms ", New System.Diagnostics.StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.CommunicationLog)
                 End If
 
                 ' Only category 0 is scanned. m_iCurrAlarmRecord holds the search handle of
@@ -590,7 +590,7 @@ Public Class Cluster
                 ' nor the notification queue runs in this pass.
                 If m_iCurrAlarmRecord <> 0 Then
                     If IniConfig.Instance.m_bDebugMemoryAlarm Then
-                        WriteToLogFile("Current Alarms Found (" & m_iCurrAlarmRecord & ")", New System.Diagnostics.StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.LogSecondary)
+                        WriteToLogFile("Current Alarms Found (" & m_iCurrAlarmRecord & ")", New System.Diagnostics.StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.CommunicationLog)
                     End If
 
                     UpdateListPastAlarms()
@@ -599,7 +599,7 @@ Public Class Cluster
                 End If
 
                 If IniConfig.Instance.m_bDebug Then
-                    WriteToLogFile("Switching alarm client to the managing server...", New System.Diagnostics.StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.LogSecondary)
+                    WriteToLogFile("Switching alarm client to the managing server...", New System.Diagnostics.StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.CommunicationLog)
                 End If
 
                 ' Closes the search and resets the handle and record, so the next pass starts
@@ -654,7 +654,7 @@ Public Class Cluster
             blnAddAlarm = False
 
             If iIndex <> -1 Then
-                objPastAlarm = CType(colPastAlarms.Item(iIndex), PastAlarm)
+                objPastAlarm = CType(colPastAlarms.ItemByIndex(iIndex), PastAlarm)
 
                 If objPastAlarm.AlarmOn = False Then
                     blnAddAlarm = True
@@ -714,7 +714,7 @@ Public Class Cluster
         If Not objAlarm Is Nothing Then
             objAlarm.ValidPhones = colCells
         Else
-            WriteToLogFile("Impossibile impostare nella chiave valida: " & strKey, New System.Diagnostics.StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.LogPrimary)
+            WriteToLogFile("Impossibile impostare nella chiave valida: " & strKey, New System.Diagnostics.StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.CommunicationLog)
         End If
     End Sub
 
@@ -729,7 +729,7 @@ Public Class Cluster
         Try
             If IniConfig.Instance.m_bTimeDebug Then
                 RaiseEvent DoVerbose(Me, "Starting to add current alarms list")
-                WriteToLogFile("Starting to add current alarms list", New System.Diagnostics.StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.LogPrimary)
+                WriteToLogFile("Starting to add current alarms list", New System.Diagnostics.StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.CommunicationLog)
             End If
 
             ' ctFindFirst has already positioned on the first record, so that record is
@@ -756,7 +756,7 @@ Public Class Cluster
 
         If IniConfig.Instance.m_bTimeDebug Then
             RaiseEvent DoVerbose(Me, String.Format("Finish to add current alarms list {0}", DateTime.Now - tstm))
-            WriteToLogFile(String.Format("Finish to add current alarms list {0}", DateTime.Now - tstm), New System.Diagnostics.StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.LogPrimary)
+            WriteToLogFile(String.Format("Finish to add current alarms list {0}", DateTime.Now - tstm), New System.Diagnostics.StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.CommunicationLog)
         End If
     End Sub
 
@@ -772,7 +772,7 @@ Public Class Cluster
         Try
             If IniConfig.Instance.m_bTimeDebug Then
                 RaiseEvent DoVerbose(Me, "Starting to add past alarms list")
-                WriteToLogFile("Starting to add past alarms list", New System.Diagnostics.StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.LogPrimary)
+                WriteToLogFile("Starting to add past alarms list", New System.Diagnostics.StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.CommunicationLog)
             End If
 
             ' The loop walks backwards because entries are removed inside it. Collection
@@ -781,7 +781,7 @@ Public Class Cluster
                 For i = colPastAlarms.Count To 1 Step -1
                     ' Aggiorno l'orario corrente ogni ciclo per evitare che il monitor del cluster faccia ripartire il processo di lettura per timeout
                     m_datLastStatusChange = Now
-                    objPastAlarm = CType(colPastAlarms.Item(i), PastAlarm)
+                    objPastAlarm = CType(colPastAlarms.ItemByIndex(i), PastAlarm)
 
                     ' A past alarm matches a current one only by record number together with
                     ' the on-time seconds (TotTimeOn). A repeat of the same record at a later
@@ -794,38 +794,38 @@ Public Class Cluster
                     If iIndex = -1 Then
                         ' An entry that is already both off and acknowledged is removed with
                         ' no further notice.
-                        If Not (colPastAlarms.Item(i).AlarmOff And colPastAlarms.Item(i).Acknowledged) Then
-                            If colPastAlarms.Item(i).Acknowledged And Not colPastAlarms.Item(i).AlarmOff Then
+                        If Not (colPastAlarms.ItemByIndex(i).AlarmOff And colPastAlarms.ItemByIndex(i).Acknowledged) Then
+                            If colPastAlarms.ItemByIndex(i).Acknowledged And Not colPastAlarms.ItemByIndex(i).AlarmOff Then
                                 ' Allarme non più attivo ma già acknowledged
-                                colPastAlarms.Item(i).AlarmOff = True
-                                colPastAlarms.Item(i).AlarmStatus = "Deactivated"
-                                WriteToLogFile(String.Format("Alarm de-activated : {0}", colPastAlarms.Item(i).Tag), New System.Diagnostics.StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.LogPrimary)
-                                RaiseEvent DoVerbose(Me, String.Format("Alarm de-activated : {0}", colPastAlarms.Item(i).Tag))
+                                colPastAlarms.ItemByIndex(i).AlarmOff = True
+                                colPastAlarms.ItemByIndex(i).AlarmStatus = "Deactivated"
+                                WriteToLogFile(String.Format("Alarm de-activated : {0}", colPastAlarms.ItemByIndex(i).Tag), New System.Diagnostics.StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.CommunicationLog)
+                                RaiseEvent DoVerbose(Me, String.Format("Alarm de-activated : {0}", colPastAlarms.ItemByIndex(i).Tag))
 
                                 Notifier.DeactivatedAlarm(objPastAlarm, IniConfig.Instance.NotifyOff, False)
                             End If
 
                             ' An alarm that is already off and then vanishes is treated as
                             ' acknowledged.
-                            If colPastAlarms.Item(i).AlarmOff And Not colPastAlarms.Item(i).Acknowledged Then
+                            If colPastAlarms.ItemByIndex(i).AlarmOff And Not colPastAlarms.ItemByIndex(i).Acknowledged Then
                                 ' Non ancora acknowledged
-                                colPastAlarms.Item(i).Acknowledged = True
-                                colPastAlarms.Item(i).AlarmStatus = "Deactivated"
-                                WriteToLogFile(String.Format("Alarm acknowledged : {0}", colPastAlarms.Item(i).Tag), New System.Diagnostics.StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.LogPrimary)
-                                RaiseEvent DoVerbose(Me, String.Format("Alarm acknowledged : {0}", colPastAlarms.Item(i).Tag))
+                                colPastAlarms.ItemByIndex(i).Acknowledged = True
+                                colPastAlarms.ItemByIndex(i).AlarmStatus = "Deactivated"
+                                WriteToLogFile(String.Format("Alarm acknowledged : {0}", colPastAlarms.ItemByIndex(i).Tag), New System.Diagnostics.StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.CommunicationLog)
+                                RaiseEvent DoVerbose(Me, String.Format("Alarm acknowledged : {0}", colPastAlarms.ItemByIndex(i).Tag))
 
                                 Notifier.AcknowledgedAlarm(objPastAlarm, IniConfig.Instance.NotifyAck, IniConfig.Instance.RepeatSend And IniConfig.Instance.StopSendCitectAck)
                             End If
 
                             ' The alarm disappeared without either transition having been
                             ' seen, so both notices are sent.
-                            If Not colPastAlarms.Item(i).AlarmOff And Not colPastAlarms.Item(i).Acknowledged Then
+                            If Not colPastAlarms.ItemByIndex(i).AlarmOff And Not colPastAlarms.ItemByIndex(i).Acknowledged Then
                                 ' Non ancora acknowledged e non ancora spento
-                                colPastAlarms.Item(i).AlarmOff = True
-                                colPastAlarms.Item(i).Acknowledged = True
-                                colPastAlarms.Item(i).AlarmStatus = "Deactivated"
-                                WriteToLogFile(String.Format("Alarm de-activated and acknowledged : {0}", colPastAlarms.Item(i).Tag), New System.Diagnostics.StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.LogPrimary)
-                                RaiseEvent DoVerbose(Me, String.Format("Alarm de-activated and acknowledged : {0}", colPastAlarms.Item(i).Tag))
+                                colPastAlarms.ItemByIndex(i).AlarmOff = True
+                                colPastAlarms.ItemByIndex(i).Acknowledged = True
+                                colPastAlarms.ItemByIndex(i).AlarmStatus = "Deactivated"
+                                WriteToLogFile(String.Format("Alarm de-activated and acknowledged : {0}", colPastAlarms.ItemByIndex(i).Tag), New System.Diagnostics.StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.CommunicationLog)
+                                RaiseEvent DoVerbose(Me, String.Format("Alarm de-activated and acknowledged : {0}", colPastAlarms.ItemByIndex(i).Tag))
 
                                 Notifier.DeactivatedAlarm(objPastAlarm, IniConfig.Instance.NotifyOff, False)
                                 Notifier.AcknowledgedAlarm(objPastAlarm, IniConfig.Instance.NotifyAck, IniConfig.Instance.RepeatSend And IniConfig.Instance.StopSendCitectAck)
@@ -837,24 +837,24 @@ Public Class Cluster
                         ' The alarm is still present on the server. Each transition is
                         ' notified only once, because the past alarm's own flag blocks a
                         ' repeat.
-                        If colCurrentAlarms.Item(iIndex).Acknowledged And Not colPastAlarms.Item(i).Acknowledged Then
+                        If colCurrentAlarms.ItemByIndex(iIndex).Acknowledged And Not colPastAlarms.ItemByIndex(i).Acknowledged Then
                             ' acknowledged
-                            colPastAlarms.Item(i).Acknowledged = True
-                            colPastAlarms.Item(i).AlarmStatus = "Acknowledged"
-                            WriteToLogFile(String.Format("Alarm acknowledged : {0}", colPastAlarms.Item(i).Tag), New System.Diagnostics.StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.LogPrimary)
-                            RaiseEvent DoVerbose(Me, String.Format("Alarm acknowledged : {0}", colPastAlarms.Item(i).Tag))
+                            colPastAlarms.ItemByIndex(i).Acknowledged = True
+                            colPastAlarms.ItemByIndex(i).AlarmStatus = "Acknowledged"
+                            WriteToLogFile(String.Format("Alarm acknowledged : {0}", colPastAlarms.ItemByIndex(i).Tag), New System.Diagnostics.StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.CommunicationLog)
+                            RaiseEvent DoVerbose(Me, String.Format("Alarm acknowledged : {0}", colPastAlarms.ItemByIndex(i).Tag))
 
                             Notifier.AcknowledgedAlarm(objPastAlarm, IniConfig.Instance.NotifyAck, IniConfig.Instance.RepeatSend And IniConfig.Instance.StopSendCitectAck)
                         End If
 
                         ' The alarm is still listed on the server but has gone off. This marks
                         ' the deactivation once.
-                        If colCurrentAlarms.Item(iIndex).AlarmOff And Not colPastAlarms.Item(i).AlarmOff Then
+                        If colCurrentAlarms.ItemByIndex(iIndex).AlarmOff And Not colPastAlarms.ItemByIndex(i).AlarmOff Then
                             ' Ancora presente ma de-activated
-                            colPastAlarms.Item(i).AlarmOff = True
-                            colPastAlarms.Item(i).AlarmStatus = "Activated"
-                            WriteToLogFile(String.Format("Alarm moved to de-activated : {0}", colPastAlarms.Item(i).Tag), New System.Diagnostics.StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.LogPrimary)
-                            RaiseEvent DoVerbose(Me, String.Format("Alarm de-activated: {0}", colPastAlarms.Item(i).Tag))
+                            colPastAlarms.ItemByIndex(i).AlarmOff = True
+                            colPastAlarms.ItemByIndex(i).AlarmStatus = "Activated"
+                            WriteToLogFile(String.Format("Alarm moved to de-activated : {0}", colPastAlarms.ItemByIndex(i).Tag), New System.Diagnostics.StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.CommunicationLog)
+                            RaiseEvent DoVerbose(Me, String.Format("Alarm de-activated: {0}", colPastAlarms.ItemByIndex(i).Tag))
 
                             Notifier.DeactivatedAlarm(objPastAlarm, IniConfig.Instance.NotifyOff, False)
                         End If
@@ -869,13 +869,13 @@ Public Class Cluster
 
             If IniConfig.Instance.m_bDebugMemoryAlarm Then
                 If colPastAlarms.Count > 0 Then
-                    WriteToLogFile("Alarms to insert in pool in memory: ", New System.Diagnostics.StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.LogSecondary)
+                    WriteToLogFile("Alarms to insert in pool in memory: ", New System.Diagnostics.StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.CommunicationLog)
                 End If
 
                 ' Debug dump only. The timestamp refresh keeps the 30-minute watchdog from
                 ' firing during a long dump.
                 For i = colPastAlarms.Count To 1 Step -1
-                    objPastAlarm = CType(colPastAlarms.Item(i), PastAlarm)
+                    objPastAlarm = CType(colPastAlarms.ItemByIndex(i), PastAlarm)
                     objPastAlarm.LogAlarm(i)
 
                     m_datLastStatusChange = Now
@@ -888,7 +888,7 @@ Public Class Cluster
 
         If IniConfig.Instance.m_bTimeDebug Then
             RaiseEvent DoVerbose(Me, String.Format("Finish to add past alarms list {0}", DateTime.Now - tstm))
-            WriteToLogFile(String.Format("Finish to add past alarms list {0}", DateTime.Now - tstm), New System.Diagnostics.StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.LogPrimary)
+            WriteToLogFile(String.Format("Finish to add past alarms list {0}", DateTime.Now - tstm), New System.Diagnostics.StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.CommunicationLog)
         End If
     End Sub
 
@@ -1046,7 +1046,7 @@ Public Class Cluster
 
             If IniConfig.Instance.m_bDebugCitect Then
                 strMessageDEBUG = "ControllerTag: " & strControllerTag & ", Name: " & strName & ", Description: " & strDescription & ", Category: " & strCategory & ", Area: " & strArea & ", Paging: " & strPaging & ", Comment: " & strComment & ", Status: " & strAlarmStatus & ", On: " & strDate & " " & strTime & ", Ack: " & strAckDate & " " & strAckTime & ", Off: " & strOffDate & " " & strOffTime
-                WriteToLogFile(strMessageDEBUG, New System.Diagnostics.StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.LogPrimary)
+                WriteToLogFile(strMessageDEBUG, New System.Diagnostics.StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.CommunicationLog)
 
                 RaiseEvent DoVerbose(Me, strMessageDEBUG)
             End If
@@ -1062,7 +1062,7 @@ Public Class Cluster
                     Exit Sub
                 End If
             Catch ex As Exception
-                WriteToLogFile("Unable to convert Alarm Date to Double: " & PulisciStringa(strRecordNumber), New System.Diagnostics.StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.LogPrimary)
+                WriteToLogFile("Unable to convert Alarm Date to Double: " & PulisciStringa(strRecordNumber), New System.Diagnostics.StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.CommunicationLog)
                 Exit Sub
             End Try
 
@@ -1077,7 +1077,7 @@ Public Class Cluster
                 End If
             Catch ex As Exception
                 WriteToLogFile(ex)
-                WriteToLogFile("Unable to convert Acknowledge Date to Double: " & PulisciStringa(strCategory), New System.Diagnostics.StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.LogPrimary)
+                WriteToLogFile("Unable to convert Acknowledge Date to Double: " & PulisciStringa(strCategory), New System.Diagnostics.StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.CommunicationLog)
                 intCategory = 0
             End Try
 
@@ -1091,7 +1091,7 @@ Public Class Cluster
                 End If
             Catch ex As Exception
                 WriteToLogFile(ex)
-                WriteToLogFile("Unable to convert Alarm Off Date to Double: " & PulisciStringa(strArea), New System.Diagnostics.StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.LogPrimary)
+                WriteToLogFile("Unable to convert Alarm Off Date to Double: " & PulisciStringa(strArea), New System.Diagnostics.StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.CommunicationLog)
                 intArea = 0
             End Try
 
@@ -1126,7 +1126,7 @@ Public Class Cluster
             InserisciAllarmeCorrente(strID, intRecordNumber, strControllerTag, dblTimeOn, strName, strDescription, datTimeOn, intCategory, blnAcknowledged, blnAlarmOff, strComment, intArea, strAlarmStatus)
 
             If IniConfig.Instance.m_bDebug Then
-                WriteToLogFile("ID: " & strID & " , " & intRecordNumber & " , " & PulisciStringa(strControllerTag) & " , " & datTimeOn.ToLongDateString, New System.Diagnostics.StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.LogSecondary)
+                WriteToLogFile("ID: " & strID & " , " & intRecordNumber & " , " & PulisciStringa(strControllerTag) & " , " & datTimeOn.ToLongDateString, New System.Diagnostics.StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.CommunicationLog)
             End If
 
         Catch ex As Exception
@@ -1199,14 +1199,14 @@ Public Class Cluster
 
         If IniConfig.Instance.m_bTimeDebug Then
             RaiseEvent DoVerbose(Me, "Starting add to verify queue")
-            WriteToLogFile("Starting add to verify queue", New System.Diagnostics.StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.LogPrimary)
+            WriteToLogFile("Starting add to verify queue", New System.Diagnostics.StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.CommunicationLog)
         End If
 
         Try
             ' The loop walks backwards because handled alarms are removed from the list inside
             ' it.
             For i = colCurrentAlarms.Count To 1 Step -1
-                objNewCurrentAlarm = CType(colCurrentAlarms.Item(i), CurrentAlarm)
+                objNewCurrentAlarm = CType(colCurrentAlarms.ItemByIndex(i), CurrentAlarm)
 
                 ' aggiorno l'orario corrente
                 m_datLastStatusChange = Now
@@ -1218,7 +1218,7 @@ Public Class Cluster
                 ' Cluster. An alarm is new when it is on and no past alarm with the same key
                 ' is still on.
                 If Not objNewCurrentAlarm.AlarmOff And FindPastAlarm(objNewCurrentAlarm, True) = -1 Then
-                    WriteToLogFile("Alarm on progress : " + ResourceManagerContainer.Instance.Resourcer.GetString("LogAlarmInProgress") + objNewCurrentAlarm.ToString(), New System.Diagnostics.StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.LogPrimary)
+                    WriteToLogFile("Alarm on progress : " + ResourceManagerContainer.Instance.Resourcer.GetString("LogAlarmInProgress") + objNewCurrentAlarm.ToString(), New System.Diagnostics.StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.CommunicationLog)
 
                     strText = Allarmi.BuildMessage(objNewCurrentAlarm, msClusterID, m_strConnectionServer)
                     RaiseEvent DoVerbose(Me, String.Format("Add alarm to verify queue {0}", objNewCurrentAlarm.ToString()))
@@ -1242,7 +1242,7 @@ Public Class Cluster
                 Else
                     ' For debugging purposes
                     If IniConfig.Instance.m_bDebug Then
-                        WriteToLogFile("Alarm has been moved in past alarm: " & objNewCurrentAlarm.Tag & " " & objNewCurrentAlarm.OnTime & " (or notification parameters are incorrect)", New System.Diagnostics.StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.LogSecondary)
+                        WriteToLogFile("Alarm has been moved in past alarm: " & objNewCurrentAlarm.Tag & " " & objNewCurrentAlarm.OnTime & " (or notification parameters are incorrect)", New System.Diagnostics.StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.CommunicationLog)
                     End If
                 End If
 
@@ -1281,7 +1281,7 @@ Public Class Cluster
 
         If IniConfig.Instance.m_bTimeDebug Then
             RaiseEvent DoVerbose(Me, String.Format("Finish to add verify queue {0}", DateTime.Now - tstm))
-            WriteToLogFile(String.Format("Finish to add verify queue {0}", DateTime.Now - tstm), New System.Diagnostics.StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.LogPrimary)
+            WriteToLogFile(String.Format("Finish to add verify queue {0}", DateTime.Now - tstm), New System.Diagnostics.StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.CommunicationLog)
         End If
     End Sub
 
@@ -1326,7 +1326,7 @@ Public Class Cluster
 
             If intTotFollower > 0 Then
                 For i As Integer = 1 To colPastAlarms.Count
-                    Dim objAlarm As PastAlarm = CType(colPastAlarms.Item(i), PastAlarm)
+                    Dim objAlarm As PastAlarm = CType(colPastAlarms.ItemByIndex(i), PastAlarm)
 
                     If objAlarm.RecordNumber = objCurrentAlarm.RecordNumber And objAlarm.Cluster = objCurrentAlarm.Cluster AndAlso objCurrentAlarm.TotTimeOn = objAlarm.TotTimeOn Then
                         If blnCheckAlarmOn Then
@@ -1359,7 +1359,7 @@ Public Class Cluster
 
         If intCount > 0 Then
             For i As Integer = 1 To colPastAlarms.Count
-                Dim objAlarm As PastAlarm = CType(colPastAlarms.Item(i), PastAlarm)
+                Dim objAlarm As PastAlarm = CType(colPastAlarms.ItemByIndex(i), PastAlarm)
 
                 If objAlarm.ID = strKey Then
                     If blnCheckOn Then
@@ -1386,7 +1386,7 @@ Public Class Cluster
 
         If intTotFollower > 0 Then
             For i As Integer = 1 To colCurrentAlarms.Count
-                Dim objCurrentAlarm As CurrentAlarm = CType(colCurrentAlarms.Item(i), CurrentAlarm)
+                Dim objCurrentAlarm As CurrentAlarm = CType(colCurrentAlarms.ItemByIndex(i), CurrentAlarm)
 
                 If objCurrentAlarm.RecordNumber = iRecordNumber AndAlso objCurrentAlarm.TotTimeOn = dblTotTimeOn Then
                     s = i
@@ -1411,7 +1411,7 @@ Public Class Cluster
 
         If intTotFollower > 0 Then
             For i As Integer = 1 To intTotFollower
-                Dim objAlarm As PastAlarm = CType(colPastAlarms.Item(i), PastAlarm)
+                Dim objAlarm As PastAlarm = CType(colPastAlarms.ItemByIndex(i), PastAlarm)
 
                 If dblRecordNumber = objAlarm.RecordNumber Then
                     strReturnValue = PulisciStringa(objAlarm.Description) & " " & PulisciStringa(objAlarm.Tag)
@@ -1494,7 +1494,7 @@ Public Class Cluster
                 ' FindStorica returns -1 when the key is not found, so any index from here on
                 ' is a real 1-based position.
                 If intCurrIndex >= 0 Then
-                    objAlarm = CType(colPastAlarms.Item(intCurrIndex), PastAlarm)
+                    objAlarm = CType(colPastAlarms.ItemByIndex(intCurrIndex), PastAlarm)
 
                     If sAlarmKey = objAlarm.ID Then
                         blnAlarmFound = True
@@ -1535,7 +1535,7 @@ Public Class Cluster
 
                                             ' Riconosciuto questo allarme
                                             If CInt(PulisciStringa(strReturnValue)) = 0 Then
-                                                WriteToLogFile(ResourceManagerContainer.Instance.Resourcer.GetString("LogAlarmAcknowledged") + " Key: " + sDesc + " " + ResourceManagerContainer.Instance.Resourcer.GetString("LogOK"), New System.Diagnostics.StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.LogPrimary)
+                                                WriteToLogFile(ResourceManagerContainer.Instance.Resourcer.GetString("LogAlarmAcknowledged") + " Key: " + sDesc + " " + ResourceManagerContainer.Instance.Resourcer.GetString("LogOK"), New System.Diagnostics.StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.CommunicationLog)
                                                 RaiseEvent DoVerbose(Me, "Acknowledge successful: " + objAlarm.Tag)
 
                                                 ' With InsertName set, the sender's name is written
@@ -1554,7 +1554,7 @@ Public Class Cluster
                                                 ' acknowledgement again.
                                                 objAlarm.Acknowledged = True
                                             Else
-                                                WriteToLogFile(ResourceManagerContainer.Instance.Resourcer.GetString("LogAlarmAcknowledged") + " Key: " + sDesc + " " + ResourceManagerContainer.Instance.Resourcer.GetString("LogFailed"), New System.Diagnostics.StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.LogPrimary)
+                                                WriteToLogFile(ResourceManagerContainer.Instance.Resourcer.GetString("LogAlarmAcknowledged") + " Key: " + sDesc + " " + ResourceManagerContainer.Instance.Resourcer.GetString("LogFailed"), New System.Diagnostics.StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.CommunicationLog)
                                                 RaiseEvent DoVerbose(Me, "Acknowledge failed: " + objAlarm.Tag)
                                                 objAlarm.Acknowledged = False
                                             End If

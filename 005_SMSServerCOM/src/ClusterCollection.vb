@@ -108,7 +108,7 @@ Public Class ClusterCollection
             AddHandler objCluster.NotifyMessage, AddressOf Me.OnNotifyMessage
             AddHandler objCluster.DoVerbose, AddressOf Me.OnDoVerbose
 
-            Utility.WriteToLogFile("(aggiunto/modificato cluster: " & objCluster.Name, New StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Utility.Module_Log.LogType.Info)
+            Utility.WriteToLogFile("(aggiunto/modificato cluster: " & objCluster.Name, New StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Utility.Module_Log.LogType.EventLog)
         Catch ex As Exception
             Utility.WriteToLogFile(ex)
         Finally

@@ -189,7 +189,7 @@ Partial Public Class FrmScheduler
 
         If mfrmCalendar Is Nothing Then
             mfrmCalendar = New frmCalendar()
-            mfrmCalendar.Scheduler_Control.Initialize(Calendar.Instance, People.Instance)
+            mfrmCalendar.MidHourCalendar1.Initialize(Calendar.Instance, People.Instance)
             mfrmCalendar.TopLevel = False
             mfrmCalendar.Parent = Me.Panel1
         End If
@@ -434,8 +434,8 @@ Partial Public Class FrmScheduler
         ' The calendar is updated only when it exists and is visible.
         If Not (Me.mfrmCalendar Is Nothing) Then
             If mfrmCalendar.Visible Then
-                Me.mfrmCalendar.Scheduler_Control.SetScrollBarValue(sender, e)
-                Me.mfrmCalendar.Scheduler_Control.UpdateCalendarControl()
+                Me.mfrmCalendar.MidHourCalendar1.SetScrollBarValue(sender, e)
+                Me.mfrmCalendar.MidHourCalendar1.UpdateCalendarControl()
             End If
         End If
     End Sub
@@ -445,11 +445,11 @@ Partial Public Class FrmScheduler
         Me.lblDemoVersion.Visible = SMSServer.Instance.isDemo()
         If Me.Visible Then
             IniConfig.Instance.HideAppl = 0
-            Utility.Module_Log.WriteToLogFile(Utility.Module_Log.getResourceString(830), New StackTrace().GetFrame(0).GetMethod.Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Utility.Module_Log.LogType.Application)
+            Utility.Module_Log.WriteToLogFile(Utility.Module_Log.getResourceString(830), New StackTrace().GetFrame(0).GetMethod.Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Utility.Module_Log.LogType.ApplicationLog)
 
         Else
             IniConfig.Instance.HideAppl = 1
-            Utility.Module_Log.WriteToLogFile(Utility.Module_Log.getResourceString(831), New StackTrace().GetFrame(0).GetMethod.Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Utility.Module_Log.LogType.Application)
+            Utility.Module_Log.WriteToLogFile(Utility.Module_Log.getResourceString(831), New StackTrace().GetFrame(0).GetMethod.Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Utility.Module_Log.LogType.ApplicationLog)
         End If
     End Sub
 

@@ -273,7 +273,7 @@ Public Class MailManager
 
             ' In Visual Basic, comparing a string to Nothing is also true for an empty string.
             If IniConfig.Instance.ServerMail = Nothing Then
-                WriteToLogFile(ResourceManagerContainer.Instance.Resourcer.GetString("MsgServerMailError"), New System.Diagnostics.StackTrace().GetFrame(0).GetMethod.Name, MethodInfo.GetCurrentMethod().DeclaringType.Name, Module_Log.LogType.Error)
+                WriteToLogFile(ResourceManagerContainer.Instance.Resourcer.GetString("MsgServerMailError"), New System.Diagnostics.StackTrace().GetFrame(0).GetMethod.Name, MethodInfo.GetCurrentMethod().DeclaringType.Name, Module_Log.LogType.ErrorLog)
                 Exit Sub
             End If
 

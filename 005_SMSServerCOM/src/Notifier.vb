@@ -243,7 +243,7 @@ Public Class Notifier
                         ' An ID of zero or below means the configured name was not found. The
                         ' text is logged and not sent.
                         If (intPersonID <= 0) Then
-                            WriteToLogFile(ResourceManagerContainer.Instance.Resourcer.GetString("PGNotStored") & ": " & Utilities.PulisciStringa(IniConfig.Instance.NomePG), New StackTrace().GetFrame(0).GetMethod().Name, Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Module_Log.LogType.SCC_INFO)
+                            WriteToLogFile(ResourceManagerContainer.Instance.Resourcer.GetString("PGNotStored") & ": " & Utilities.PulisciStringa(IniConfig.Instance.NomePG), New StackTrace().GetFrame(0).GetMethod().Name, Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Module_Log.LogType.EventLog)
                             Exit Sub
                         End If
 
@@ -259,7 +259,7 @@ Public Class Notifier
                     If CInt(IniConfig.Instance.SempreRep) = 2 Then
                         Dim intGroupID As Integer = People.Instance.FindGroupByName(Utilities.PulisciStringa(IniConfig.Instance.NomePG)).ID
                         If (intGroupID <= 0) Then
-                            WriteToLogFile(ResourceManagerContainer.Instance.Resourcer.GetString("PGNotStored") & ": " & Utilities.PulisciStringa(IniConfig.Instance.NomePG), New StackTrace().GetFrame(0).GetMethod().Name, Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Module_Log.LogType.SCC_INFO)
+                            WriteToLogFile(ResourceManagerContainer.Instance.Resourcer.GetString("PGNotStored") & ": " & Utilities.PulisciStringa(IniConfig.Instance.NomePG), New StackTrace().GetFrame(0).GetMethod().Name, Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Module_Log.LogType.EventLog)
                             Exit Sub
                         End If
 
@@ -296,7 +296,7 @@ Public Class Notifier
                         Dim intPersonID As Integer = defGroup.ID
                         ' Only an ID of exactly 0 counts as not found in this path.
                         If (intPersonID = 0) Then
-                            WriteToLogFile(ResourceManagerContainer.Instance.Resourcer.GetString("PGNotStored") & ": " & Utilities.PulisciStringa(IniConfig.Instance.NomePG), New StackTrace().GetFrame(0).GetMethod().Name, Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Module_Log.LogType.SCC_INFO)
+                            WriteToLogFile(ResourceManagerContainer.Instance.Resourcer.GetString("PGNotStored") & ": " & Utilities.PulisciStringa(IniConfig.Instance.NomePG), New StackTrace().GetFrame(0).GetMethod().Name, Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Module_Log.LogType.EventLog)
                             Exit Sub
                         End If
 
@@ -313,7 +313,7 @@ Public Class Notifier
                         Dim group As People.Group = People.Instance.FindGroupByName(Utilities.PulisciStringa(IniConfig.Instance.NomePG))
                         Dim intGroupID As Integer = group.ID
                         If (intGroupID = 0) Then
-                            WriteToLogFile(ResourceManagerContainer.Instance.Resourcer.GetString("PGNotStored") & ": " & Utilities.PulisciStringa(IniConfig.Instance.NomePG), New StackTrace().GetFrame(0).GetMethod().Name, Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Module_Log.LogType.SCC_INFO)
+                            WriteToLogFile(ResourceManagerContainer.Instance.Resourcer.GetString("PGNotStored") & ": " & Utilities.PulisciStringa(IniConfig.Instance.NomePG), New StackTrace().GetFrame(0).GetMethod().Name, Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Module_Log.LogType.EventLog)
                             Exit Sub
                         End If
 
@@ -359,7 +359,7 @@ Public Class Notifier
                     Dim defGroup As People.Person = People.Instance.FindPersonByName(Utilities.PulisciStringa(IniConfig.Instance.NomePG))
                     Dim intPersonID As Integer = defGroup.ID
                     If (intPersonID <= 0) Then
-                        WriteToLogFile(ResourceManagerContainer.Instance.Resourcer.GetString("PGNotStored") & ": " & Utilities.PulisciStringa(IniConfig.Instance.NomePG), New StackTrace().GetFrame(0).GetMethod().Name, Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Module_Log.LogType.SCC_INFO)
+                        WriteToLogFile(ResourceManagerContainer.Instance.Resourcer.GetString("PGNotStored") & ": " & Utilities.PulisciStringa(IniConfig.Instance.NomePG), New StackTrace().GetFrame(0).GetMethod().Name, Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Module_Log.LogType.EventLog)
                         ' Even with no recipient configured, the alarm is still moved into its
                         ' cluster's past alarms, so history does not depend on delivery.
                         ClusterCollection.Instance.GetClusterByID(objAlarmToNotify.Cluster).InsertPastAlarm(objAlarmToNotify)
@@ -386,7 +386,7 @@ Public Class Notifier
                 If CInt(IniConfig.Instance.SempreRep) = 2 Then
                     Dim intGroupId As Integer = People.Instance.FindGroupByName(Utilities.PulisciStringa(IniConfig.Instance.NomePG)).ID
                     If (intGroupId <= 0) Then
-                        WriteToLogFile(ResourceManagerContainer.Instance.Resourcer.GetString("PGNotStored") & ": " & Utilities.PulisciStringa(IniConfig.Instance.NomePG), New StackTrace().GetFrame(0).GetMethod().Name, Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Module_Log.LogType.SCC_INFO)
+                        WriteToLogFile(ResourceManagerContainer.Instance.Resourcer.GetString("PGNotStored") & ": " & Utilities.PulisciStringa(IniConfig.Instance.NomePG), New StackTrace().GetFrame(0).GetMethod().Name, Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Module_Log.LogType.EventLog)
                         ClusterCollection.Instance.GetClusterByID(objAlarmToNotify.Cluster).InsertPastAlarm(objAlarmToNotify)
                         Exit Sub
                     End If
@@ -429,7 +429,7 @@ Public Class Notifier
                 bRet = True
             Else
                 Dim sData As String = String.Concat(ResourceManagerContainer.Instance.Resourcer.GetString("Allarme_Spam"), sMode, ResourceManagerContainer.Instance.Resourcer.GetString("Category_Skip"), "'", e.Name, "ContainingCategory", e.Category, "'")
-                WriteToLogFile(sData, New StackTrace().GetFrame(0).GetMethod().Name, Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Module_Log.LogType.SCC_INFO)
+                WriteToLogFile(sData, New StackTrace().GetFrame(0).GetMethod().Name, Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Module_Log.LogType.EventLog)
                 ' DoVerbose is an instance event. This is why this check is an instance method
                 ' while CheckPastAlarm only logs.
                 RaiseEvent DoVerbose(Me, sData)
@@ -449,7 +449,7 @@ Public Class Notifier
                     bRet = True
                 Else
                     Dim sData As String = String.Concat(ResourceManagerContainer.Instance.Resourcer.GetString("Allarme_Spam"), sMode, ResourceManagerContainer.Instance.Resourcer.GetString("Area_Skip"), "'", e.Name, "ContainingArea", e.Area, "'")
-                    WriteToLogFile(sData, New StackTrace().GetFrame(0).GetMethod().Name, Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Module_Log.LogType.SCC_INFO)
+                    WriteToLogFile(sData, New StackTrace().GetFrame(0).GetMethod().Name, Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Module_Log.LogType.EventLog)
                     RaiseEvent DoVerbose(Me, sData)
                     Return False
                 End If
@@ -465,7 +465,7 @@ Public Class Notifier
                 bRet = True
             Else
                 Dim sData As String = String.Concat(ResourceManagerContainer.Instance.Resourcer.GetString("Allarme_Spam"), sMode, ResourceManagerContainer.Instance.Resourcer.GetString("Tag_Skip"), "'", e.Name, "ContainingTag", e.Tag, "'")
-                WriteToLogFile(sData, New StackTrace().GetFrame(0).GetMethod().Name, Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Module_Log.LogType.SCC_INFO)
+                WriteToLogFile(sData, New StackTrace().GetFrame(0).GetMethod().Name, Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Module_Log.LogType.EventLog)
                 RaiseEvent DoVerbose(Me, sData)
                 Return False
             End If
@@ -482,7 +482,7 @@ Public Class Notifier
                 bRet = True
             Else
                 Dim sData As String = String.Concat(ResourceManagerContainer.Instance.Resourcer.GetString("Allarme_Spam"), sMode, ResourceManagerContainer.Instance.Resourcer.GetString("Name_Skip"), "'", e.Name, "'")
-                WriteToLogFile(sData, New StackTrace().GetFrame(0).GetMethod().Name, Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Module_Log.LogType.SCC_INFO)
+                WriteToLogFile(sData, New StackTrace().GetFrame(0).GetMethod().Name, Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Module_Log.LogType.EventLog)
                 RaiseEvent DoVerbose(Me, sData)
                 Return False
             End If
@@ -509,7 +509,7 @@ Public Class Notifier
             If (Allarmi.CategoriesContains(e.Category)) Then
                 bRet = True
             Else
-                WriteToLogFile(String.Concat(ResourceManagerContainer.Instance.Resourcer.GetString("Allarme_Spam"), sMode, ResourceManagerContainer.Instance.Resourcer.GetString("Category_Skip"), "'", e.Name, "ContainingCategory", e.Category, "'"), New StackTrace().GetFrame(0).GetMethod().Name, Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Module_Log.LogType.SCC_INFO)
+                WriteToLogFile(String.Concat(ResourceManagerContainer.Instance.Resourcer.GetString("Allarme_Spam"), sMode, ResourceManagerContainer.Instance.Resourcer.GetString("Category_Skip"), "'", e.Name, "ContainingCategory", e.Category, "'"), New StackTrace().GetFrame(0).GetMethod().Name, Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Module_Log.LogType.EventLog)
                 Return False
             End If
         End If
@@ -525,7 +525,7 @@ Public Class Notifier
                 If (Allarmi.AreasContains(e.Area)) Then
                     bRet = True
                 Else
-                    WriteToLogFile(String.Concat(ResourceManagerContainer.Instance.Resourcer.GetString("Allarme_Spam"), sMode, ResourceManagerContainer.Instance.Resourcer.GetString("Area_Skip"), "'", e.Name, "ContainingArea", e.Area, "'"), New StackTrace().GetFrame(0).GetMethod().Name, Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Module_Log.LogType.SCC_INFO)
+                    WriteToLogFile(String.Concat(ResourceManagerContainer.Instance.Resourcer.GetString("Allarme_Spam"), sMode, ResourceManagerContainer.Instance.Resourcer.GetString("Area_Skip"), "'", e.Name, "ContainingArea", e.Area, "'"), New StackTrace().GetFrame(0).GetMethod().Name, Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Module_Log.LogType.EventLog)
                     Return False
                 End If
             End If
@@ -540,7 +540,7 @@ Public Class Notifier
                 bRet = True
             Else
 
-                WriteToLogFile(String.Concat(ResourceManagerContainer.Instance.Resourcer.GetString("Allarme_Spam"), sMode, ResourceManagerContainer.Instance.Resourcer.GetString("Tag_Skip"), "'", e.Name, "ContainingTag", e.Tag, "'"), New StackTrace().GetFrame(0).GetMethod().Name, Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Module_Log.LogType.SCC_INFO)
+                WriteToLogFile(String.Concat(ResourceManagerContainer.Instance.Resourcer.GetString("Allarme_Spam"), sMode, ResourceManagerContainer.Instance.Resourcer.GetString("Tag_Skip"), "'", e.Name, "ContainingTag", e.Tag, "'"), New StackTrace().GetFrame(0).GetMethod().Name, Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Module_Log.LogType.EventLog)
                 Return False
             End If
         End If
@@ -556,7 +556,7 @@ Public Class Notifier
                 bRet = True
             Else
 
-                WriteToLogFile(String.Concat(ResourceManagerContainer.Instance.Resourcer.GetString("Allarme_Spam"), sMode, ResourceManagerContainer.Instance.Resourcer.GetString("Name_Skip"), "'", e.Name, "'"), New StackTrace().GetFrame(0).GetMethod().Name, Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Module_Log.LogType.SCC_INFO)
+                WriteToLogFile(String.Concat(ResourceManagerContainer.Instance.Resourcer.GetString("Allarme_Spam"), sMode, ResourceManagerContainer.Instance.Resourcer.GetString("Name_Skip"), "'", e.Name, "'"), New StackTrace().GetFrame(0).GetMethod().Name, Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Module_Log.LogType.EventLog)
                 Return False
             End If
         End If
@@ -582,7 +582,7 @@ Public Class Notifier
                     End If
                 End If
             Else
-                WriteToLogFile(ResourceManagerContainer.Instance.Resourcer.GetString("ReperibileLost") & ResourceManagerContainer.Instance.Resourcer.GetString("MessaggioLost") & strText, New StackTrace().GetFrame(0).GetMethod().Name, Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Module_Log.LogType.SCC_INFO)
+                WriteToLogFile(ResourceManagerContainer.Instance.Resourcer.GetString("ReperibileLost") & ResourceManagerContainer.Instance.Resourcer.GetString("MessaggioLost") & strText, New StackTrace().GetFrame(0).GetMethod().Name, Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Module_Log.LogType.EventLog)
                 Exit Sub
             End If
         Catch ex As Exception
@@ -605,7 +605,7 @@ Public Class Notifier
                     End If
                 End If
             Else
-                WriteToLogFile(ResourceManagerContainer.Instance.Resourcer.GetString("ReperibileLost") & ResourceManagerContainer.Instance.Resourcer.GetString("MessaggioLost") & strText, New StackTrace().GetFrame(0).GetMethod().Name, Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Module_Log.LogType.SCC_INFO)
+                WriteToLogFile(ResourceManagerContainer.Instance.Resourcer.GetString("ReperibileLost") & ResourceManagerContainer.Instance.Resourcer.GetString("MessaggioLost") & strText, New StackTrace().GetFrame(0).GetMethod().Name, Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Module_Log.LogType.EventLog)
                 Exit Sub
             End If
         Catch ex As Exception
@@ -642,7 +642,7 @@ Public Class Notifier
                     End If
                 End If
             Else
-                WriteToLogFile(ResourceManagerContainer.Instance.Resourcer.GetString("ReperibileLost") & ResourceManagerContainer.Instance.Resourcer.GetString("MessaggioLost") & Allarmi.BuildMessage(objAlarmToNotify, objAlarmToNotify.Cluster, String.Empty), New StackTrace().GetFrame(0).GetMethod().Name, Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Module_Log.LogType.SCC_INFO)
+                WriteToLogFile(ResourceManagerContainer.Instance.Resourcer.GetString("ReperibileLost") & ResourceManagerContainer.Instance.Resourcer.GetString("MessaggioLost") & Allarmi.BuildMessage(objAlarmToNotify, objAlarmToNotify.Cluster, String.Empty), New StackTrace().GetFrame(0).GetMethod().Name, Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Module_Log.LogType.EventLog)
                 Exit Sub
             End If
         Catch ex As Exception
@@ -666,7 +666,7 @@ Public Class Notifier
                     End If
                 End If
             Else
-                WriteToLogFile(ResourceManagerContainer.Instance.Resourcer.GetString("EmRepLost") & ResourceManagerContainer.Instance.Resourcer.GetString("MessaggioLost") & strText, New StackTrace().GetFrame(0).GetMethod().Name, Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Module_Log.LogType.SCC_INFO)
+                WriteToLogFile(ResourceManagerContainer.Instance.Resourcer.GetString("EmRepLost") & ResourceManagerContainer.Instance.Resourcer.GetString("MessaggioLost") & strText, New StackTrace().GetFrame(0).GetMethod().Name, Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Module_Log.LogType.EventLog)
                 Exit Sub
             End If
         Catch ex As Exception
@@ -692,7 +692,7 @@ Public Class Notifier
                     End If
                 End If
             Else
-                WriteToLogFile(ResourceManagerContainer.Instance.Resourcer.GetString("EmRepLost") & ResourceManagerContainer.Instance.Resourcer.GetString("MessaggioLost") & strText, New StackTrace().GetFrame(0).GetMethod().Name, Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Module_Log.LogType.SCC_INFO)
+                WriteToLogFile(ResourceManagerContainer.Instance.Resourcer.GetString("EmRepLost") & ResourceManagerContainer.Instance.Resourcer.GetString("MessaggioLost") & strText, New StackTrace().GetFrame(0).GetMethod().Name, Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Module_Log.LogType.EventLog)
                 Exit Sub
             End If
         Catch ex As Exception
@@ -731,7 +731,7 @@ Public Class Notifier
 
 #Region " MAC CATEGORY FILTER "
                 If objPerson.Categories.Count > 0 Then
-                    If IniConfig.Instance.m_bDebugCP Then WriteToLogFile(objPerson.Name & "PersonHas" & objPerson.CategoryToString(), New StackTrace().GetFrame(0).GetMethod().Name, Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Module_Log.LogType.SCC_DEBUG)
+                    If IniConfig.Instance.m_bDebugCP Then WriteToLogFile(objPerson.Name & "PersonHas" & objPerson.CategoryToString(), New StackTrace().GetFrame(0).GetMethod().Name, Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Module_Log.LogType.EventLog)
                     ' The person's categories act as an allow list when CategoriesFilterLogic
                     ' is True and as a block list when it is False. Example: categories {3,
                     ' 5}, logic False, alarm category 3: Contains gives True, which is not
@@ -749,12 +749,12 @@ Public Class Notifier
                             sData(3) = "AllarmeContainingCategory"
                             sData(4) = objAlarm.Category
                             sData(5) = "PersonOnlyIn"
-                            WriteToLogFile(String.Concat(sData), New StackTrace().GetFrame(0).GetMethod().Name, Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Module_Log.LogType.SCC_INFO)
+                            WriteToLogFile(String.Concat(sData), New StackTrace().GetFrame(0).GetMethod().Name, Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Module_Log.LogType.EventLog)
                         End If
                     End If
                 Else
                     ' A person with no categories receives every category.
-                    If IniConfig.Instance.m_bDebugCP Then WriteToLogFile("PersonWithNoCategory", New StackTrace().GetFrame(0).GetMethod().Name, Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Module_Log.LogType.SCC_DEBUG)
+                    If IniConfig.Instance.m_bDebugCP Then WriteToLogFile("PersonWithNoCategory", New StackTrace().GetFrame(0).GetMethod().Name, Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Module_Log.LogType.EventLog)
                     bIsInCategory = True
                 End If
 #End Region
@@ -763,7 +763,7 @@ Public Class Notifier
                 ' in SMSCFG.INI Oldname Category is the Area 
                 If SMSServer.CtApiVersion >= 7 Then
                     If objPerson.Areas.Count > 0 Then
-                        If IniConfig.Instance.m_bDebugCP Then WriteToLogFile(objPerson.Name & "PersonHasAreas" & objPerson.AreasToString(), New StackTrace().GetFrame(0).GetMethod().Name, Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Module_Log.LogType.SCC_DEBUG)
+                        If IniConfig.Instance.m_bDebugCP Then WriteToLogFile(objPerson.Name & "PersonHasAreas" & objPerson.AreasToString(), New StackTrace().GetFrame(0).GetMethod().Name, Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Module_Log.LogType.EventLog)
                         ' The area list follows the same rule with AreasFilterLogic. Because
                         ' bRet is always True, a passing area keeps the category result and
                         ' cannot turn a category rejection into a send.
@@ -779,12 +779,12 @@ Public Class Notifier
                                 sData(3) = "AllarmeContainingArea"
                                 sData(4) = objAlarm.Area
                                 sData(5) = "PersonOnlyInArea"
-                                WriteToLogFile(String.Concat(sData), New StackTrace().GetFrame(0).GetMethod().Name, Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Module_Log.LogType.SCC_INFO)
+                                WriteToLogFile(String.Concat(sData), New StackTrace().GetFrame(0).GetMethod().Name, Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Module_Log.LogType.EventLog)
                             End If
                         End If
                     Else
                         ' A person with no areas keeps whatever the category check decided.
-                        If IniConfig.Instance.m_bDebugCP Then WriteToLogFile("PersonWithNoArea", New StackTrace().GetFrame(0).GetMethod().Name, Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Module_Log.LogType.SCC_DEBUG)
+                        If IniConfig.Instance.m_bDebugCP Then WriteToLogFile("PersonWithNoArea", New StackTrace().GetFrame(0).GetMethod().Name, Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Module_Log.LogType.EventLog)
                         bIsInCategory = bRet And bIsInCategory
                     End If
                 End If
@@ -822,7 +822,7 @@ Public Class Notifier
 #Region " MAC CATEGORY FILTER "
 
                 If objPerson.Categories.Count > 0 Then
-                    If IniConfig.Instance.m_bDebugCP Then WriteToLogFile(objPerson.Name & "PersonHas" & objPerson.CategoryToString(), New StackTrace().GetFrame(0).GetMethod().Name, Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Module_Log.LogType.SCC_DEBUG)
+                    If IniConfig.Instance.m_bDebugCP Then WriteToLogFile(objPerson.Name & "PersonHas" & objPerson.CategoryToString(), New StackTrace().GetFrame(0).GetMethod().Name, Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Module_Log.LogType.EventLog)
                     If objPerson.Categories.Contains(objAlarmToNotify.Category) = objPerson.CategoriesFilterLogic Or objPerson.CategoryToString() = "ALL" Then
                         bIsInCategory = True
                     Else
@@ -835,11 +835,11 @@ Public Class Notifier
                             sData(3) = "AllarmeContainingCategory"
                             sData(4) = objAlarmToNotify.Category
                             sData(5) = "PersonOnlyIn"
-                            WriteToLogFile(String.Concat(sData), New StackTrace().GetFrame(0).GetMethod().Name, Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Module_Log.LogType.SCC_INFO)
+                            WriteToLogFile(String.Concat(sData), New StackTrace().GetFrame(0).GetMethod().Name, Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Module_Log.LogType.EventLog)
                         End If
                     End If
                 Else
-                    If IniConfig.Instance.m_bDebugCP Then WriteToLogFile("PersonWithNoCategory", New StackTrace().GetFrame(0).GetMethod().Name, Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Module_Log.LogType.SCC_DEBUG)
+                    If IniConfig.Instance.m_bDebugCP Then WriteToLogFile("PersonWithNoCategory", New StackTrace().GetFrame(0).GetMethod().Name, Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Module_Log.LogType.EventLog)
                     bIsInCategory = True
                 End If
 
@@ -849,7 +849,7 @@ Public Class Notifier
                 ' in p-SMSCFG.INI Oldname Category is the Area 
                 If SMSServer.CtApiVersion >= 7 And bIsInCategory Then
                     If objPerson.Areas.Count > 0 Then
-                        If IniConfig.Instance.m_bDebugCP Then WriteToLogFile(objPerson.Name & "PersonHasAreas" & objPerson.AreasToString(), New StackTrace().GetFrame(0).GetMethod().Name, Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Module_Log.LogType.SCC_DEBUG)
+                        If IniConfig.Instance.m_bDebugCP Then WriteToLogFile(objPerson.Name & "PersonHasAreas" & objPerson.AreasToString(), New StackTrace().GetFrame(0).GetMethod().Name, Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Module_Log.LogType.EventLog)
                         If objPerson.Areas.Contains(objAlarmToNotify.Area) = objPerson.AreasFilterLogic Or objPerson.AreasToString() = "ALL" Then
                             bIsInCategory = bRet And bIsInCategory
                         Else
@@ -862,11 +862,11 @@ Public Class Notifier
                                 sData(3) = "AllarmeContainingArea"
                                 sData(4) = objAlarmToNotify.Area
                                 sData(5) = "PersonOnlyInArea"
-                                WriteToLogFile(String.Concat(sData), New StackTrace().GetFrame(0).GetMethod().Name, Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Module_Log.LogType.SCC_INFO)
+                                WriteToLogFile(String.Concat(sData), New StackTrace().GetFrame(0).GetMethod().Name, Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Module_Log.LogType.EventLog)
                             End If
                         End If
                     Else
-                        If IniConfig.Instance.m_bDebugCP Then WriteToLogFile("PersonWithNoArea", New StackTrace().GetFrame(0).GetMethod().Name, Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Module_Log.LogType.SCC_DEBUG)
+                        If IniConfig.Instance.m_bDebugCP Then WriteToLogFile("PersonWithNoArea", New StackTrace().GetFrame(0).GetMethod().Name, Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Module_Log.LogType.EventLog)
 
                         bIsInCategory = bRet And bIsInCategory
                     End If
@@ -916,7 +916,7 @@ Public Class Notifier
 #Region " MAC CATEGORY FILTER "
 
                 If objPerson.Categories.Count > 0 Then
-                    If IniConfig.Instance.m_bDebugCP Then WriteToLogFile(objPerson.Name & "PersonHas" & objPerson.CategoryToString(), New StackTrace().GetFrame(0).GetMethod().Name, Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Module_Log.LogType.SCC_DEBUG)
+                    If IniConfig.Instance.m_bDebugCP Then WriteToLogFile(objPerson.Name & "PersonHas" & objPerson.CategoryToString(), New StackTrace().GetFrame(0).GetMethod().Name, Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Module_Log.LogType.EventLog)
                     If objPerson.Categories.Contains(objAlarmToNotify.Category) = objPerson.CategoriesFilterLogic Or objPerson.CategoryToString() = "ALL" Then
                         bIsInCategory = True
                     Else
@@ -929,11 +929,11 @@ Public Class Notifier
                             sData(3) = "AllarmeContainingCategory"
                             sData(4) = objAlarmToNotify.Category
                             sData(5) = "PersonOnlyIn"
-                            WriteToLogFile(String.Concat(sData), New StackTrace().GetFrame(0).GetMethod().Name, Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Module_Log.LogType.SCC_INFO)
+                            WriteToLogFile(String.Concat(sData), New StackTrace().GetFrame(0).GetMethod().Name, Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Module_Log.LogType.EventLog)
                         End If
                     End If
                 Else
-                    If IniConfig.Instance.m_bDebugCP Then WriteToLogFile("PersonWithNoCategory", New StackTrace().GetFrame(0).GetMethod().Name, Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Module_Log.LogType.SCC_DEBUG)
+                    If IniConfig.Instance.m_bDebugCP Then WriteToLogFile("PersonWithNoCategory", New StackTrace().GetFrame(0).GetMethod().Name, Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Module_Log.LogType.EventLog)
                     bIsInCategory = True
                 End If
 
@@ -943,7 +943,7 @@ Public Class Notifier
 
                 If SMSServer.CtApiVersion >= 7 Then
                     If objPerson.Areas.Count > 0 Then
-                        If IniConfig.Instance.m_bDebugCP Then WriteToLogFile(objPerson.Name & "PersonHasAreas" & objPerson.AreasToString(), New StackTrace().GetFrame(0).GetMethod().Name, Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Module_Log.LogType.SCC_DEBUG)
+                        If IniConfig.Instance.m_bDebugCP Then WriteToLogFile(objPerson.Name & "PersonHasAreas" & objPerson.AreasToString(), New StackTrace().GetFrame(0).GetMethod().Name, Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Module_Log.LogType.EventLog)
                         If objPerson.Areas.Contains(objAlarmToNotify.Area) = objPerson.AreasFilterLogic Or objPerson.AreasToString() = "ALL" Then
                             bIsInCategory = bRet And bIsInCategory
                         Else
@@ -956,11 +956,11 @@ Public Class Notifier
                                 sData(3) = "AllarmeContainingArea"
                                 sData(4) = objAlarmToNotify.Area
                                 sData(5) = "PersonOnlyInArea"
-                                WriteToLogFile(String.Concat(sData), New StackTrace().GetFrame(0).GetMethod().Name, Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Module_Log.LogType.SCC_INFO)
+                                WriteToLogFile(String.Concat(sData), New StackTrace().GetFrame(0).GetMethod().Name, Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Module_Log.LogType.EventLog)
                             End If
                         End If
                     Else
-                        If IniConfig.Instance.m_bDebugCP Then WriteToLogFile("PersonWithNoArea", New StackTrace().GetFrame(0).GetMethod().Name, Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Module_Log.LogType.SCC_DEBUG)
+                        If IniConfig.Instance.m_bDebugCP Then WriteToLogFile("PersonWithNoArea", New StackTrace().GetFrame(0).GetMethod().Name, Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Module_Log.LogType.EventLog)
                         bIsInCategory = bRet And bIsInCategory
                     End If
                 End If
@@ -992,7 +992,7 @@ Public Class Notifier
 #Region " MAC CATEGORY FILTER "
 
                 If objPerson.Categories.Count > 0 Then
-                    If IniConfig.Instance.m_bDebugCP Then WriteToLogFile(objPerson.Name & "PersonHas" & objPerson.CategoryToString(), New StackTrace().GetFrame(0).GetMethod().Name, Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Module_Log.LogType.SCC_DEBUG)
+                    If IniConfig.Instance.m_bDebugCP Then WriteToLogFile(objPerson.Name & "PersonHas" & objPerson.CategoryToString(), New StackTrace().GetFrame(0).GetMethod().Name, Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Module_Log.LogType.EventLog)
                     If objPerson.Categories.Contains(objAlarm.Category) = objPerson.CategoriesFilterLogic Or objPerson.CategoryToString() = "ALL" Then
                         bIsInCategory = True
                     Else
@@ -1005,11 +1005,11 @@ Public Class Notifier
                             sData(3) = "AllarmeContainingCategory"
                             sData(4) = objAlarm.Category
                             sData(5) = "PersonOnlyIn"
-                            WriteToLogFile(String.Concat(sData), New StackTrace().GetFrame(0).GetMethod().Name, Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Module_Log.LogType.SCC_INFO)
+                            WriteToLogFile(String.Concat(sData), New StackTrace().GetFrame(0).GetMethod().Name, Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Module_Log.LogType.EventLog)
                         End If
                     End If
                 Else
-                    If IniConfig.Instance.m_bDebugCP Then WriteToLogFile("PersonWithNoCategory", New StackTrace().GetFrame(0).GetMethod().Name, Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Module_Log.LogType.SCC_DEBUG)
+                    If IniConfig.Instance.m_bDebugCP Then WriteToLogFile("PersonWithNoCategory", New StackTrace().GetFrame(0).GetMethod().Name, Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Module_Log.LogType.EventLog)
                     bIsInCategory = True
                 End If
 
@@ -1019,7 +1019,7 @@ Public Class Notifier
 
                 If SMSServer.CtApiVersion >= 7 Then
                     If objPerson.Areas.Count > 0 Then
-                        If IniConfig.Instance.m_bDebugCP Then WriteToLogFile(objPerson.Name & "PersonHasAreas" & objPerson.AreasToString(), New StackTrace().GetFrame(0).GetMethod().Name, Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Module_Log.LogType.SCC_DEBUG)
+                        If IniConfig.Instance.m_bDebugCP Then WriteToLogFile(objPerson.Name & "PersonHasAreas" & objPerson.AreasToString(), New StackTrace().GetFrame(0).GetMethod().Name, Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Module_Log.LogType.EventLog)
                         If objPerson.Areas.Contains(objAlarm.Area) = objPerson.AreasFilterLogic Or objPerson.AreasToString() = "ALL" Then
                             bIsInCategory = bRet And bIsInCategory
                         Else
@@ -1032,11 +1032,11 @@ Public Class Notifier
                                 sData(3) = "AllarmeContainingArea"
                                 sData(4) = objAlarm.Area
                                 sData(5) = "PersonOnlyInArea"
-                                WriteToLogFile(String.Concat(sData), New StackTrace().GetFrame(0).GetMethod().Name, Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Module_Log.LogType.SCC_INFO)
+                                WriteToLogFile(String.Concat(sData), New StackTrace().GetFrame(0).GetMethod().Name, Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Module_Log.LogType.EventLog)
                             End If
                         End If
                     Else
-                        If IniConfig.Instance.m_bDebugCP Then WriteToLogFile("PersonWithNoArea", New StackTrace().GetFrame(0).GetMethod().Name, Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Module_Log.LogType.SCC_DEBUG)
+                        If IniConfig.Instance.m_bDebugCP Then WriteToLogFile("PersonWithNoArea", New StackTrace().GetFrame(0).GetMethod().Name, Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Module_Log.LogType.EventLog)
                         bIsInCategory = bRet And bIsInCategory
                     End If
                 End If

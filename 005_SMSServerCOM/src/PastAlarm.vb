@@ -54,7 +54,7 @@ Public Class PastAlarm
             strDescription = "OFF"
         End If
         WriteToLogFile(CStr(iCount) & ") " & mstrTag & vbTab & mdblRecNo & vbTab & mstrID & vbTab & _
-        strDescription & vbTab & mdtmOraTimeTot & "    acknowledged=" & mblnAcknowledged, New StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.Informations)
+        strDescription & vbTab & mdtmOraTimeTot & "    acknowledged=" & mblnAcknowledged, New StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.EventLog)
     End Sub
 
 #End Region

@@ -97,9 +97,9 @@ Public Class Remoting
         Try
             strUrl = String.Format("tcp://{0}:5002/ModemRedundancyService", Utility.IniConfig.Instance.ModemRedundancyIP)
             objRemoteStandbySrvSMSDisp = CType(Activator.GetObject(GetType(IModemRedundancyService), strUrl), IModemRedundancyService)
-            WriteToLogFile(String.Format("RemoteDoAcknowledge - Ack on standby server @ {0}", Utility.IniConfig.Instance.ModemRedundancyIP), New StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.Informations)
+            WriteToLogFile(String.Format("RemoteDoAcknowledge - Ack on standby server @ {0}", Utility.IniConfig.Instance.ModemRedundancyIP), New StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.EventLog)
             iRet = objRemoteStandbySrvSMSDisp.DoAcknowledge(objSMS)
-            WriteToLogFile(String.Format("RemoteDoAcknowledge - Ack on standby server result: [@ {0}]", Utility.IniConfig.Instance.ModemRedundancyIP), New StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.Informations)
+            WriteToLogFile(String.Format("RemoteDoAcknowledge - Ack on standby server result: [@ {0}]", Utility.IniConfig.Instance.ModemRedundancyIP), New StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.EventLog)
         Catch
             iRet = -100
         End Try

@@ -1,5 +1,4 @@
 Imports System.Threading
-Imports SMSServerCOM.IModemRedundancyService
 Imports System.IO.Ports
 Imports System.Text
 Imports System
@@ -96,13 +95,13 @@ Imports Utility
 
     Public Event ConnectionDown(ByVal sender As Object)
     Public Event ConnectionUp(ByVal sender As Object)
-    Public Event BadResponse(ByVal sender As Object, ByVal e As SMSServerCOM.SMSEventArgs)
-    Public Event MessageReceived(ByVal sender As Object, ByVal e As SMSServerCOM.SMSEventArgs)
+    Public Event BadResponse(ByVal sender As Object, ByVal e As SMSEventArgs)
+    Public Event MessageReceived(ByVal sender As Object, ByVal e As SMSEventArgs)
     Public Event PromptInvalid(ByVal sender As Object)
     Public Event SentFailed(ByVal sender As Object)
     Public Event DoVerbose(ByVal sender As Object, ByVal strText As String)
-    Public Event MessageSent(ByVal sender As Object, ByVal e As SMSServerCOM.SMSEventArgs)
-    Public Event MessageNotSent(ByVal sender As Object, ByVal e As SMSServerCOM.SMSEventArgs)
+    Public Event MessageSent(ByVal sender As Object, ByVal e As SMSEventArgs)
+    Public Event MessageNotSent(ByVal sender As Object, ByVal e As SMSEventArgs)
     Public Event Vitality(ByVal sender As Object)
 
     Public Shadows WriteOnly Property Runnable() As Boolean
@@ -132,9 +131,9 @@ Imports Utility
         ' thread. That thread can wait on it again without blocking.
         mobjMutex.WaitOne()
 
-        ' Status is a bit set. Only when neither Paused nor Stopped is set does this start the
+        ' Status is a bit set. Only when neither Paused nor Started is set does this start the
         ' base service; otherwise it reloads the port and resumes.
-        If (Status And Utility.ServiceStatus.Paused) = 0 And (Status And Utility.ServiceStatus.Stopped) = 0 Then
+        If (Status And Utility.ServiceStatus.Paused) = 0 And (Status And Utility.ServiceStatus.Started) = 0 Then
             MyBase.StartService()
         Else
             mCOMPort = Utility.IniConfig.Instance.GetGsmSerialPort
@@ -165,7 +164,7 @@ Imports Utility
             If mblnPortInitialized Then
                 Try
                     If mCOMPort IsNot Nothing Then
-                        mCOMPort.Close()
+                        mCOMPort.AsyncClose()
                     End If
                 Catch
                 End Try
@@ -193,7 +192,7 @@ Imports Utility
             If mblnPortInitialized Then
                 Try
                     If mCOMPort IsNot Nothing Then
-                        mCOMPort.Close()
+                        mCOMPort.AsyncClose()
                     End If
                 Catch
                 End Try
@@ -321,13 +320,13 @@ Imports Utility
             ' again in its next slot.
             If x > cintMaxRetry Then
                 Try
-                    If mCOMPort IsNot Nothing Then mCOMPort.Close()
+                    If mCOMPort IsNot Nothing Then mCOMPort.AsyncClose()
                 Catch
                 End Try
                 IsPortBusy(PortStatus.Free)
                 blnPortAcquired = False
 
-                WriteToLogFile(Utility.ResourceManagerContainer.Instance.Resourcer.GetString(v.fr(1478941091)), New StackTrace().GetFrame(0).GetMethod.Name, MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.Error)
+                WriteToLogFile(Utility.ResourceManagerContainer.Instance.Resourcer.GetString(v.fr(1478941091)), New StackTrace().GetFrame(0).GetMethod.Name, MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.ErrorLog)
                 RaiseEvent ConnectionDown(Me)
                 Return
             End If
@@ -357,7 +356,7 @@ Imports Utility
                 ' A missing reply is logged and reported, but initialisation carries on.
                 If x > cintMaxRetry Then
                     Dim strMessage As String = Utility.ResourceManagerContainer.Instance.Resourcer.GetString(v.fr(1478940202))
-                    WriteToLogFile(strMessage, New StackTrace().GetFrame(0).GetMethod.Name, MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.Error)
+                    WriteToLogFile(strMessage, New StackTrace().GetFrame(0).GetMethod.Name, MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.ErrorLog)
                     RaiseEvent ConnectionDown(Me)
                 End If
 
@@ -397,7 +396,7 @@ Imports Utility
                     ' continues.
                     If x > cintMaxRetry Or InStr(strBuffer, v.fr(1478941103)) > 0 Then
                         Dim strMessage As String = Utility.ResourceManagerContainer.Instance.Resourcer.GetString(v.fr(1478940393))
-                        WriteToLogFile(strMessage, New StackTrace().GetFrame(0).GetMethod.Name, MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.Error)
+                        WriteToLogFile(strMessage, New StackTrace().GetFrame(0).GetMethod.Name, MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.ErrorLog)
                         RaiseEvent ConnectionDown(Me)
                     End If
 
@@ -421,11 +420,11 @@ Imports Utility
             If x > cintMaxRetry Or InStr(strBuffer, v.fr(1478941103)) > 0 Then
                 bPDUMode = False
                 RaiseEvent DoVerbose(Me, v.fr(1478940344))
-                WriteToLogFile(v.fr(1478940507), New StackTrace().GetFrame(0).GetMethod.Name, MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.Error)
+                WriteToLogFile(v.fr(1478940507), New StackTrace().GetFrame(0).GetMethod.Name, MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.ErrorLog)
             Else
                 bPDUMode = True
                 RaiseEvent DoVerbose(Me, v.fr(1478940518))
-                WriteToLogFile(v.fr(1478940426), New StackTrace().GetFrame(0).GetMethod.Name, MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.Error)
+                WriteToLogFile(v.fr(1478940426), New StackTrace().GetFrame(0).GetMethod.Name, MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.ErrorLog)
             End If
 
 
@@ -445,9 +444,9 @@ Imports Utility
             ' The result of this last command only chooses which log text is written; it does not
             ' stop initialisation.
             If x > 15 Then
-                WriteToLogFile(v.fr(1478940557) & Utility.ResourceManagerContainer.Instance.Resourcer.GetString(v.fr(1478940545)), New StackTrace().GetFrame(0).GetMethod.Name, MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.Error)
+                WriteToLogFile(v.fr(1478940557) & Utility.ResourceManagerContainer.Instance.Resourcer.GetString(v.fr(1478940545)), New StackTrace().GetFrame(0).GetMethod.Name, MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.ErrorLog)
             Else
-                WriteToLogFile(v.fr(1478940557) & Utility.ResourceManagerContainer.Instance.Resourcer.GetString(v.fr(1478940589)), New StackTrace().GetFrame(0).GetMethod.Name, MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.Error)
+                WriteToLogFile(v.fr(1478940557) & Utility.ResourceManagerContainer.Instance.Resourcer.GetString(v.fr(1478940589)), New StackTrace().GetFrame(0).GetMethod.Name, MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.ErrorLog)
             End If
 
             RaiseEvent DoVerbose(Me, v.fr(1478940604))
@@ -457,7 +456,7 @@ Imports Utility
 
             WriteToLogFile(v.fr(1478921068) &
                             Utility.ResourceManagerContainer.Instance.Resourcer.GetString(v.fr(1478939736)),
-                             New StackTrace().GetFrame(0).GetMethod.Name, MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.Error)
+                             New StackTrace().GetFrame(0).GetMethod.Name, MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.ErrorLog)
             mblnPortInitialized = True
             ' A timeout or a missing device is logged only on its first occurrence. A successful
             ' initialisation clears these flags here.
@@ -493,13 +492,13 @@ Imports Utility
                         mblnComPortNotExisting = True
                     End If
                 Case 8005
-                    WriteToLogFile(Utility.ResourceManagerContainer.Instance.Resourcer.GetString(v.fr(1478939772)), New StackTrace().GetFrame(0).GetMethod.Name, MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.Critical)
+                    WriteToLogFile(Utility.ResourceManagerContainer.Instance.Resourcer.GetString(v.fr(1478939772)), New StackTrace().GetFrame(0).GetMethod.Name, MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.ErrorLog)
                 Case Else
                     WriteToLogFile(ex)
             End Select
             Try
                 If mCOMPort IsNot Nothing Then
-                    mCOMPort.Close()
+                    mCOMPort.AsyncClose()
                 End If
             Catch
             End Try
@@ -548,21 +547,21 @@ Imports Utility
                 ' back to the local modem rather than the standby.
                 e.Retry = 0
                 RaiseEvent DoVerbose(Me, String.Format(v.fr(1478939657), Utility.IniConfig.Instance.ModemRedundancyIP))
-                Utility.Module_Log.WriteToLogFile(String.Format(v.fr(1478939657), Utility.IniConfig.Instance.ModemRedundancyIP), New StackTrace().GetFrame(0).GetMethod.Name, MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.Info)
+                Utility.Module_Log.WriteToLogFile(String.Format(v.fr(1478939657), Utility.IniConfig.Instance.ModemRedundancyIP), New StackTrace().GetFrame(0).GetMethod.Name, MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.EventLog)
                 proxy.GenericSend(e.Message)
                 ' A handed-over message counts as done. Marking it TimedOut and queuing its key
                 ' makes Run drop it from Notifier after the current pass.
                 e.Status = SMSStatus.TimedOut
                 mcolSMSTimedOut.Add(e.Key)
                 RaiseEvent DoVerbose(Me, String.Format(v.fr(1478939683), Utility.IniConfig.Instance.ModemRedundancyIP))
-                Utility.Module_Log.WriteToLogFile(String.Format(v.fr(1478939683), Utility.IniConfig.Instance.ModemRedundancyIP), New StackTrace().GetFrame(0).GetMethod.Name, MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.Info)
+                Utility.Module_Log.WriteToLogFile(String.Format(v.fr(1478939683), Utility.IniConfig.Instance.ModemRedundancyIP), New StackTrace().GetFrame(0).GetMethod.Name, MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.EventLog)
             End If
 
         Catch ex As Exception
             ' Inactive puts the message back in line for the next Run pass.
             e.Status = SMSStatus.Inactive
             RaiseEvent DoVerbose(Me, ex.Message)
-            Utility.Module_Log.WriteToLogFile(ex.Message, New StackTrace().GetFrame(0).GetMethod.Name, MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.Info)
+            Utility.Module_Log.WriteToLogFile(ex.Message, New StackTrace().GetFrame(0).GetMethod.Name, MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.EventLog)
         End Try
 
     End Sub
@@ -611,8 +610,8 @@ Imports Utility
                 ' string written to the modem below.
                 strNum = strNum.Replace("""", String.Empty).Replace(vbCr, String.Empty).Replace(vbLf, String.Empty)
                 If bPDUMode Then
-                    strTmp = EncodePDUString(strNum, sms.Message, 7, String.Empty)
-                    ' EncodePDUString returns items in pairs. strTmp(nPart + 1) goes into the
+                    strTmp = EncodePDU(strNum, sms.Message, 7, String.Empty)
+                    ' EncodePDU returns items in pairs. strTmp(nPart + 1) goes into the
                     ' command line and strTmp(nPart) is written after the prompt, so Step 2
                     ' handles one pair per message part. A list of 4 items sends two parts.
                     For nPart = 0 To strTmp.Count - 1 Step 2
@@ -633,7 +632,7 @@ Imports Utility
                         If x > cintMaxRetry Or InStr(strBuffer, v.fr(1478941103)) > 0 Then
                             Try
                                 If mCOMPort IsNot Nothing Then
-                                    mCOMPort.Close()
+                                    mCOMPort.AsyncClose()
                                 End If
                             Catch
                             End Try
@@ -641,7 +640,7 @@ Imports Utility
                             WriteToLogFile(v.fr(1478939805) &
                                            Utility.ResourceManagerContainer.Instance.Resourcer.GetString(v.fr(1478939793)) &
                                            v.fr(1478939836) & sms.Message &
-                                           v.fr(1478939826) & sms.Number, New StackTrace().GetFrame(0).GetMethod.Name, MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.Error)
+                                           v.fr(1478939826) & sms.Number, New StackTrace().GetFrame(0).GetMethod.Name, MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.ErrorLog)
 
                             Notifier.SMSRetryIncrement(sms.Key)
                             RaiseEvent PromptInvalid(Me)
@@ -657,7 +656,7 @@ Imports Utility
                         WriteToLogFile(v.fr(1478940021) & Utility.ResourceManagerContainer.Instance.Resourcer.GetString(v.fr(1478939913)) &
                                        v.fr(1478918762) & sms.Message &
                                        v.fr(1478939924) & Utility.ResourceManagerContainer.Instance.Resourcer.GetString(v.fr(1478939947)) & sms.Name &
-                                       v.fr(1478924800) & sms.Number & v.fr(1478920298), New StackTrace().GetFrame(0).GetMethod.Name, MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.Error)
+                                       v.fr(1478924800) & sms.Number & v.fr(1478920298), New StackTrace().GetFrame(0).GetMethod.Name, MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.ErrorLog)
 
                         strBuffer = String.Empty
                         x = 0
@@ -674,11 +673,11 @@ Imports Utility
                             Dim strErrore As String = Utility.ResourceManagerContainer.Instance.Resourcer.GetString(v.fr(1478939966)) & v.fr(1478937620) & strBuffer
                             Notifier.SMSRetryIncrement(sms.Key)
                             RaiseEvent SentFailed(Me)
-                            WriteToLogFile(v.fr(1478939805) & strErrore, New StackTrace().GetFrame(0).GetMethod.Name, MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.Error)
+                            WriteToLogFile(v.fr(1478939805) & strErrore, New StackTrace().GetFrame(0).GetMethod.Name, MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.ErrorLog)
                             WriteToLogFile(Utility.ResourceManagerContainer.Instance.Resourcer.GetString(v.fr(1478940107)) &
                                            v.fr(1478918762) & sms.Message &
                                            v.fr(1478939924) & Utility.ResourceManagerContainer.Instance.Resourcer.GetString(v.fr(1478939947)) & sms.Name &
-                                           v.fr(1478924800) & sms.Number & v.fr(1478920298), New StackTrace().GetFrame(0).GetMethod.Name, MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.Error)
+                                           v.fr(1478924800) & sms.Number & v.fr(1478920298), New StackTrace().GetFrame(0).GetMethod.Name, MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.ErrorLog)
                             RestoreMesssage(sms)
                             Exit Sub
                         End If
@@ -700,11 +699,11 @@ Imports Utility
                     If x > 100 Or InStr(strBuffer, v.fr(1478941103)) > 0 Then
 
                         Dim strErrore As String = Utility.ResourceManagerContainer.Instance.Resourcer.GetString(v.fr(1478939793))
-                        Utility.Module_Log.WriteToLogFile(v.fr(1478939805) & strErrore, New StackTrace().GetFrame(0).GetMethod.Name, MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.Error)
+                        Utility.Module_Log.WriteToLogFile(v.fr(1478939805) & strErrore, New StackTrace().GetFrame(0).GetMethod.Name, MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.ErrorLog)
 
                         Utility.Module_Log.WriteToLogFile(Utility.ResourceManagerContainer.Instance.Resourcer.GetString(v.fr(1478940107)) &
                                                           v.fr(1478918762) & sms.Message &
-                                                          v.fr(1478939924) & Utility.ResourceManagerContainer.Instance.Resourcer.GetString(v.fr(1478939947)) & sms.Name, New StackTrace().GetFrame(0).GetMethod.Name, MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.Error)
+                                                          v.fr(1478939924) & Utility.ResourceManagerContainer.Instance.Resourcer.GetString(v.fr(1478939947)) & sms.Name, New StackTrace().GetFrame(0).GetMethod.Name, MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.ErrorLog)
                         Notifier.SMSRetryIncrement(sms.Key)
                         RaiseEvent PromptInvalid(Me)
                         Exit Sub
@@ -718,7 +717,7 @@ Imports Utility
                     Utility.Module_Log.WriteToLogFile(v.fr(1478940021) & Utility.ResourceManagerContainer.Instance.Resourcer.GetString(v.fr(1478939913)) &
                                                       v.fr(1478918762) & sms.Message &
                                                       v.fr(1478939924) & Utility.ResourceManagerContainer.Instance.Resourcer.GetString(v.fr(1478939947)) & sms.Name &
-                                                      v.fr(1478924800) & sms.Number & v.fr(1478920298), New StackTrace().GetFrame(0).GetMethod.Name, MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.Error)
+                                                      v.fr(1478924800) & sms.Number & v.fr(1478920298), New StackTrace().GetFrame(0).GetMethod.Name, MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.ErrorLog)
 
                     strBuffer = String.Empty
                     x = 0
@@ -732,11 +731,11 @@ Imports Utility
                         Dim strErrore As String = Utility.ResourceManagerContainer.Instance.Resourcer.GetString(v.fr(1478939966)) & v.fr(1478937620) & strBuffer
                         Notifier.SMSRetryIncrement(sms.Key)
                         RaiseEvent SentFailed(Me)
-                        Utility.Module_Log.WriteToLogFile(v.fr(1478939805) & strErrore, New StackTrace().GetFrame(0).GetMethod.Name, MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.Error)
+                        Utility.Module_Log.WriteToLogFile(v.fr(1478939805) & strErrore, New StackTrace().GetFrame(0).GetMethod.Name, MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.ErrorLog)
                         Utility.Module_Log.WriteToLogFile(Utility.ResourceManagerContainer.Instance.Resourcer.GetString(v.fr(1478940107)) &
                                                           v.fr(1478918762) & sms.Message &
                                                           v.fr(1478939924) & Utility.ResourceManagerContainer.Instance.Resourcer.GetString(v.fr(1478939947)) & sms.Name &
-                                                          v.fr(1478924800) & sms.Number & v.fr(1478920298), New StackTrace().GetFrame(0).GetMethod.Name, MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.Error)
+                                                          v.fr(1478924800) & sms.Number & v.fr(1478920298), New StackTrace().GetFrame(0).GetMethod.Name, MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.ErrorLog)
                         RestoreMesssage(sms)
                         Exit Sub
                     End If
@@ -762,7 +761,7 @@ Imports Utility
                 Utility.Module_Log.WriteToLogFile(v.fr(1478940021) & Utility.ResourceManagerContainer.Instance.Resourcer.GetString(v.fr(1478940146)) &
                                                   v.fr(1478918762) & sms.Message &
                                                   v.fr(1478939924) & Utility.ResourceManagerContainer.Instance.Resourcer.GetString(v.fr(1478939947)) & sms.Name &
-                                                  v.fr(1478924800) & sms.Number & v.fr(1478920298), New StackTrace().GetFrame(0).GetMethod.Name, MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.Error)
+                                                  v.fr(1478924800) & sms.Number & v.fr(1478920298), New StackTrace().GetFrame(0).GetMethod.Name, MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.ErrorLog)
                 Exit Sub
             Else ' If mblnPortInitialized Then
                 ' Throwing routes a send on an uninitialised port through the Catch, which counts
@@ -780,7 +779,7 @@ Imports Utility
             RestoreMesssage(sms)
             Try
                 If mCOMPort IsNot Nothing Then
-                    mCOMPort.Close()
+                    mCOMPort.AsyncClose()
                 End If
             Catch
             End Try
@@ -842,7 +841,7 @@ Imports Utility
             If Not mCOMPort Is Nothing Then
                 If (Not mCOMPort Is Nothing AndAlso mCOMPort.IsOpen) And Not IsPortBusy() Then
                     If Not mCOMPort Is Nothing Then
-                        mCOMPort.Close()
+                        mCOMPort.AsyncClose()
                     End If
                     IsPortBusy(PortStatus.Free)
                 End If
@@ -884,7 +883,7 @@ Imports Utility
                 ' On a timeout or an error reply, mstrLivelloSegnale keeps its previous value.
                 If x > cintMaxRetry Or InStr(asd, v.fr(1478941103)) > 0 Then
                     Dim strErrore As String = v.fr(1478939245)
-                    WriteToLogFile(strErrore, New StackTrace().GetFrame(0).GetMethod.Name, MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.Error)
+                    WriteToLogFile(strErrore, New StackTrace().GetFrame(0).GetMethod.Name, MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.ErrorLog)
                     Exit Sub
                 End If
 
@@ -901,12 +900,12 @@ Imports Utility
             nRes = Err().Number
             Select Case nRes
                 Case 8005
-                    WriteToLogFile(Utility.ResourceManagerContainer.Instance.Resourcer.GetString(v.fr(1478939772)), New StackTrace().GetFrame(0).GetMethod.Name, MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.Critical)
+                    WriteToLogFile(Utility.ResourceManagerContainer.Instance.Resourcer.GetString(v.fr(1478939772)), New StackTrace().GetFrame(0).GetMethod.Name, MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.ErrorLog)
                 Case Else
                     WriteToLogFile(ex)
             End Select
             Try
-                If Not mCOMPort Is Nothing Then mCOMPort.Close()
+                If Not mCOMPort Is Nothing Then mCOMPort.AsyncClose()
             Catch
             End Try
             RaiseEvent ConnectionDown(Me)
@@ -955,10 +954,10 @@ Imports Utility
                 If Utility.IniConfig.Instance.m_bDebugComm Then RaiseEvent DoVerbose(Me, strBuffer)
                 ' Without a usable reply, the brand falls back to v.fr(1478939193).
                 If x > cintMaxRetry Or InStr(strBuffer, v.fr(1478941103)) > 0 Then
-                    WriteToLogFile(v.fr(1478940557) & Utility.ResourceManagerContainer.Instance.Resourcer.GetString(v.fr(1478939153)), New StackTrace().GetFrame(0).GetMethod.Name, MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.Error)
+                    WriteToLogFile(v.fr(1478940557) & Utility.ResourceManagerContainer.Instance.Resourcer.GetString(v.fr(1478939153)), New StackTrace().GetFrame(0).GetMethod.Name, MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.ErrorLog)
                     mstrMarcaCell = v.fr(1478939193)
                 Else
-                    WriteToLogFile(v.fr(1478940557) & Utility.ResourceManagerContainer.Instance.Resourcer.GetString(v.fr(1478939341)), New StackTrace().GetFrame(0).GetMethod.Name, MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.Error)
+                    WriteToLogFile(v.fr(1478940557) & Utility.ResourceManagerContainer.Instance.Resourcer.GetString(v.fr(1478939341)), New StackTrace().GetFrame(0).GetMethod.Name, MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.ErrorLog)
                     strBuffer = UCase(strBuffer)
                     mstrMarcaCell = UCase(strGSN)
                     If strGSN = String.Empty Then strGSN = v.fr(1478939193)
@@ -1005,7 +1004,7 @@ Imports Utility
                 If mCOMPort.IsOpen Then
                     ' Reads storage slots 1 to 5 in turn.
                     For n = 1 To 5
-                        If Utility.IniConfig.Instance.m_bDebugMemoryAlarm Then WriteToLogFile(v.fr(1478939353) & CStr(n), New StackTrace().GetFrame(0).GetMethod.Name, MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.Info)
+                        If Utility.IniConfig.Instance.m_bDebugMemoryAlarm Then WriteToLogFile(v.fr(1478939353) & CStr(n), New StackTrace().GetFrame(0).GetMethod.Name, MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.EventLog)
                         x = 0
                         Dim aa0 As String = String.Empty
                         Dim aa1 As String = String.Empty
@@ -1031,13 +1030,13 @@ Imports Utility
                         If Utility.IniConfig.Instance.m_bDebugComm Then RaiseEvent DoVerbose(Me, aa0)
                         strResp = aa0
                         If (x > cintMaxRetry Or InStr(strResp, v.fr(1478941103)) > 0) AndAlso bIgnoreMessage Then
-                            WriteToLogFile(v.fr(1478939805) & Utility.ResourceManagerContainer.Instance.Resourcer.GetString(v.fr(1478939271)) & CStr(n) & v.fr(1478939282), New StackTrace().GetFrame(0).GetMethod.Name, MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.Error)
+                            WriteToLogFile(v.fr(1478939805) & Utility.ResourceManagerContainer.Instance.Resourcer.GetString(v.fr(1478939271)) & CStr(n) & v.fr(1478939282), New StackTrace().GetFrame(0).GetMethod.Name, MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.ErrorLog)
                             RaiseEvent BadResponse(Me, New SMSEventArgs(String.Empty, SMSMessageType.Generic, v.fr(1478939321), 0, String.Empty, String.Empty))
                         ElseIf InStr(aa0, ss2) <> 0 AndAlso bIgnoreMessage Then
                             If n = 5 Then
                                 bIgnoreMessage = True
                             End If
-                            WriteToLogFile(v.fr(1478939805) & Utility.ResourceManagerContainer.Instance.Resourcer.GetString(v.fr(1478939271)) & CStr(n) & v.fr(1478939459), New StackTrace().GetFrame(0).GetMethod.Name, MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.Error)
+                            WriteToLogFile(v.fr(1478939805) & Utility.ResourceManagerContainer.Instance.Resourcer.GetString(v.fr(1478939271)) & CStr(n) & v.fr(1478939459), New StackTrace().GetFrame(0).GetMethod.Name, MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.ErrorLog)
                             RaiseEvent BadResponse(Me, New SMSEventArgs(String.Empty, SMSMessageType.Alarm, v.fr(1478939499), 0, String.Empty, String.Empty))
                         ElseIf InStr(aa0, v.fr(1478939510)) <= 0 And 40 < Len(aa0) Then 'There is a message (one line only) and its len is more than 40 chars
                             ' Reset for every message, so SenderNumber never carries over the
@@ -1054,7 +1053,7 @@ Imports Utility
                                 If Asc(aa0) = 10 Then y = Right(y, Len(y) - 1)
 
                                 If bPDUMode Then
-                                    sms = DecodePDUString(y)
+                                    sms = DecodePDU(y)
                                     y = sms.Message
                                     mstrNumeroMittente = sms.Number
                                 Else
@@ -1092,7 +1091,7 @@ Imports Utility
                                 WriteToLogFile(v.fr(1478940557) & Utility.ResourceManagerContainer.Instance.Resourcer.GetString(v.fr(1478939413)) &
                                                v.fr(1478918762) & y &
                                                v.fr(1478939924) & Utility.ResourceManagerContainer.Instance.Resourcer.GetString(v.fr(1478939427)) & mstrNumeroMittente,
-                                               New StackTrace().GetFrame(0).GetMethod.Name, MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.Error)
+                                               New StackTrace().GetFrame(0).GetMethod.Name, MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.ErrorLog)
 
                                 ' Raised only after the second command for slot n has been written
                                 ' and awaited.
@@ -1107,7 +1106,7 @@ Imports Utility
             WriteToLogFile(ex)
             Try
                 If mCOMPort IsNot Nothing Then
-                    mCOMPort.Close()
+                    mCOMPort.AsyncClose()
                 End If
             Catch
             End Try
@@ -1160,13 +1159,13 @@ Imports Utility
             If x > cintMaxRetry Or InStr(strBuffer, v.fr(1478941103)) > 0 Then
                 Try
                     If mCOMPort IsNot Nothing Then
-                        mCOMPort.Close()
+                        mCOMPort.AsyncClose()
                     End If
                 Catch
                 End Try
                 RaiseEvent ConnectionDown(Me)
                 mblnPortInitialized = False
-                WriteToLogFile(v.fr(1478939805) & Utility.ResourceManagerContainer.Instance.Resourcer.GetString(v.fr(1478941091)), New StackTrace().GetFrame(0).GetMethod.Name, MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.Error)
+                WriteToLogFile(v.fr(1478939805) & Utility.ResourceManagerContainer.Instance.Resourcer.GetString(v.fr(1478941091)), New StackTrace().GetFrame(0).GetMethod.Name, MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.ErrorLog)
                 Exit Sub
             End If
 
@@ -1180,7 +1179,7 @@ Imports Utility
             WriteToLogFile(ex)
             Try
                 If mCOMPort IsNot Nothing Then
-                    mCOMPort.Close()
+                    mCOMPort.AsyncClose()
                 End If
             Catch
             End Try
@@ -1254,11 +1253,11 @@ Imports Utility
                 If Utility.IniConfig.Instance.AckParameter > 0 And Utility.IniConfig.Instance.AbilitaSms > 0 Then
                     Dim dt As Date = Date.Now
                     If Utility.IniConfig.Instance.m_bTimeDebug Then RaiseEvent DoVerbose(Me, v.fr(1478939448))
-                    If Utility.IniConfig.Instance.m_bTimeDebug Then WriteToLogFile(v.fr(1478939448), New StackTrace().GetFrame(0).GetMethod.Name, MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.Error)
+                    If Utility.IniConfig.Instance.m_bTimeDebug Then WriteToLogFile(v.fr(1478939448), New StackTrace().GetFrame(0).GetMethod.Name, MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.ErrorLog)
                     __CheckANDNotify()
                     If Utility.IniConfig.Instance.m_bTimeDebug Then
                         RaiseEvent DoVerbose(Me, String.Format(v.fr(1478939605), Date.Now - dt))
-                        WriteToLogFile(String.Format(v.fr(1478939605), Date.Now - dt), New StackTrace().GetFrame(0).GetMethod.Name, MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.Error)
+                        WriteToLogFile(String.Format(v.fr(1478939605), Date.Now - dt), New StackTrace().GetFrame(0).GetMethod.Name, MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.ErrorLog)
                     End If
                 End If
 
@@ -1287,7 +1286,7 @@ Imports Utility
             If intNumMessaggi > 0 Then
                 dtmOraInizioEsecuzione = Date.Now
                 RaiseEvent DoVerbose(Me, v.fr(1478939532) & intNumMessaggi & v.fr(1478939557))
-                If Utility.IniConfig.Instance.m_bTimeDebug Then WriteToLogFile(v.fr(1478939532) & intNumMessaggi & v.fr(1478939557), New StackTrace().GetFrame(0).GetMethod.Name, MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.Error)
+                If Utility.IniConfig.Instance.m_bTimeDebug Then WriteToLogFile(v.fr(1478939532) & intNumMessaggi & v.fr(1478939557), New StackTrace().GetFrame(0).GetMethod.Name, MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.ErrorLog)
 
                 ' Iterate a copy, because a successful send calls Notifier.RemoveSMSMessage during
                 ' this loop and would otherwise change Notifier.SMSMessages while it is
@@ -1355,7 +1354,7 @@ Imports Utility
                 mcolSMSTimedOut.Clear()
 
                 RaiseEvent DoVerbose(Me, String.Format(v.fr(1478939570), Date.Now - dtmOraInizioEsecuzione))
-                If Utility.IniConfig.Instance.m_bTimeDebug Then WriteToLogFile(String.Format(v.fr(1478939570), Date.Now - dtmOraInizioEsecuzione), New StackTrace().GetFrame(0).GetMethod.Name, MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.Error)
+                If Utility.IniConfig.Instance.m_bTimeDebug Then WriteToLogFile(String.Format(v.fr(1478939570), Date.Now - dtmOraInizioEsecuzione), New StackTrace().GetFrame(0).GetMethod.Name, MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.ErrorLog)
 
             End If
         End SyncLock

@@ -43,6 +43,13 @@ End Class
 Public Class TaskCycle
     Inherits Utility.Service
 
+    Public Sub New()
+        MyBase.New("TaskCycle", "Checks the alarms")
+        Me.Runnable = True
+        mobjNotifier = New Notifier
+        AddHandler ClusterCollection.Instance.NotifyAlarm, AddressOf AlarmHandler
+        AddHandler ClusterCollection.Instance.NotifyMessage, AddressOf ErrorMessage
+    End Sub
 
     Public Sub TestAck(ByVal strMessage As String)
         ' Feeds the text through the normal reply path as if it had been received, with an
@@ -175,7 +182,7 @@ Public Class TaskCycle
                 strLog = vbCrLf & ResourceManagerContainer.Instance.Resourcer.GetString("MSG_SMSREQUEST") & " '" & sMessage & v.fr(1478944871)
         End Select
         If strLog.Length > 0 Then
-            WriteToLogFile(strLog, New StackTrace().GetFrame(0).GetMethod().Name, MethodBase.GetCurrentMethod().DeclaringType.Name, Module_Log.LogType.Info)
+            WriteToLogFile(strLog, New StackTrace().GetFrame(0).GetMethod().Name, MethodBase.GetCurrentMethod().DeclaringType.Name, Module_Log.LogType.EventLog)
         End If
 
     End Sub
@@ -191,7 +198,7 @@ Public Class TaskCycle
             ' The peer server is tried only after a local failure (a negative result), and
             ' only when modem redundancy is set to 1. Its result replaces the local one.
             If ris < 0 AndAlso IniConfig.Instance.ModemRedundancyEnabled = 1 Then
-                ris = RemoteDoAcknowledge(objSMS)
+                ris = Remoting.RemoteDoAcknowledge(objSMS)
             End If
             Call LogDoAcknowledgeResponse(ris, objSMS.Message)
 
@@ -204,9 +211,9 @@ Public Class TaskCycle
             If objCluster Is Nothing Then
                 ' This runs in Finally, so every received reply is written to the message log,
                 ' whether it succeeded, failed or threw.
-                MessageLog_mdb.WriteMessageLog(ris, objSMS.Message, objSMS.PhoneNumber, String.Empty, Now, MessageLog_mdb.MessageLogType.ricevuto)
+                MessageLog_mdb.WriteMessageLog(ris, objSMS.Message, objSMS.PhoneNumber, String.Empty, Now, MessageLog_mdb.MessageLogType.Received)
             Else
-                MessageLog_mdb.WriteMessageLog(ris, objSMS.Message, objSMS.PhoneNumber, objCluster.Name, Now, MessageLog_mdb.MessageLogType.ricevuto)
+                MessageLog_mdb.WriteMessageLog(ris, objSMS.Message, objSMS.PhoneNumber, objCluster.Name, Now, MessageLog_mdb.MessageLogType.Received)
             End If
 
         End Try

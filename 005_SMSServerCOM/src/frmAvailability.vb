@@ -6,6 +6,16 @@ Imports SchedulerLib
 
 Public Class frmAvailability
 
+    ''' <summary>
+    ''' The choice is written to the settings file that IniConfig reads, under the profile's
+    ''' application data, in section General as SempreRep and NomePG. SetIniString takes the
+    ''' section second; its first argument is not used.
+    ''' </summary>
+    Private Const DATA_DIR As String = "\AppData\Roaming\SMSCVS\SMSCVS.INI"
+    Private Const SECTION_APP As String = "General"
+    Private Const APPLICATION_NAME As String = "General"
+    Private Const KEY_ALWAYS_REPRESENTED As String = "SempreRep"
+    Private Const KEY_PG_NAME As String = "NomePG"
 
     ''' <summary>
     ''' Stays False unless Save finishes, so the caller can tell a stored choice from a cancel or

@@ -108,7 +108,7 @@ Public Class frmCalendar
         Dim createInterval As New frmCreateInterval
 
         'imposto il calendario
-        createInterval.CalendarControl1.SelectedDate = SelectionCalendar1.SelectedDate
+        createInterval.SelectionCalendarStartDate.SelectedDate = SelectionCalendar1.SelectedDate
 
         createInterval.Initialize()
 
@@ -159,19 +159,19 @@ Public Class frmCalendar
             Dim createInterval As New frmCreateInterval
             createInterval.Initialize()
 
-            createInterval.CalendarControl1.SelectedDate = New ShortDate(nextdate.Date)
-            createInterval.DateTimePickerShift1.Value = nextdate
-            createInterval.CalendarControl2.SelectedDate = New ShortDate(nextdate.Date)
+            createInterval.SelectionCalendarStartDate.SelectedDate = New ShortDate(nextdate.Date)
+            createInterval.DateTimePickerStartTime.Value = nextdate
+            createInterval.SelectionCalendarStopDate.SelectedDate = New ShortDate(nextdate.Date)
             ' A new interval defaults to one hour from the clicked time.
-            createInterval.DateTimePickerShift2.Value = nextdate.AddHours(1)
+            createInterval.DateTimePickerStopTime.Value = nextdate.AddHours(1)
 
             'OK ho associato il valore correntemente selezionato
             If Name <> String.Empty Then
-                createInterval.ComboBoxSourceContact.SelectedItem = Name
+                createInterval.ComboBoxContacts.SelectedItem = Name
             Else
                 ' With no name, the first contact in the list is preselected, if any exists.
-                If createInterval.ComboBoxSourceContact.Items.Count > 0 Then
-                    createInterval.ComboBoxSourceContact.SelectedItem = createInterval.ComboBoxSourceContact.Items(0)
+                If createInterval.ComboBoxContacts.Items.Count > 0 Then
+                    createInterval.ComboBoxContacts.SelectedItem = createInterval.ComboBoxContacts.Items(0)
                 End If
             End If
             createInterval.ShowDialog()
@@ -244,7 +244,7 @@ Public Class frmCalendar
         End If
     End Sub
     Private Sub StripButtonHelp_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles StripButtonHelp.Click
-        Shell(Environment.GetEnvironmentVariable("windir") + "\hh.exe " + StartUpPath + "\" + HelpFileName + "", AppWinStyle.NormalFocus, False)
+        Shell(Environment.GetEnvironmentVariable("windir") + "\hh.exe " + SMSServer.StartUpPath + "\" + SMSServer.HelpFileName + "", AppWinStyle.NormalFocus, False)
     End Sub
 
     Private Sub DisableCommands()
@@ -278,11 +278,11 @@ Public Class frmCalendar
         Dim createInterval1 As New frmCreateInterval
         createInterval1.Initialize()
 
-        createInterval1.CalendarControl1.SelectedDate = New ShortDate(newIntervalCal.StartDate.Date)
-        createInterval1.DateTimePickerShift1.Value = newIntervalCal.StartDate
-        createInterval1.CalendarControl2.SelectedDate = New ShortDate(newIntervalCal.StopDate.Date)
-        createInterval1.DateTimePickerShift2.Value = newIntervalCal.StopDate
-        createInterval1.CheckBoxMail.Checked = newIntervalCal.EnableEmail
+        createInterval1.SelectionCalendarStartDate.SelectedDate = New ShortDate(newIntervalCal.StartDate.Date)
+        createInterval1.DateTimePickerStartTime.Value = newIntervalCal.StartDate
+        createInterval1.SelectionCalendarStopDate.SelectedDate = New ShortDate(newIntervalCal.StopDate.Date)
+        createInterval1.DateTimePickerStopTime.Value = newIntervalCal.StopDate
+        createInterval1.CheckBoxEmail.Checked = newIntervalCal.EnableEmail
         createInterval1.CheckBoxSMS.Checked = newIntervalCal.EnableSMS
         createInterval1.ContactType = newIntervalCal.ContactType
         Dim PG As People.Group
@@ -290,10 +290,10 @@ Public Class frmCalendar
         If newIntervalCal.ContactType = ContactTypeEnum.Person Then
             Dim man As People.Person
             man = People.Instance.FindPersonById(newIntervalCal.ContactId)
-            createInterval1.ComboBoxSourceContact.Text = man.Name
+            createInterval1.ComboBoxContacts.Text = man.Name
         Else
             PG = People.Instance.FindGroupById(newIntervalCal.ContactId)
-            createInterval1.ComboBoxSourceContact.Text = PG.Name
+            createInterval1.ComboBoxContacts.Text = PG.Name
         End If
 
         createInterval1.EditMode = True
@@ -360,7 +360,7 @@ Public Class frmCalendar
         Try
             ' Copies the day record last set by an info or edit request; Paste is enabled once the
             ' calendar raises RecordCopy.
-            MidHourCalendar1.OnRecordCopy(currentDayRecord, CalendarControls.MidHourCalendarRecord.CopyDirection.CopyDayFromPreview)
+            MidHourCalendar1.RecordCopyFeedbackHandler(currentDayRecord, CalendarControls.MidHourCalendarRecord.CopyDirection.Copy)
         Catch ex As Exception
             Module_Log.WriteToLogFile(ex)
         End Try
@@ -368,7 +368,7 @@ Public Class frmCalendar
 
     Private Sub StripButtonPaste_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles StripButtonPaste.Click
         Try
-            MidHourCalendar1.OnRecordCopy(currentDayRecord, CalendarControls.MidHourCalendarRecord.CopyDirection.PasteDayInPreview)
+            MidHourCalendar1.RecordCopyFeedbackHandler(currentDayRecord, CalendarControls.MidHourCalendarRecord.CopyDirection.Paste)
         Catch ex As Exception
             Module_Log.WriteToLogFile(ex)
         End Try
@@ -431,8 +431,8 @@ Public Class frmCalendar
                 ' Disabilitazione dei comandi del controllo scheduler: importante quando 
                 ' quando si cambia il pulsante alle opzioni availability o disponibilità a scadenza
                 DisableCalendarFunctions()
-                ' The SMS radio button selects mode 1; anything else selects mode 2.
-                If frm.RadioButtonSMS.Checked = True Then
+                ' The person radio button selects mode 1; anything else selects mode 2.
+                If frm.RadioButtonPerson.Checked = True Then
                     IniConfig.Instance.SempreRep = 1
                 Else
                     IniConfig.Instance.SempreRep = 2
@@ -536,7 +536,7 @@ Public Class frmCalendar
                 Next
                 swPeople.Close()
 
-                Module_Log.WriteToLogFile("CalendarData Exported", New StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Module_Log.LogType._Info)
+                Module_Log.WriteToLogFile("CalendarData Exported", New StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Module_Log.LogType.EventLog)
                 MsgBox(ResourceManagerContainer.Instance.Resourcer.GetString("CsvExportComplete"))
             End If
         End If
@@ -718,7 +718,7 @@ Public Class frmCalendar
                 oInterval.StartDate = arrString(0)
                 oInterval.StopDate = arrString(1)
             Catch ex As Exception
-                Module_Log.WriteToLogFile("Error while reading a date", New StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Module_Log.LogType._Error)
+                Module_Log.WriteToLogFile("Error while reading a date", New StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Module_Log.LogType.ErrorLog)
                 Return ImportResult.DateParsingError
             End Try
             oInterval.ContactId = arrString(2)
@@ -752,17 +752,17 @@ Public Class frmCalendar
             End Select
 
             If (ok = False) Then
-                Module_Log.WriteToLogFile("ContactNotFound", New StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Module_Log.LogType._Error)
+                Module_Log.WriteToLogFile("ContactNotFound", New StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Module_Log.LogType.ErrorLog)
                 Return ImportResult.ContactNotFound
             End If
             'Date control
             If Not (oInterval.StartDate < oInterval.StopDate) Then
-                Module_Log.WriteToLogFile("Malformed Time Shift", New StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Module_Log.LogType._Error)
+                Module_Log.WriteToLogFile("Malformed Time Shift", New StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Module_Log.LogType.ErrorLog)
                 Return ImportResult.MalformedTimeShift
             End If
 
             If (Not oInterval.EnableSMS) And (Not oInterval.EnableEmail) Then
-                Module_Log.WriteToLogFile("No action selected", New StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Module_Log.LogType._Error)
+                Module_Log.WriteToLogFile("No action selected", New StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Module_Log.LogType.ErrorLog)
                 Return ImportResult.NoActionSelected
             End If
             'End of date control
@@ -771,7 +771,7 @@ Public Class frmCalendar
                 ' when another starts, so 08:00–12:00 and 12:00–16:00 are both accepted. Rows are
                 ' checked only against rows already read from the same file.
                 If Not ((oInterval.StopDate <= interval.StartDate) Or (oInterval.StartDate >= interval.StopDate)) Then
-                    Module_Log.WriteToLogFile("Overwriting shift", New StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Module_Log.LogType._Error)
+                    Module_Log.WriteToLogFile("Overwriting shift", New StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Module_Log.LogType.ErrorLog)
                     Return ImportResult.OverwritesShift
                 End If
             Next
@@ -790,7 +790,7 @@ Public Class frmCalendar
             ' Any exception from Store is logged and reported as a failed insert, so the import
             ' loop goes on to the next interval.
             Res = interval.Store(conn, False)
-            Return (Res = StoreResult.OK)
+            Return (Res = StoreResult.Success)
         Catch ex As Exception
             Module_Log.WriteToLogFile(ex)
             Return False

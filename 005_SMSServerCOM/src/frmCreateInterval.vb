@@ -39,18 +39,18 @@ Partial Public Class frmCreateInterval
         If ComboBoxContacts.SelectedItem Is Nothing Then Exit Sub
         If RadioButtonPerson.Checked Then
             ' Contact names double as the keys into Instance.Persone and Instance.Gruppi.
-            Dim p As People.Person = Instance.Persone(CStr(ComboBoxContacts.SelectedItem.ToString))
+            Dim p As People.Person = People.Instance.Persone(CStr(ComboBoxContacts.SelectedItem.ToString))
             ColorArea.BackColor = p.Color
 
         Else
-            Dim g As People.Group = Instance.Gruppi(CStr(ComboBoxContacts.SelectedItem.ToString))
+            Dim g As People.Group = People.Instance.Gruppi(CStr(ComboBoxContacts.SelectedItem.ToString))
             ColorArea.BackColor = g.Color
         End If
     End Sub
     Private Sub RadioButtonPerson_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButtonPerson.CheckedChanged
         If RadioButtonPerson.Checked Then
             ComboBoxContacts.Items.Clear()
-            For Each p As People.Person In Instance.Persone.Values
+            For Each p As People.Person In People.Instance.Persone.Values
                 ComboBoxContacts.Items.Add(p.Name)
             Next
             ' The list is sorted, so Items(0) is the alphabetically first name.
@@ -60,7 +60,7 @@ Partial Public Class frmCreateInterval
     Private Sub RadioButtonGroup_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButtonGroup.CheckedChanged
         If RadioButtonGroup.Checked Then
             ComboBoxContacts.Items.Clear()
-            For Each p As People.Group In Instance.Gruppi.Values
+            For Each p As People.Group In People.Instance.Gruppi.Values
                 ComboBoxContacts.Items.Add(p.Name)
             Next
             If ComboBoxContacts.Items.Count > 0 Then ComboBoxContacts.SelectedItem = ComboBoxContacts.Items(0)
@@ -70,14 +70,14 @@ Partial Public Class frmCreateInterval
         Try
             ComboBoxContacts.Items.Clear()
             If ContactType = ContactTypeEnum.Group Then
-                For Each g As People.Group In Instance.Gruppi.Values
+                For Each g As People.Group In People.Instance.Gruppi.Values
                     ComboBoxContacts.Items.Add(g.Name)
                 Next
                 ' Checking the radio button runs RadioButtonGroup_CheckedChanged, which refills
                 ' the list and selects the first group.
                 RadioButtonGroup.Checked = True
             Else
-                For Each p As People.Person In Instance.Persone.Values
+                For Each p As People.Person In People.Instance.Persone.Values
                     ComboBoxContacts.Items.Add(p.Name)
                 Next
 
@@ -93,6 +93,45 @@ Partial Public Class frmCreateInterval
             WriteToLogFile(ex)
             Throw ex
         End Try
+    End Sub
+    ''' <summary>
+    ''' Saves the shift on the form through the calendar, then reloads the calendar so that the
+    ''' caller can repaint it, and closes with OK. The year is the current one; a stop in an earlier
+    ''' month goes into the next year. A stop not after the start, or a store that did not happen
+    ''' (conflicts declined or an error, which Store logs), keeps the form open.
+    ''' </summary>
+    Private Sub ButtonOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Dim objInterval As Interval
+        Dim objConnection As System.Data.OleDb.OleDbConnection
+        If ComboBoxContacts.Text = String.Empty Then Exit Sub
+        If EditMode Then objInterval = currentInterval
+        Dim dtmStart As Date = New Date(Now.Year, SelectionCalendarStartDate.SelectedDate.Month, SelectionCalendarStartDate.SelectedDate.Day)
+        Dim dtmStop As Date = New Date(Now.Year, SelectionCalendarStopDate.SelectedDate.Month, SelectionCalendarStopDate.SelectedDate.Day)
+        If dtmStop.Month < dtmStart.Month Then dtmStop = dtmStop.AddYears(1)
+        objInterval.StartDate = dtmStart.Add(DateTimePickerStartTime.Value.TimeOfDay)
+        objInterval.StopDate = dtmStop.Add(DateTimePickerStopTime.Value.TimeOfDay)
+        If objInterval.StopDate <= objInterval.StartDate Then
+            MsgBox(ResourceManagerContainer.Instance.Resourcer.GetString("GenericError"))
+            Exit Sub
+        End If
+        If RadioButtonGroup.Checked Then
+            objInterval.ContactType = ContactTypeEnum.Group
+            objInterval.ContactId = People.Instance.Gruppi(ComboBoxContacts.Text).ID.ToString
+        Else
+            objInterval.ContactType = ContactTypeEnum.Person
+            objInterval.ContactId = People.Instance.Persone(ComboBoxContacts.Text).ID.ToString
+        End If
+        objInterval.EnableSMS = CheckBoxSMS.Checked
+        objInterval.EnableEmail = CheckBoxEmail.Checked
+        objConnection = New System.Data.OleDb.OleDbConnection(IniConfig.Instance.ConnectionRubrica)
+        Try
+            objConnection.Open()
+            If objInterval.Store(objConnection, EditMode) <> StoreResult.Success Then Exit Sub
+        Finally
+            objConnection.Close()
+        End Try
+        SchedulerLib.Calendar.Instance.LoadCalendar()
+        Me.DialogResult = Windows.Forms.DialogResult.OK
     End Sub
     Private mDateCurrentBegin As Date
     Private mDateCurrentStop As Date

@@ -5,7 +5,11 @@ Imports Utility.Module_Log
 Public Class frmMessageLog
 
     Private tableMesaggi As DataTable
-    Private msgTypes As MessageLogType = MessageLogType.MessageSent
+    Private msgTypes As MessageLogType = MessageLogType.Sent
+    ''' <summary>
+    ''' The message log's time column.
+    ''' </summary>
+    Private Const clmTime As String = "Date"
 
 #Region " Metodi form "
 
@@ -51,11 +55,11 @@ Public Class frmMessageLog
             ' Only the list of the current type is cleared. The hidden lists keep whatever they
             ' last showed.
             Select Case msgTypes
-                Case MessageLogType.NotMessageSent
+                Case MessageLogType.NotSent
                     Me.lsvNotSent.Items.Clear()
-                Case MessageLogType.MessageSent
+                Case MessageLogType.Sent
                     Me.lsvLog.Items.Clear()
-                Case MessageLogType.AckMessages
+                Case MessageLogType.Received
                     Me.lsvAck.Items.Clear()
             End Select
 
@@ -66,15 +70,15 @@ Public Class frmMessageLog
                 '' Legge le informazioni del messaggio
                 Try
                     Select Case msgTypes
-                        Case MessageLogType.AckMessages
+                        Case MessageLogType.Received
                             ' Ack rows get image 0 when the first field is 0 and image 1 for any
                             ' other value. ImageListMessagesReceived holds two images.
                             testo = New ListViewItem(String.Empty, CInt(IIf(CInt(searchItem.ItemArray(0)) = 0, 0, 1)))
-                        Case MessageLogType.MessageSent
+                        Case MessageLogType.Sent
                             ' The first field is used as an image key, so it must match a key name
                             ' in ImageListMessagesSent for an icon to appear.
                             testo = New ListViewItem(String.Empty, CStr(searchItem.ItemArray(0)))
-                        Case MessageLogType.NotMessageSent
+                        Case MessageLogType.NotSent
                             testo = New ListViewItem(String.Empty, CStr(searchItem.ItemArray(0)) + "")
                     End Select
                     testo.SubItems.Add(CStr(searchItem.ItemArray(1)))
@@ -84,11 +88,11 @@ Public Class frmMessageLog
                     ' This view shows seconds, while DataFilter shows the short time.
                     testo.SubItems.Add(CDate(searchItem.ItemArray(4).ToString.Replace("."c, ":"c)).ToShortDateString + " " + CDate(searchItem.ItemArray(4).ToString.Replace("."c, ":"c)).ToLongTimeString)
                     Select Case msgTypes
-                        Case MessageLogType.MessageSent
+                        Case MessageLogType.Sent
                             Me.lsvLog.Items.Add(testo)
-                        Case MessageLogType.NotMessageSent
+                        Case MessageLogType.NotSent
                             Me.lsvNotSent.Items.Add(testo)
-                        Case MessageLogType.AckMessages
+                        Case MessageLogType.Received
                             Me.lsvAck.Items.Add(testo)
                     End Select
                 Catch ex As Exception
@@ -115,11 +119,11 @@ Public Class frmMessageLog
         Try
             '' Cancella gli item per la lista dei messaggi visualizzati
             Select Case msgTypes
-                Case MessageLogType.NotMessageSent
+                Case MessageLogType.NotSent
                     Me.lsvNotSent.Items.Clear()
-                Case MessageLogType.MessageSent
+                Case MessageLogType.Sent
                     Me.lsvLog.Items.Clear()
-                Case MessageLogType.AckMessages
+                Case MessageLogType.Received
                     Me.lsvAck.Items.Clear()
             End Select
 
@@ -131,11 +135,11 @@ Public Class frmMessageLog
                 '' Legge le informazioni del messaggio
                 If (CDate(searchItem(clmTime).ToString.Replace("."c, ":"c)) >= dataInizio And CDate(searchItem(clmTime).ToString.Replace("."c, ":"c)) <= dataFine) Then
                     Select Case msgTypes
-                        Case MessageLogType.AckMessages
+                        Case MessageLogType.Received
                             testo = New ListViewItem(String.Empty, CInt(IIf(CInt(searchItem.ItemArray(0)) = 0, 0, 1)))
-                        Case MessageLogType.MessageSent
+                        Case MessageLogType.Sent
                             testo = New ListViewItem(String.Empty, CStr(searchItem.ItemArray(0)))
-                        Case MessageLogType.NotMessageSent
+                        Case MessageLogType.NotSent
                             testo = New ListViewItem(String.Empty, CStr(searchItem.ItemArray(0)) + "")
                     End Select
                     testo.SubItems.Add(CStr(searchItem.ItemArray(1)))
@@ -143,11 +147,11 @@ Public Class frmMessageLog
                     testo.SubItems.Add(CStr(searchItem.ItemArray(3)))
                     testo.SubItems.Add(CDate(searchItem.ItemArray(4).ToString.Replace("."c, ":"c)).ToShortDateString + " " + CDate(searchItem.ItemArray(4).ToString.Replace("."c, ":"c)).ToShortTimeString)
                     Select Case msgTypes
-                        Case MessageLogType.MessageSent
+                        Case MessageLogType.Sent
                             Me.lsvLog.Items.Add(testo)
-                        Case MessageLogType.NotMessageSent
+                        Case MessageLogType.NotSent
                             Me.lsvNotSent.Items.Add(testo)
-                        Case MessageLogType.AckMessages
+                        Case MessageLogType.Received
                             Me.lsvAck.Items.Add(testo)
                     End Select
                 End If
@@ -236,11 +240,11 @@ Public Class frmMessageLog
         Me.DataFilter(CDate(CType(DateTimePickerDate1.Value, Date).Date + " 00:00:00"), CDate(CType(DateTimePickerDate2.Value, Date).Date + " 23:59:59"))
 
         Select Case msgTypes
-            Case MessageLogType.MessageSent
+            Case MessageLogType.Sent
                 Me.lsvLog.Refresh()
-            Case MessageLogType.AckMessages
+            Case MessageLogType.Received
                 Me.lsvAck.Refresh()
-            Case MessageLogType.NotMessageSent
+            Case MessageLogType.NotSent
                 Me.lsvNotSent.Refresh()
         End Select
     End Sub
@@ -266,7 +270,7 @@ Public Class frmMessageLog
     ''' before RefreshLog, which reads it.
     ''' </summary>
     Private Sub tsbViewSent_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsbViewSent.Click
-        msgTypes = MessageLogType.MessageSent
+        msgTypes = MessageLogType.Sent
         lsvNotSent.Visible = False
         lsvAck.Visible = False
         lsvLog.Visible = True
@@ -277,7 +281,7 @@ Public Class frmMessageLog
     End Sub
 
     Private Sub tsbViewNotSent_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsbViewNotSent.Click
-        msgTypes = MessageLogType.NotMessageSent
+        msgTypes = MessageLogType.NotSent
         lsvNotSent.Visible = True
         lsvAck.Visible = False
         lsvLog.Visible = False
@@ -289,7 +293,7 @@ Public Class frmMessageLog
     End Sub
 
     Private Sub ViewReceived_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsbViewReceived.Click
-        msgTypes = MessageLogType.AckMessages
+        msgTypes = MessageLogType.Received
         lsvNotSent.Visible = False
         lsvAck.Visible = True
         lsvLog.Visible = False

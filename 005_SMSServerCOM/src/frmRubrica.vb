@@ -512,7 +512,7 @@ Public Class frmRubrica
             Call TvRefresh(TreeView1, New TreeViewEventArgs(Me.TreeView1.SelectedNode))
             ' Items.Item(key) looks up by Name, and the contact's name is the key. Only
             ' FocusedItem is set here; the selection is not changed.
-            Me.ListViewContatti.FocusedItem = Me.ListViewContatti.Items.Item(tmp.TBcID.Text)
+            Me.ListViewContatti.FocusedItem = Me.ListViewContatti.Items.Item(tmp.TBName.Text)
             Call Clear_Field()
 
         Catch ex As Exception
@@ -524,7 +524,7 @@ Public Class frmRubrica
         Try
             Dim tmp As FrmCreatePerson = CType(sender, FrmCreatePerson)
             Call TvRefresh(TreeView1, New TreeViewEventArgs(Me.TreeView1.SelectedNode))
-            Me.ListViewContatti.FocusedItem = Me.ListViewContatti.Items.Item(tmp.TBcID.Text)
+            Me.ListViewContatti.FocusedItem = Me.ListViewContatti.Items.Item(tmp.TBName.Text)
             Call Clear_Field()
 
         Catch ex As Exception
@@ -544,7 +544,7 @@ Public Class frmRubrica
             Me.TreeView1.Nodes.Clear()
             PopulateTreeView()
 
-            If Not Me.TreeView1.SelectedNode Is Nothing Then Me.TreeView1.SelectedNode.Text = tmp.TBgName.Text
+            If Not Me.TreeView1.SelectedNode Is Nothing Then Me.TreeView1.SelectedNode.Text = tmp.TBName.Text
             Call Clear_Field()
 
 
@@ -561,7 +561,7 @@ Public Class frmRubrica
             Me.TreeView1.Nodes.Clear()
             PopulateTreeView()
 
-            If Not Me.TreeView1.SelectedNode Is Nothing Then Me.TreeView1.SelectedNode.Text = tmp.TBgName.Text
+            If Not Me.TreeView1.SelectedNode Is Nothing Then Me.TreeView1.SelectedNode.Text = tmp.TBName.Text
             Call Clear_Field()
 
         Catch ex As Exception
@@ -624,14 +624,13 @@ Public Class frmRubrica
                 ' name.
                 If mcolFormPerson.Contains(objPerson.Name) = False Then
                     Dim objForm As FrmCreatePerson = New FrmCreatePerson
-                    objForm.TBcID.Text = objPerson.Name
-                    ' Name and ID are locked because Persone is keyed by the name. The ID box
-                    ' keeps the name so ContactEdit can find the list item by it afterwards.
+                    objForm.TBName.Text = objPerson.Name
+                    ' The name is locked because Persone is keyed by it. ContactEdit finds the
+                    ' list item by it afterwards.
                     objForm.TBName.Enabled = False
-                    objForm.TBcID.Enabled = False
                     objForm.TBphone.Text = objPerson.Phone
                     objForm.TBemail.Text = objPerson.Email
-                    objForm.TBdescrizione.Text = objPerson.Description
+                    objForm.TBDescription.Text = objPerson.Description
                     objForm.Color = objPerson.Color
                     If mSelectedGroup <> String.Empty Then
                         If (Not Me.TreeView1.SelectedNode Is Nothing) Then
@@ -775,12 +774,11 @@ Public Class frmRubrica
 
                 If mcolFormGroup.Contains(objGroup.Name) = False Then
                     Dim objForm As frmCreateGroup = New frmCreateGroup
-                    objForm.TBgName.Text = objGroup.Name
+                    objForm.TBName.Text = objGroup.Name
                     ' Locked for the same reason: Gruppi and the tree nodes are keyed by the group
                     ' name.
-                    objForm.TBgID.Enabled = False
-                    objForm.TBgName.Enabled = False
-                    objForm.TBGdescr.Text = objGroup.Description
+                    objForm.TBName.Enabled = False
+                    objForm.TBDescription.Text = objGroup.Description
                     objForm.Color = objGroup.Color
                     objForm.Tag = Me
                     Dim res As DialogResult = objForm.ShowDialog()
@@ -960,7 +958,7 @@ Public Class frmRubrica
     ''' calendar and AggiornaListaReperibili are reloaded, in that order.
     ''' </summary>
     Private Sub Rubrica_Load(sender As Object, e As System.EventArgs) Handles MyBase.Leave
-        Call WriteToLogFile("DEMO", New StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.DEBUG_INFO)
+        Call WriteToLogFile("DEMO", New StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.EventLog)
 
         People.Instance.LoadPhoneBookTable()
 

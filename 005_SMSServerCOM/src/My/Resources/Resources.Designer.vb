@@ -528,5 +528,571 @@ Namespace My.Resources
                 Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
+        
+        Friend ReadOnly Property _14940578() As Global.System.Drawing.Bitmap
+            Get
+                Dim obj As Object = ResourceManager.GetObject("14940578", resourceCulture)
+                Return CType(obj,Global.System.Drawing.Bitmap)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property add() As Global.System.Drawing.Bitmap
+            Get
+                Dim obj As Object = ResourceManager.GetObject("add", resourceCulture)
+                Return CType(obj,Global.System.Drawing.Bitmap)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property aged_actor_group() As Global.System.Drawing.Bitmap
+            Get
+                Dim obj As Object = ResourceManager.GetObject("aged_actor_group", resourceCulture)
+                Return CType(obj,Global.System.Drawing.Bitmap)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property arrow_down() As Global.System.Drawing.Bitmap
+            Get
+                Dim obj As Object = ResourceManager.GetObject("arrow_down", resourceCulture)
+                Return CType(obj,Global.System.Drawing.Bitmap)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property arrow_up() As Global.System.Drawing.Bitmap
+            Get
+                Dim obj As Object = ResourceManager.GetObject("arrow_up", resourceCulture)
+                Return CType(obj,Global.System.Drawing.Bitmap)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property at_logo() As Global.System.Drawing.Bitmap
+            Get
+                Dim obj As Object = ResourceManager.GetObject("at_logo", resourceCulture)
+                Return CType(obj,Global.System.Drawing.Bitmap)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property B012() As Global.System.Drawing.Bitmap
+            Get
+                Dim obj As Object = ResourceManager.GetObject("B012", resourceCulture)
+                Return CType(obj,Global.System.Drawing.Bitmap)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property BackgroundToolBar() As Global.System.Drawing.Bitmap
+            Get
+                Dim obj As Object = ResourceManager.GetObject("BackgroundToolBar", resourceCulture)
+                Return CType(obj,Global.System.Drawing.Bitmap)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property BackgroundToolStrip() As Global.System.Drawing.Bitmap
+            Get
+                Dim obj As Object = ResourceManager.GetObject("BackgroundToolStrip", resourceCulture)
+                Return CType(obj,Global.System.Drawing.Bitmap)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property BlueApple() As Global.System.Drawing.Bitmap
+            Get
+                Dim obj As Object = ResourceManager.GetObject("BlueApple", resourceCulture)
+                Return CType(obj,Global.System.Drawing.Bitmap)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property closeButton1() As Global.System.Drawing.Bitmap
+            Get
+                Dim obj As Object = ResourceManager.GetObject("closeButton1", resourceCulture)
+                Return CType(obj,Global.System.Drawing.Bitmap)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property Copy() As Global.System.Drawing.Bitmap
+            Get
+                Dim obj As Object = ResourceManager.GetObject("Copy", resourceCulture)
+                Return CType(obj,Global.System.Drawing.Bitmap)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property Dates() As Global.System.Drawing.Bitmap
+            Get
+                Dim obj As Object = ResourceManager.GetObject("Dates", resourceCulture)
+                Return CType(obj,Global.System.Drawing.Bitmap)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property Delete() As Global.System.Drawing.Bitmap
+            Get
+                Dim obj As Object = ResourceManager.GetObject("Delete", resourceCulture)
+                Return CType(obj,Global.System.Drawing.Bitmap)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property disc() As Global.System.Drawing.Bitmap
+            Get
+                Dim obj As Object = ResourceManager.GetObject("disc", resourceCulture)
+                Return CType(obj,Global.System.Drawing.Bitmap)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property Draw() As Global.System.Drawing.Bitmap
+            Get
+                Dim obj As Object = ResourceManager.GetObject("Draw", resourceCulture)
+                Return CType(obj,Global.System.Drawing.Bitmap)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property edit() As Global.System.Drawing.Bitmap
+            Get
+                Dim obj As Object = ResourceManager.GetObject("edit", resourceCulture)
+                Return CType(obj,Global.System.Drawing.Bitmap)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property Export() As Global.System.Drawing.Bitmap
+            Get
+                Dim obj As Object = ResourceManager.GetObject("Export", resourceCulture)
+                Return CType(obj,Global.System.Drawing.Bitmap)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property export1() As Global.System.Drawing.Bitmap
+            Get
+                Dim obj As Object = ResourceManager.GetObject("export1", resourceCulture)
+                Return CType(obj,Global.System.Drawing.Bitmap)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property Filter() As Global.System.Drawing.Bitmap
+            Get
+                Dim obj As Object = ResourceManager.GetObject("Filter", resourceCulture)
+                Return CType(obj,Global.System.Drawing.Bitmap)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property find() As Global.System.Drawing.Bitmap
+            Get
+                Dim obj As Object = ResourceManager.GetObject("find", resourceCulture)
+                Return CType(obj,Global.System.Drawing.Bitmap)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property folder() As Global.System.Drawing.Bitmap
+            Get
+                Dim obj As Object = ResourceManager.GetObject("folder", resourceCulture)
+                Return CType(obj,Global.System.Drawing.Bitmap)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property Help() As Global.System.Drawing.Bitmap
+            Get
+                Dim obj As Object = ResourceManager.GetObject("Help", resourceCulture)
+                Return CType(obj,Global.System.Drawing.Bitmap)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property help_book_icon() As Global.System.Drawing.Bitmap
+            Get
+                Dim obj As Object = ResourceManager.GetObject("help_book_icon", resourceCulture)
+                Return CType(obj,Global.System.Drawing.Bitmap)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property image1() As Global.System.Drawing.Bitmap
+            Get
+                Dim obj As Object = ResourceManager.GetObject("image1", resourceCulture)
+                Return CType(obj,Global.System.Drawing.Bitmap)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property image1231() As Global.System.Drawing.Bitmap
+            Get
+                Dim obj As Object = ResourceManager.GetObject("image1231", resourceCulture)
+                Return CType(obj,Global.System.Drawing.Bitmap)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property image3() As Global.System.Drawing.Bitmap
+            Get
+                Dim obj As Object = ResourceManager.GetObject("image3", resourceCulture)
+                Return CType(obj,Global.System.Drawing.Bitmap)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property ImageButton() As Global.System.Drawing.Bitmap
+            Get
+                Dim obj As Object = ResourceManager.GetObject("ImageButton", resourceCulture)
+                Return CType(obj,Global.System.Drawing.Bitmap)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property Import() As Global.System.Drawing.Bitmap
+            Get
+                Dim obj As Object = ResourceManager.GetObject("Import", resourceCulture)
+                Return CType(obj,Global.System.Drawing.Bitmap)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property in_() As Global.System.Drawing.Bitmap
+            Get
+                Dim obj As Object = ResourceManager.GetObject("in", resourceCulture)
+                Return CType(obj,Global.System.Drawing.Bitmap)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property logo_zaltevan() As Global.System.Drawing.Bitmap
+            Get
+                Dim obj As Object = ResourceManager.GetObject("logo_zaltevan", resourceCulture)
+                Return CType(obj,Global.System.Drawing.Bitmap)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property Magnifier() As Global.System.Drawing.Bitmap
+            Get
+                Dim obj As Object = ResourceManager.GetObject("Magnifier", resourceCulture)
+                Return CType(obj,Global.System.Drawing.Bitmap)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property neu() As Global.System.Drawing.Bitmap
+            Get
+                Dim obj As Object = ResourceManager.GetObject("neu", resourceCulture)
+                Return CType(obj,Global.System.Drawing.Bitmap)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property notsent() As Global.System.Drawing.Bitmap
+            Get
+                Dim obj As Object = ResourceManager.GetObject("notsent", resourceCulture)
+                Return CType(obj,Global.System.Drawing.Bitmap)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property open() As Global.System.Drawing.Bitmap
+            Get
+                Dim obj As Object = ResourceManager.GetObject("open", resourceCulture)
+                Return CType(obj,Global.System.Drawing.Bitmap)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property out() As Global.System.Drawing.Bitmap
+            Get
+                Dim obj As Object = ResourceManager.GetObject("out", resourceCulture)
+                Return CType(obj,Global.System.Drawing.Bitmap)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property Page_spanish() As Global.System.Drawing.Bitmap
+            Get
+                Dim obj As Object = ResourceManager.GetObject("Page_spanish", resourceCulture)
+                Return CType(obj,Global.System.Drawing.Bitmap)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property PasteHS() As Global.System.Drawing.Bitmap
+            Get
+                Dim obj As Object = ResourceManager.GetObject("PasteHS", resourceCulture)
+                Return CType(obj,Global.System.Drawing.Bitmap)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property print() As Global.System.Drawing.Bitmap
+            Get
+                Dim obj As Object = ResourceManager.GetObject("print", resourceCulture)
+                Return CType(obj,Global.System.Drawing.Bitmap)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property Reload() As Global.System.Drawing.Bitmap
+            Get
+                Dim obj As Object = ResourceManager.GetObject("Reload", resourceCulture)
+                Return CType(obj,Global.System.Drawing.Bitmap)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property SMSImageSmall() As Global.System.Drawing.Bitmap
+            Get
+                Dim obj As Object = ResourceManager.GetObject("SMSImageSmall", resourceCulture)
+                Return CType(obj,Global.System.Drawing.Bitmap)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property socialButton() As Global.System.Drawing.Bitmap
+            Get
+                Dim obj As Object = ResourceManager.GetObject("socialButton", resourceCulture)
+                Return CType(obj,Global.System.Drawing.Bitmap)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property start_rover() As Global.System.Drawing.Bitmap
+            Get
+                Dim obj As Object = ResourceManager.GetObject("start_rover", resourceCulture)
+                Return CType(obj,Global.System.Drawing.Bitmap)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property statusButton1() As Global.System.Drawing.Bitmap
+            Get
+                Dim obj As Object = ResourceManager.GetObject("statusButton1", resourceCulture)
+                Return CType(obj,Global.System.Drawing.Bitmap)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property StopLog() As Global.System.Drawing.Bitmap
+            Get
+                Dim obj As Object = ResourceManager.GetObject("StopLog", resourceCulture)
+                Return CType(obj,Global.System.Drawing.Bitmap)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property tv() As Global.System.Drawing.Bitmap
+            Get
+                Dim obj As Object = ResourceManager.GetObject("tv", resourceCulture)
+                Return CType(obj,Global.System.Drawing.Bitmap)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property user() As Global.System.Drawing.Bitmap
+            Get
+                Dim obj As Object = ResourceManager.GetObject("user", resourceCulture)
+                Return CType(obj,Global.System.Drawing.Bitmap)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property user_group() As Global.System.Drawing.Bitmap
+            Get
+                Dim obj As Object = ResourceManager.GetObject("user_group", resourceCulture)
+                Return CType(obj,Global.System.Drawing.Bitmap)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property user_male() As Global.System.Drawing.Bitmap
+            Get
+                Dim obj As Object = ResourceManager.GetObject("user_male", resourceCulture)
+                Return CType(obj,Global.System.Drawing.Bitmap)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property Write() As Global.System.Drawing.Bitmap
+            Get
+                Dim obj As Object = ResourceManager.GetObject("Write", resourceCulture)
+                Return CType(obj,Global.System.Drawing.Bitmap)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property pdu_1() As String
+            Get
+                Return ResourceManager.GetString("pdu_1", resourceCulture)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property pdu_3() As String
+            Get
+                Return ResourceManager.GetString("pdu_3", resourceCulture)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property pdu_4() As String
+            Get
+                Return ResourceManager.GetString("pdu_4", resourceCulture)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property pdu_5() As String
+            Get
+                Return ResourceManager.GetString("pdu_5", resourceCulture)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property pdu_6() As String
+            Get
+                Return ResourceManager.GetString("pdu_6", resourceCulture)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property pdu_7() As String
+            Get
+                Return ResourceManager.GetString("pdu_7", resourceCulture)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property pdu_8() As String
+            Get
+                Return ResourceManager.GetString("pdu_8", resourceCulture)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property pdu_9() As String
+            Get
+                Return ResourceManager.GetString("pdu_9", resourceCulture)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property pdu_10() As String
+            Get
+                Return ResourceManager.GetString("pdu_10", resourceCulture)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property pdu_11() As String
+            Get
+                Return ResourceManager.GetString("pdu_11", resourceCulture)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property pdu_12() As String
+            Get
+                Return ResourceManager.GetString("pdu_12", resourceCulture)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property pdu_13() As String
+            Get
+                Return ResourceManager.GetString("pdu_13", resourceCulture)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property pdu_14() As String
+            Get
+                Return ResourceManager.GetString("pdu_14", resourceCulture)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property pdu_15() As String
+            Get
+                Return ResourceManager.GetString("pdu_15", resourceCulture)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property helpFileName() As String
+            Get
+                Return ResourceManager.GetString("helpFileName", resourceCulture)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property HELP_PARAMETER_TOPIC() As String
+            Get
+                Return ResourceManager.GetString("HELP_PARAMETER_TOPIC", resourceCulture)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property strfTab() As String
+            Get
+                Return ResourceManager.GetString("strfTab", resourceCulture)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property ERRORE_GENERICO() As String
+            Get
+                Return ResourceManager.GetString("ERRORE_GENERICO", resourceCulture)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property MSG_BOX_1() As String
+            Get
+                Return ResourceManager.GetString("MSG_BOX_1", resourceCulture)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property MSG_BOX_2() As String
+            Get
+                Return ResourceManager.GetString("MSG_BOX_2", resourceCulture)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property MSG_BOX_3() As String
+            Get
+                Return ResourceManager.GetString("MSG_BOX_3", resourceCulture)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property MSG_BYTES() As String
+            Get
+                Return ResourceManager.GetString("MSG_BYTES", resourceCulture)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property MSG_KB() As String
+            Get
+                Return ResourceManager.GetString("MSG_KB", resourceCulture)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property MSG_READ_CANNOT_BE_MODIFIED() As String
+            Get
+                Return ResourceManager.GetString("MSG_READ_CANNOT_BE_MODIFIED", resourceCulture)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property NOTEPAD() As String
+            Get
+                Return ResourceManager.GetString("NOTEPAD", resourceCulture)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property SELECTED_ITEMS() As String
+            Get
+                Return ResourceManager.GetString("SELECTED_ITEMS", resourceCulture)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property TOTAL_ITEM_NUMBER() As String
+            Get
+                Return ResourceManager.GetString("TOTAL_ITEM_NUMBER", resourceCulture)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property TEST_FROM_SMS_DIALOG() As String
+            Get
+                Return ResourceManager.GetString("TEST_FROM_SMS_DIALOG", resourceCulture)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property TEST_FROM_EMAIL_DIALOG() As String
+            Get
+                Return ResourceManager.GetString("TEST_FROM_EMAIL_DIALOG", resourceCulture)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property BACKCOPY_DIRECTORY() As String
+            Get
+                Return ResourceManager.GetString("BACKCOPY_DIRECTORY", resourceCulture)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property BACKUP_FILE_RESTART_CONF() As String
+            Get
+                Return ResourceManager.GetString("BACKUP_FILE_RESTART_CONF", resourceCulture)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property BACKUP_SEED() As String
+            Get
+                Return ResourceManager.GetString("BACKUP_SEED", resourceCulture)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property BACKUP_FILE_TABLE_CHECK_ID() As String
+            Get
+                Return ResourceManager.GetString("BACKUP_FILE_TABLE_CHECK_ID", resourceCulture)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property BACKUP_KEY_FILE() As String
+            Get
+                Return ResourceManager.GetString("BACKUP_KEY_FILE", resourceCulture)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property BACKUP_BUONI_FILE() As String
+            Get
+                Return ResourceManager.GetString("BACKUP_BUONI_FILE", resourceCulture)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property BACKUP_STATE_FILE_EXTENSION() As String
+            Get
+                Return ResourceManager.GetString("BACKUP_STATE_FILE_EXTENSION", resourceCulture)
+            End Get
+        End Property
     End Module
 End Namespace
