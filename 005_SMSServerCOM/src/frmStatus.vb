@@ -6,8 +6,8 @@ Public Class frmStatus
     Dim m_TimerState As Threading.Timer
     Dim myMutex As New Mutex
     Private Sub frmStatus_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed
-        ' Stops the timer so no further refresh runs against the disposed controls.
-        Me.m_TimerState.Dispose()
+        ' Stops the timer so no further refresh runs against the disposed controls. Only Init starts it.
+        If Me.m_TimerState IsNot Nothing Then Me.m_TimerState.Dispose()
     End Sub
     'Aggiorna lo stato del trasmettitore
     Public Sub Init()
