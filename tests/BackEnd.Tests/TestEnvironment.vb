@@ -21,9 +21,13 @@ Public Module TestEnvironment
     ''' <summary>
     ''' The program loads its string resources from Components beside the program
     ''' (Application.StartupPath), which under the test host is the host's folder: the built
-    ''' resources are copied there.
+    ''' resources are copied there, once: the loaded resources keep the file open.
     ''' </summary>
+    Private m_blnComponents As Boolean
+
     Public Sub InstallComponents()
+        If m_blnComponents Then Return
+        m_blnComponents = True
         Dim strTarget As String = Path.Combine(Application.StartupPath, "Components")
         Directory.CreateDirectory(strTarget)
         For Each strFile As String In Directory.GetFiles(Path.Combine(Path.GetDirectoryName(GetType(TestEnvironment).Assembly.Location), "Components"))
