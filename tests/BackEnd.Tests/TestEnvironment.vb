@@ -8,6 +8,7 @@ Imports System.IO
 ''' </summary>
 Public Module TestEnvironment
     Private m_strAppData As String
+    Private m_bComponentsInstalled As Boolean
 
     Public Function AppDataFolder() As String
         If m_strAppData Is Nothing Then
@@ -21,13 +22,12 @@ Public Module TestEnvironment
     ''' <summary>
     ''' The program loads its string resources from Components beside the program
     ''' (Application.StartupPath), which under the test host is the host's folder: the built
-    ''' resources are copied there, once: the loaded resources keep the file open.
+    ''' resources are copied there.
     ''' </summary>
-    Private m_blnComponents As Boolean
-
     Public Sub InstallComponents()
-        If m_blnComponents Then Return
-        m_blnComponents = True
+        ' Once a run: once loaded, the resources file stays open and can't be copied over.
+        If m_bComponentsInstalled Then Return
+        m_bComponentsInstalled = True
         Dim strTarget As String = Path.Combine(Application.StartupPath, "Components")
         Directory.CreateDirectory(strTarget)
         For Each strFile As String In Directory.GetFiles(Path.Combine(Path.GetDirectoryName(GetType(TestEnvironment).Assembly.Location), "Components"))
