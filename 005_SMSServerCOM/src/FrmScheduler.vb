@@ -175,6 +175,8 @@ Partial Public Class FrmScheduler
 
             mfrmVerbose.TopLevel = False
             mfrmVerbose.Parent = Me.Panel1
+            ' The button starts hidden and shows while the verbose panel exists.
+            btnVerbose.Visible = True
             btnVerbose_Click(sender, e)
 
         Else
