@@ -8,1106 +8,1106 @@ Partial Class frmParameter
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmParameter))
-        Me.TabControl_Main = New System.Windows.Forms.TabControl
-        Me.TabPage2 = New System.Windows.Forms.TabPage
-        Me.GroupBox25 = New System.Windows.Forms.GroupBox
-        Me.lblArchivePath = New System.Windows.Forms.Label
-        Me.Label60 = New System.Windows.Forms.Label
-        Me.txtArchivePath = New System.Windows.Forms.TextBox
-        Me.lblArchiveDB = New System.Windows.Forms.Label
-        Me.lblArchiveFiles = New System.Windows.Forms.Label
-        Me.lblArchiveWebServices = New System.Windows.Forms.Label
-        Me.lblArchiveLicense = New System.Windows.Forms.Label
-        Me.lblArchiveLogBooks = New System.Windows.Forms.Label
-        Me.cboArchivePerdiod = New System.Windows.Forms.ComboBox
-        Me.chbArchivePeriodMonthSub1 = New System.Windows.Forms.CheckBox
-        Me.txtArchivePeriodMonth = New System.Windows.Forms.TextBox
-        Me.txtArchivePeriodWeek = New System.Windows.Forms.TextBox
-        Me.chbArchivePeriodWeekSub1 = New System.Windows.Forms.CheckBox
-        Me.GroupBox21 = New System.Windows.Forms.GroupBox
-        Me.Label58 = New System.Windows.Forms.Label
-        Me.txtGraphicsScale = New System.Windows.Forms.TextBox
-        Me.Label35 = New System.Windows.Forms.Label
-        Me.txtGraphicsWidth = New System.Windows.Forms.TextBox
-        Me.Label61 = New System.Windows.Forms.Label
-        Me.Label62 = New System.Windows.Forms.Label
-        Me.TextBox1 = New System.Windows.Forms.TextBox
-        Me.TextBox2 = New System.Windows.Forms.TextBox
-        Me.TabPage3 = New System.Windows.Forms.TabPage
-        Me.GroupBox7 = New System.Windows.Forms.GroupBox
-        Me.Label1 = New System.Windows.Forms.Label
-        Me.chbLog = New System.Windows.Forms.CheckBox
-        Me.Label3 = New System.Windows.Forms.Label
-        Me.Label4 = New System.Windows.Forms.Label
-        Me.Label41 = New System.Windows.Forms.Label
-        Me.txtLogPath = New System.Windows.Forms.TextBox
-        Me.chbLogByDay = New System.Windows.Forms.CheckBox
-        Me.Label5 = New System.Windows.Forms.Label
-        Me.Label6 = New System.Windows.Forms.Label
-        Me.Label7 = New System.Windows.Forms.Label
-        Me.Label8 = New System.Windows.Forms.Label
-        Me.Label9 = New System.Windows.Forms.Label
-        Me.Label10 = New System.Windows.Forms.Label
-        Me.txtLogServer = New System.Windows.Forms.TextBox
-        Me.chbWebCounterData = New System.Windows.Forms.CheckBox
-        Me.TextBox3 = New System.Windows.Forms.TextBox
-        Me.CheckBox1 = New System.Windows.Forms.CheckBox
-        Me.TextBox4 = New System.Windows.Forms.TextBox
-        Me.CheckBox2 = New System.Windows.Forms.CheckBox
-        Me.GroupBox6 = New System.Windows.Forms.GroupBox
-        Me.chbLogSendFiles2 = New System.Windows.Forms.CheckBox
-        Me.chbLogCreateFiles2 = New System.Windows.Forms.CheckBox
-        Me.chbLogError2 = New System.Windows.Forms.CheckBox
-        Me.chbLogReceiveFiles2 = New System.Windows.Forms.CheckBox
-        Me.chbLogCreateFiles1 = New System.Windows.Forms.CheckBox
-        Me.chbLogError1 = New System.Windows.Forms.CheckBox
-        Me.chbLogSendFiles1 = New System.Windows.Forms.CheckBox
-        Me.chbLogReceiveFiles1 = New System.Windows.Forms.CheckBox
-        Me.CheckBox3 = New System.Windows.Forms.CheckBox
-        Me.CheckBox4 = New System.Windows.Forms.CheckBox
-        Me.GroupBox10 = New System.Windows.Forms.GroupBox
-        Me.chbLogArchivePeriod = New System.Windows.Forms.CheckBox
-        Me.chbLogFuelTanks = New System.Windows.Forms.CheckBox
-        Me.Label45 = New System.Windows.Forms.Label
-        Me.txtLogArchivePeriod = New System.Windows.Forms.TextBox
-        Me.Label44 = New System.Windows.Forms.Label
-        Me.chbLogContract = New System.Windows.Forms.CheckBox
-        Me.Label43 = New System.Windows.Forms.Label
-        Me.txtLogFuelTanks = New System.Windows.Forms.TextBox
-        Me.Label42 = New System.Windows.Forms.Label
-        Me.chbLogProcessingCycle = New System.Windows.Forms.CheckBox
-        Me.TabPage4 = New System.Windows.Forms.TabPage
-        Me.GroupBox11 = New System.Windows.Forms.GroupBox
-        Me.GroupBox12 = New System.Windows.Forms.GroupBox
-        Me.Label11 = New System.Windows.Forms.Label
-        Me.Label12 = New System.Windows.Forms.Label
-        Me.Label13 = New System.Windows.Forms.Label
-        Me.TextBox5 = New System.Windows.Forms.TextBox
-        Me.Label14 = New System.Windows.Forms.Label
-        Me.Label15 = New System.Windows.Forms.Label
-        Me.Label16 = New System.Windows.Forms.Label
-        Me.Label17 = New System.Windows.Forms.Label
-        Me.TextBox6 = New System.Windows.Forms.TextBox
-        Me.TextBox7 = New System.Windows.Forms.TextBox
-        Me.TextBox8 = New System.Windows.Forms.TextBox
-        Me.TextBox9 = New System.Windows.Forms.TextBox
-        Me.TextBox10 = New System.Windows.Forms.TextBox
-        Me.CheckBox5 = New System.Windows.Forms.CheckBox
-        Me.GroupBox13 = New System.Windows.Forms.GroupBox
-        Me.Label20 = New System.Windows.Forms.Label
-        Me.TextBox11 = New System.Windows.Forms.TextBox
-        Me.Label21 = New System.Windows.Forms.Label
-        Me.Label24 = New System.Windows.Forms.Label
-        Me.Label25 = New System.Windows.Forms.Label
-        Me.Label26 = New System.Windows.Forms.Label
-        Me.Label27 = New System.Windows.Forms.Label
-        Me.TextBox12 = New System.Windows.Forms.TextBox
-        Me.TextBox13 = New System.Windows.Forms.TextBox
-        Me.TextBox14 = New System.Windows.Forms.TextBox
-        Me.TextBox15 = New System.Windows.Forms.TextBox
-        Me.TextBox16 = New System.Windows.Forms.TextBox
-        Me.CheckBox6 = New System.Windows.Forms.CheckBox
-        Me.CheckBox7 = New System.Windows.Forms.CheckBox
-        Me.CheckBox8 = New System.Windows.Forms.CheckBox
-        Me.CheckBox9 = New System.Windows.Forms.CheckBox
-        Me.Button1 = New System.Windows.Forms.Button
-        Me.Button2 = New System.Windows.Forms.Button
-        Me.Button3 = New System.Windows.Forms.Button
-        Me.Label28 = New System.Windows.Forms.Label
-        Me.ListView1 = New System.Windows.Forms.ListView
-        Me.TabPage5 = New System.Windows.Forms.TabPage
-        Me.GroupBox14 = New System.Windows.Forms.GroupBox
-        Me.Label29 = New System.Windows.Forms.Label
-        Me.CheckBox10 = New System.Windows.Forms.CheckBox
-        Me.ComboBox1 = New System.Windows.Forms.ComboBox
-        Me.Label30 = New System.Windows.Forms.Label
-        Me.ComboBox2 = New System.Windows.Forms.ComboBox
-        Me.Label31 = New System.Windows.Forms.Label
-        Me.ComboBox3 = New System.Windows.Forms.ComboBox
-        Me.Label32 = New System.Windows.Forms.Label
-        Me.Label33 = New System.Windows.Forms.Label
-        Me.ComboBox4 = New System.Windows.Forms.ComboBox
-        Me.Label34 = New System.Windows.Forms.Label
-        Me.ComboBox5 = New System.Windows.Forms.ComboBox
-        Me.Label36 = New System.Windows.Forms.Label
-        Me.ComboBox6 = New System.Windows.Forms.ComboBox
-        Me.Label37 = New System.Windows.Forms.Label
-        Me.CheckBox11 = New System.Windows.Forms.CheckBox
-        Me.TabPage7 = New System.Windows.Forms.TabPage
-        Me.GroupBox15 = New System.Windows.Forms.GroupBox
+        Me.TabControl1 = New System.Windows.Forms.TabControl
+        Me.TabPageOptions = New System.Windows.Forms.TabPage
+        Me.GroupBoxProgram = New System.Windows.Forms.GroupBox
+        Me.LabelLogDays = New System.Windows.Forms.Label
+        Me.LabelMessageHistory = New System.Windows.Forms.Label
+        Me.TextLogHistory = New System.Windows.Forms.TextBox
+        Me.LabelEnableVerbose = New System.Windows.Forms.Label
+        Me.LabelPasswordRequired = New System.Windows.Forms.Label
+        Me.LabelConfirmPassword = New System.Windows.Forms.Label
+        Me.LabelEnterPassword = New System.Windows.Forms.Label
+        Me.LabelLanguage = New System.Windows.Forms.Label
+        Me.ComboLanguage = New System.Windows.Forms.ComboBox
+        Me.CheckVerbose = New System.Windows.Forms.CheckBox
+        Me.TextPassword2 = New System.Windows.Forms.TextBox
+        Me.TextPassword = New System.Windows.Forms.TextBox
+        Me.CheckPassword = New System.Windows.Forms.CheckBox
+        Me.GroupBoxVariables = New System.Windows.Forms.GroupBox
+        Me.Label2 = New System.Windows.Forms.Label
+        Me.TextTagSMSWatchDog = New System.Windows.Forms.TextBox
+        Me.LabelMessageTag = New System.Windows.Forms.Label
+        Me.TextTagMessage = New System.Windows.Forms.TextBox
+        Me.LabelTagSignal = New System.Windows.Forms.Label
+        Me.LabelTagError = New System.Windows.Forms.Label
+        Me.TextTagError = New System.Windows.Forms.TextBox
+        Me.TextTagSignal = New System.Windows.Forms.TextBox
+        Me.TabPageMessages = New System.Windows.Forms.TabPage
+        Me.GroupBoxFilters = New System.Windows.Forms.GroupBox
+        Me.LabelUsePaging = New System.Windows.Forms.Label
+        Me.CheckPaging = New System.Windows.Forms.CheckBox
+        Me.LabelUsePagingWarning = New System.Windows.Forms.Label
+        Me.LabelOnlyAreas = New System.Windows.Forms.Label
+        Me.LabelAllAreas = New System.Windows.Forms.Label
+        Me.TextSceltaArea = New System.Windows.Forms.TextBox
+        Me.CheckArea = New System.Windows.Forms.CheckBox
+        Me.LabelOnlyNames = New System.Windows.Forms.Label
+        Me.LabelAllNames = New System.Windows.Forms.Label
+        Me.LabelOnlyTags = New System.Windows.Forms.Label
+        Me.LabelAllTags = New System.Windows.Forms.Label
+        Me.LabelOnlyCategories = New System.Windows.Forms.Label
+        Me.LabelAllcategories = New System.Windows.Forms.Label
+        Me.TextSceltaName = New System.Windows.Forms.TextBox
+        Me.CheckName = New System.Windows.Forms.CheckBox
+        Me.TextSceltaTag = New System.Windows.Forms.TextBox
+        Me.CheckTag = New System.Windows.Forms.CheckBox
+        Me.TextCategories = New System.Windows.Forms.TextBox
+        Me.CheckCategories = New System.Windows.Forms.CheckBox
+        Me.GroupBoxDetails = New System.Windows.Forms.GroupBox
+        Me.CheckBoDettagli9 = New System.Windows.Forms.CheckBox
+        Me.CheckBoDettagli8 = New System.Windows.Forms.CheckBox
+        Me.CheckBoDettagli7 = New System.Windows.Forms.CheckBox
+        Me.CheckBoDettagli6 = New System.Windows.Forms.CheckBox
+        Me.CheckBoDettagli5 = New System.Windows.Forms.CheckBox
+        Me.CheckBoDettagli4 = New System.Windows.Forms.CheckBox
+        Me.CheckBoDettagli3 = New System.Windows.Forms.CheckBox
+        Me.CheckBoDettagli1 = New System.Windows.Forms.CheckBox
+        Me.CheckBoDettagli2 = New System.Windows.Forms.CheckBox
+        Me.CheckBoDettagli0 = New System.Windows.Forms.CheckBox
+        Me.GroupBoxAlarms = New System.Windows.Forms.GroupBox
+        Me.cbCheckNotifyAckedAlarms = New System.Windows.Forms.CheckBox
+        Me.cbIgnoreOldAlarms = New System.Windows.Forms.CheckBox
+        Me.LabelDelayMinutes = New System.Windows.Forms.Label
+        Me.TextNotifyDelay = New System.Windows.Forms.TextBox
+        Me.LabelNotifyDelay = New System.Windows.Forms.Label
+        Me.CheckNotifyOff = New System.Windows.Forms.CheckBox
+        Me.LabelTimeoutMinutes = New System.Windows.Forms.Label
+        Me.TextNotifyTimeout = New System.Windows.Forms.TextBox
+        Me.LabelNotifyTimeout = New System.Windows.Forms.Label
+        Me.CheckNotifyAck = New System.Windows.Forms.CheckBox
+        Me.TabPageAlarmServers = New System.Windows.Forms.TabPage
+        Me.GroupBoxRedundancy = New System.Windows.Forms.GroupBox
+        Me.GroupBoxStandbyServer = New System.Windows.Forms.GroupBox
+        Me.LabelPoint6 = New System.Windows.Forms.Label
+        Me.LabelPoint5 = New System.Windows.Forms.Label
+        Me.LabelPoint4 = New System.Windows.Forms.Label
+        Me.IPStandby4 = New System.Windows.Forms.TextBox
+        Me.LabelTCPIPS = New System.Windows.Forms.Label
+        Me.LabelCitectPasswordS = New System.Windows.Forms.Label
+        Me.LabelCitectUsernameS = New System.Windows.Forms.Label
+        Me.Label23 = New System.Windows.Forms.Label
+        Me.txtStandbyPassword = New System.Windows.Forms.TextBox
+        Me.txtStandbyUsername = New System.Windows.Forms.TextBox
+        Me.IPStandby3 = New System.Windows.Forms.TextBox
+        Me.IPStandby2 = New System.Windows.Forms.TextBox
+        Me.IPStandby1 = New System.Windows.Forms.TextBox
+        Me.CheckStandbyLocal = New System.Windows.Forms.CheckBox
+        Me.GroupBoxPrimaryServer = New System.Windows.Forms.GroupBox
+        Me.LabelPoint3 = New System.Windows.Forms.Label
+        Me.IPPrimary4 = New System.Windows.Forms.TextBox
+        Me.LabelPoint2 = New System.Windows.Forms.Label
+        Me.LabelPoint1 = New System.Windows.Forms.Label
+        Me.LabelCitectPasswordP = New System.Windows.Forms.Label
+        Me.LabelCitectUsernameP = New System.Windows.Forms.Label
+        Me.LabelTCPIPP = New System.Windows.Forms.Label
+        Me.txtPrimaryPassword = New System.Windows.Forms.TextBox
+        Me.txtPrimaryUsername = New System.Windows.Forms.TextBox
+        Me.IPPrimary3 = New System.Windows.Forms.TextBox
+        Me.IPPrimary2 = New System.Windows.Forms.TextBox
+        Me.IPPrimary1 = New System.Windows.Forms.TextBox
+        Me.CheckPrimaryLocal = New System.Windows.Forms.CheckBox
+        Me.CheckSendOnlyFromActive = New System.Windows.Forms.CheckBox
+        Me.CheckEnableSwitchBack = New System.Windows.Forms.CheckBox
+        Me.CheckEnableRedundancy = New System.Windows.Forms.CheckBox
+        Me.ButtonEdit = New System.Windows.Forms.Button
+        Me.ButtonRemove = New System.Windows.Forms.Button
+        Me.ButtonAdd = New System.Windows.Forms.Button
+        Me.LabelClusters = New System.Windows.Forms.Label
+        Me.ListViewClusters = New System.Windows.Forms.ListView
+        Me.TabPageSerialPort = New System.Windows.Forms.TabPage
+        Me.GroupBoxSerial = New System.Windows.Forms.GroupBox
+        Me.LabelDTREnable = New System.Windows.Forms.Label
+        Me.CheckDTREnable = New System.Windows.Forms.CheckBox
+        Me.ComboPort = New System.Windows.Forms.ComboBox
+        Me.LabelStopBits = New System.Windows.Forms.Label
+        Me.ComboStopBits = New System.Windows.Forms.ComboBox
+        Me.LabelBaudRate = New System.Windows.Forms.Label
+        Me.ComboBaudRate = New System.Windows.Forms.ComboBox
+        Me.LabelPortNumber = New System.Windows.Forms.Label
+        Me.LabelParity = New System.Windows.Forms.Label
+        Me.ComboParity = New System.Windows.Forms.ComboBox
+        Me.LabelDatabits = New System.Windows.Forms.Label
+        Me.ComboDataBits = New System.Windows.Forms.ComboBox
+        Me.LabelHandshaking = New System.Windows.Forms.Label
+        Me.ComboHandShaking = New System.Windows.Forms.ComboBox
+        Me.LabelRTSEnable = New System.Windows.Forms.Label
+        Me.CheckRTSEnable = New System.Windows.Forms.CheckBox
+        Me.TabPageSMS = New System.Windows.Forms.TabPage
+        Me.GroupBoxModemRedundancy = New System.Windows.Forms.GroupBox
         Me.Label38 = New System.Windows.Forms.Label
         Me.Label39 = New System.Windows.Forms.Label
-        Me.TextBox17 = New System.Windows.Forms.TextBox
+        Me.TextModemRedundancyIP = New System.Windows.Forms.TextBox
         Me.Label40 = New System.Windows.Forms.Label
         Me.Label46 = New System.Windows.Forms.Label
-        Me.TextBox18 = New System.Windows.Forms.TextBox
-        Me.CheckBox12 = New System.Windows.Forms.CheckBox
-        Me.GroupBox16 = New System.Windows.Forms.GroupBox
-        Me.Label47 = New System.Windows.Forms.Label
-        Me.Label48 = New System.Windows.Forms.Label
-        Me.CheckBox13 = New System.Windows.Forms.CheckBox
-        Me.Label49 = New System.Windows.Forms.Label
-        Me.TextBox19 = New System.Windows.Forms.TextBox
-        Me.Label50 = New System.Windows.Forms.Label
-        Me.Label52 = New System.Windows.Forms.Label
-        Me.CheckBox14 = New System.Windows.Forms.CheckBox
-        Me.Label53 = New System.Windows.Forms.Label
-        Me.CheckBox15 = New System.Windows.Forms.CheckBox
-        Me.Label54 = New System.Windows.Forms.Label
-        Me.TextBox20 = New System.Windows.Forms.TextBox
-        Me.Label55 = New System.Windows.Forms.Label
-        Me.Label56 = New System.Windows.Forms.Label
-        Me.CheckBox16 = New System.Windows.Forms.CheckBox
-        Me.Label57 = New System.Windows.Forms.Label
-        Me.Label59 = New System.Windows.Forms.Label
-        Me.Label63 = New System.Windows.Forms.Label
-        Me.Label64 = New System.Windows.Forms.Label
-        Me.TextBox21 = New System.Windows.Forms.TextBox
-        Me.CheckBox17 = New System.Windows.Forms.CheckBox
-        Me.CheckBox18 = New System.Windows.Forms.CheckBox
-        Me.TextBox22 = New System.Windows.Forms.TextBox
-        Me.Label65 = New System.Windows.Forms.Label
-        Me.Label66 = New System.Windows.Forms.Label
-        Me.CheckBox19 = New System.Windows.Forms.CheckBox
-        Me.TabPage8 = New System.Windows.Forms.TabPage
-        Me.GroupBox17 = New System.Windows.Forms.GroupBox
-        Me.Label67 = New System.Windows.Forms.Label
-        Me.ComboBox7 = New System.Windows.Forms.ComboBox
-        Me.Label68 = New System.Windows.Forms.Label
-        Me.Label69 = New System.Windows.Forms.Label
-        Me.Label70 = New System.Windows.Forms.Label
-        Me.CheckBox20 = New System.Windows.Forms.CheckBox
-        Me.TextBox23 = New System.Windows.Forms.TextBox
-        Me.Label71 = New System.Windows.Forms.Label
-        Me.Label72 = New System.Windows.Forms.Label
-        Me.TextBox24 = New System.Windows.Forms.TextBox
-        Me.Label73 = New System.Windows.Forms.Label
-        Me.CheckBox21 = New System.Windows.Forms.CheckBox
-        Me.Label74 = New System.Windows.Forms.Label
-        Me.TextBox25 = New System.Windows.Forms.TextBox
-        Me.Label75 = New System.Windows.Forms.Label
-        Me.TextBox26 = New System.Windows.Forms.TextBox
-        Me.Label76 = New System.Windows.Forms.Label
-        Me.Button4 = New System.Windows.Forms.Button
-        Me.TextBox27 = New System.Windows.Forms.TextBox
-        Me.Label77 = New System.Windows.Forms.Label
-        Me.TextBox28 = New System.Windows.Forms.TextBox
-        Me.Label78 = New System.Windows.Forms.Label
-        Me.TextBox29 = New System.Windows.Forms.TextBox
-        Me.Label79 = New System.Windows.Forms.Label
-        Me.TextBox30 = New System.Windows.Forms.TextBox
-        Me.Label80 = New System.Windows.Forms.Label
-        Me.TextBox31 = New System.Windows.Forms.TextBox
-        Me.Label81 = New System.Windows.Forms.Label
-        Me.TextBox32 = New System.Windows.Forms.TextBox
-        Me.TextBox33 = New System.Windows.Forms.TextBox
-        Me.Label82 = New System.Windows.Forms.Label
-        Me.CheckBox22 = New System.Windows.Forms.CheckBox
-        Me.TabPage6 = New System.Windows.Forms.TabPage
-        Me.GroupBox18 = New System.Windows.Forms.GroupBox
-        Me.GroupBox19 = New System.Windows.Forms.GroupBox
-        Me.ListBox_Header = New System.Windows.Forms.ListBox
-        Me.GroupBox_FuelData2CSVSettingsAdd = New System.Windows.Forms.GroupBox
-        Me.ListBox_Column = New System.Windows.Forms.ListBox
-        Me.Button_FuelData2CSVDeleteTab = New System.Windows.Forms.Button
-        Me.Button_FuelData2CSVAddTab = New System.Windows.Forms.Button
-        Me.GroupBox22 = New System.Windows.Forms.GroupBox
-        Me.ListBox1 = New System.Windows.Forms.ListBox
-        Me.Button5 = New System.Windows.Forms.Button
-        Me.Button6 = New System.Windows.Forms.Button
-        Me.GroupBox20 = New System.Windows.Forms.GroupBox
-        Me.ListBox_Rows = New System.Windows.Forms.ListBox
-        Me.GroupBox23 = New System.Windows.Forms.GroupBox
-        Me.Label19 = New System.Windows.Forms.Label
-        Me.Button_FuelData2CSVFollow = New System.Windows.Forms.Button
-        Me.Button_FuelData2CSVCancel = New System.Windows.Forms.Button
+        Me.TextModemRedundancyPort = New System.Windows.Forms.TextBox
+        Me.CheckModemRedundancy = New System.Windows.Forms.CheckBox
+        Me.GroupBoxSMS = New System.Windows.Forms.GroupBox
+        Me.LabelOR = New System.Windows.Forms.Label
+        Me.LabelStopAckCitect = New System.Windows.Forms.Label
+        Me.CheckStopAckCitect = New System.Windows.Forms.CheckBox
+        Me.LabelHierm = New System.Windows.Forms.Label
+        Me.TextNextLevelTime = New System.Windows.Forms.TextBox
+        Me.LabelHierMinutes = New System.Windows.Forms.Label
+        Me.LabelHier = New System.Windows.Forms.Label
+        Me.CheckHierarchy = New System.Windows.Forms.CheckBox
+        Me.LabelSplit = New System.Windows.Forms.Label
+        Me.CheckHierarchyTimeSplit = New System.Windows.Forms.CheckBox
+        Me.LabelMinutes = New System.Windows.Forms.Label
+        Me.TextTimeRepeat = New System.Windows.Forms.TextBox
+        Me.LabelRepeatPeriod = New System.Windows.Forms.Label
+        Me.LabelRipeti = New System.Windows.Forms.Label
+        Me.CheckRipeti = New System.Windows.Forms.CheckBox
+        Me.LabelHours = New System.Windows.Forms.Label
+        Me.LabelNome = New System.Windows.Forms.Label
+        Me.LabelAck = New System.Windows.Forms.Label
+        Me.LabelSmsActive = New System.Windows.Forms.Label
+        Me.TextTimeout = New System.Windows.Forms.TextBox
+        Me.CheckNome = New System.Windows.Forms.CheckBox
+        Me.CheckAck = New System.Windows.Forms.CheckBox
+        Me.TextPin = New System.Windows.Forms.TextBox
+        Me.LabelTimeout = New System.Windows.Forms.Label
+        Me.LabelPin = New System.Windows.Forms.Label
+        Me.CheckSmsEnable = New System.Windows.Forms.CheckBox
+        Me.TabPageEmail = New System.Windows.Forms.TabPage
+        Me.GroupBoxEmail = New System.Windows.Forms.GroupBox
+        Me.LabelTextEncoding = New System.Windows.Forms.Label
+        Me.cbxEncoding = New System.Windows.Forms.ComboBox
+        Me.LabelCheckEmail = New System.Windows.Forms.Label
+        Me.LabelCheckAutRich = New System.Windows.Forms.Label
+        Me.LabelCheckSSL = New System.Windows.Forms.Label
+        Me.Check_EnableSSL = New System.Windows.Forms.CheckBox
+        Me.TextSmtpPort = New System.Windows.Forms.TextBox
+        Me.LabelKB = New System.Windows.Forms.Label
+        Me.LabelPort = New System.Windows.Forms.Label
+        Me.Text_AuthPassw = New System.Windows.Forms.TextBox
+        Me.LabelMailPassword = New System.Windows.Forms.Label
+        Me.Check_AuthRich = New System.Windows.Forms.CheckBox
+        Me.LabelSenderName = New System.Windows.Forms.Label
+        Me.Text_AuthUser = New System.Windows.Forms.TextBox
+        Me.LabelMailUser = New System.Windows.Forms.Label
+        Me.TextMaxDim = New System.Windows.Forms.TextBox
+        Me.LabelMaxAttach = New System.Windows.Forms.Label
+        Me.ButtonBrowseAttach = New System.Windows.Forms.Button
+        Me.TextAttach = New System.Windows.Forms.TextBox
+        Me.LabelAttach = New System.Windows.Forms.Label
+        Me.TextOptional2 = New System.Windows.Forms.TextBox
+        Me.LabelEndFiled = New System.Windows.Forms.Label
+        Me.TextOptional1 = New System.Windows.Forms.TextBox
+        Me.LabelTopField = New System.Windows.Forms.Label
+        Me.TextObject = New System.Windows.Forms.TextBox
+        Me.LabelSenderMail = New System.Windows.Forms.Label
+        Me.TextMittente = New System.Windows.Forms.TextBox
+        Me.LabelObject = New System.Windows.Forms.Label
+        Me.TextNomeMittente = New System.Windows.Forms.TextBox
+        Me.TextServer = New System.Windows.Forms.TextBox
+        Me.LabelSMTP = New System.Windows.Forms.Label
+        Me.CheckEmailEnable = New System.Windows.Forms.CheckBox
+        Me.TabPageTest = New System.Windows.Forms.TabPage
+        Me.gbFileMgmt = New System.Windows.Forms.GroupBox
+        Me.GroupBox2 = New System.Windows.Forms.GroupBox
+        Me.LBConfigFiles = New System.Windows.Forms.ListBox
+        Me.GroupBox4 = New System.Windows.Forms.GroupBox
+        Me.LBOtherFiles = New System.Windows.Forms.ListBox
+        Me.cbDelAllOthers = New System.Windows.Forms.Button
+        Me.cbDelOtherFile = New System.Windows.Forms.Button
+        Me.GroupBox1 = New System.Windows.Forms.GroupBox
+        Me.LBLogFiles = New System.Windows.Forms.ListBox
+        Me.cbDelAllLogs = New System.Windows.Forms.Button
+        Me.cbDelLogFile = New System.Windows.Forms.Button
+        Me.GroupBox3 = New System.Windows.Forms.GroupBox
+        Me.LBHistFiles = New System.Windows.Forms.ListBox
+        Me.GroupBoxTest = New System.Windows.Forms.GroupBox
+        Me.LabelTestSMS = New System.Windows.Forms.Label
+        Me.btnSMSTest = New System.Windows.Forms.Button
+        Me.btnEmailTest = New System.Windows.Forms.Button
         Me.Label22 = New System.Windows.Forms.Label
-        Me.ImageList_ParameterTabs = New System.Windows.Forms.ImageList(Me.components)
+        Me.ImageList1 = New System.Windows.Forms.ImageList(Me.components)
         Me.Label18 = New System.Windows.Forms.Label
-        Me.Panel_FuelData2CSVSettings = New System.Windows.Forms.Panel
-        Me.ToolStrip_FuelData2CSVSettings = New System.Windows.Forms.ToolStrip
-        Me.ToolStripButton_FuelData2CSVSettingsNew = New System.Windows.Forms.ToolStripButton
-        Me.ToolStripButton_FuelData2CSVSettingsOpen = New System.Windows.Forms.ToolStripButton
-        Me.ToolStripButton_FuelData2CSVSaveSettings = New System.Windows.Forms.ToolStripButton
-        Me.ToolStripSeparator4 = New System.Windows.Forms.ToolStripSeparator
-        Me.ToolStripButton_FuelData2CSVDeleteSettings = New System.Windows.Forms.ToolStripButton
-        Me.ToolStripButton_FuelData2CVSPrintSettings = New System.Windows.Forms.ToolStripButton
-        Me.ToolStripSeparator5 = New System.Windows.Forms.ToolStripSeparator
-        Me.ToolStripButton_FuelData2CVSPrintSample = New System.Windows.Forms.ToolStripButton
-        Me.OpenFileDialog_FuelData2CSVSettings = New System.Windows.Forms.OpenFileDialog
-        Me.TabControl_Main.SuspendLayout()
-        Me.TabPage2.SuspendLayout()
-        Me.GroupBox25.SuspendLayout()
-        Me.GroupBox21.SuspendLayout()
-        Me.TabPage3.SuspendLayout()
-        Me.GroupBox7.SuspendLayout()
-        Me.GroupBox6.SuspendLayout()
-        Me.GroupBox10.SuspendLayout()
-        Me.TabPage4.SuspendLayout()
-        Me.GroupBox11.SuspendLayout()
-        Me.GroupBox12.SuspendLayout()
-        Me.GroupBox13.SuspendLayout()
-        Me.TabPage5.SuspendLayout()
-        Me.GroupBox14.SuspendLayout()
-        Me.TabPage7.SuspendLayout()
-        Me.GroupBox15.SuspendLayout()
-        Me.GroupBox16.SuspendLayout()
-        Me.TabPage8.SuspendLayout()
-        Me.GroupBox17.SuspendLayout()
-        Me.TabPage6.SuspendLayout()
-        Me.GroupBox18.SuspendLayout()
-        Me.GroupBox19.SuspendLayout()
-        Me.GroupBox_FuelData2CSVSettingsAdd.SuspendLayout()
-        Me.GroupBox22.SuspendLayout()
-        Me.GroupBox20.SuspendLayout()
-        Me.GroupBox23.SuspendLayout()
-        Me.Panel_FuelData2CSVSettings.SuspendLayout()
-        Me.ToolStrip_FuelData2CSVSettings.SuspendLayout()
+        Me.Panel1 = New System.Windows.Forms.Panel
+        Me.ToolStrip1 = New System.Windows.Forms.ToolStrip
+        Me.tsbModify = New System.Windows.Forms.ToolStripButton
+        Me.tsbApply = New System.Windows.Forms.ToolStripButton
+        Me.tsbDiscard = New System.Windows.Forms.ToolStripButton
+        Me.ToolStripSeparator1 = New System.Windows.Forms.ToolStripSeparator
+        Me.tsbExport = New System.Windows.Forms.ToolStripButton
+        Me.tsbImport = New System.Windows.Forms.ToolStripButton
+        Me.ToolStripSeparator2 = New System.Windows.Forms.ToolStripSeparator
+        Me.tsbHelp = New System.Windows.Forms.ToolStripButton
+        Me.OpenFileDialog = New System.Windows.Forms.OpenFileDialog
+        Me.TabControl1.SuspendLayout()
+        Me.TabPageOptions.SuspendLayout()
+        Me.GroupBoxProgram.SuspendLayout()
+        Me.GroupBoxVariables.SuspendLayout()
+        Me.TabPageMessages.SuspendLayout()
+        Me.GroupBoxFilters.SuspendLayout()
+        Me.GroupBoxDetails.SuspendLayout()
+        Me.GroupBoxAlarms.SuspendLayout()
+        Me.TabPageAlarmServers.SuspendLayout()
+        Me.GroupBoxRedundancy.SuspendLayout()
+        Me.GroupBoxStandbyServer.SuspendLayout()
+        Me.GroupBoxPrimaryServer.SuspendLayout()
+        Me.TabPageSerialPort.SuspendLayout()
+        Me.GroupBoxSerial.SuspendLayout()
+        Me.TabPageSMS.SuspendLayout()
+        Me.GroupBoxModemRedundancy.SuspendLayout()
+        Me.GroupBoxSMS.SuspendLayout()
+        Me.TabPageEmail.SuspendLayout()
+        Me.GroupBoxEmail.SuspendLayout()
+        Me.TabPageTest.SuspendLayout()
+        Me.gbFileMgmt.SuspendLayout()
+        Me.GroupBox2.SuspendLayout()
+        Me.GroupBox4.SuspendLayout()
+        Me.GroupBox1.SuspendLayout()
+        Me.GroupBox3.SuspendLayout()
+        Me.GroupBoxTest.SuspendLayout()
+        Me.Panel1.SuspendLayout()
+        Me.ToolStrip1.SuspendLayout()
         Me.SuspendLayout()
         '
-        'TabControl_Main
+        'TabControl1
         '
-        Me.TabControl_Main.Controls.Add(Me.TabPage2)
-        Me.TabControl_Main.Controls.Add(Me.TabPage3)
-        Me.TabControl_Main.Controls.Add(Me.TabPage4)
-        Me.TabControl_Main.Controls.Add(Me.TabPage5)
-        Me.TabControl_Main.Controls.Add(Me.TabPage7)
-        Me.TabControl_Main.Controls.Add(Me.TabPage8)
-        Me.TabControl_Main.Controls.Add(Me.TabPage6)
-        Me.TabControl_Main.ImageList = Me.ImageList_ParameterTabs
-        resources.ApplyResources(Me.TabControl_Main, "TabControl_Main")
-        Me.TabControl_Main.Name = "TabControl_Main"
-        Me.TabControl_Main.SelectedIndex = 0
+        Me.TabControl1.Controls.Add(Me.TabPageOptions)
+        Me.TabControl1.Controls.Add(Me.TabPageMessages)
+        Me.TabControl1.Controls.Add(Me.TabPageAlarmServers)
+        Me.TabControl1.Controls.Add(Me.TabPageSerialPort)
+        Me.TabControl1.Controls.Add(Me.TabPageSMS)
+        Me.TabControl1.Controls.Add(Me.TabPageEmail)
+        Me.TabControl1.Controls.Add(Me.TabPageTest)
+        Me.TabControl1.ImageList = Me.ImageList1
+        resources.ApplyResources(Me.TabControl1, "TabControl1")
+        Me.TabControl1.Name = "TabControl1"
+        Me.TabControl1.SelectedIndex = 0
         '
-        'TabPage2
+        'TabPageOptions
         '
-        Me.TabPage2.Controls.Add(Me.GroupBox25)
-        Me.TabPage2.Controls.Add(Me.GroupBox21)
-        resources.ApplyResources(Me.TabPage2, "TabPage2")
-        Me.TabPage2.Name = "TabPage2"
-        Me.TabPage2.UseVisualStyleBackColor = True
+        Me.TabPageOptions.Controls.Add(Me.GroupBoxProgram)
+        Me.TabPageOptions.Controls.Add(Me.GroupBoxVariables)
+        resources.ApplyResources(Me.TabPageOptions, "TabPageOptions")
+        Me.TabPageOptions.Name = "TabPageOptions"
+        Me.TabPageOptions.UseVisualStyleBackColor = True
         '
-        'GroupBox25
+        'GroupBoxProgram
         '
-        Me.GroupBox25.Controls.Add(Me.lblArchivePath)
-        Me.GroupBox25.Controls.Add(Me.Label60)
-        Me.GroupBox25.Controls.Add(Me.txtArchivePath)
-        Me.GroupBox25.Controls.Add(Me.lblArchiveDB)
-        Me.GroupBox25.Controls.Add(Me.lblArchiveFiles)
-        Me.GroupBox25.Controls.Add(Me.lblArchiveWebServices)
-        Me.GroupBox25.Controls.Add(Me.lblArchiveLicense)
-        Me.GroupBox25.Controls.Add(Me.lblArchiveLogBooks)
-        Me.GroupBox25.Controls.Add(Me.cboArchivePerdiod)
-        Me.GroupBox25.Controls.Add(Me.chbArchivePeriodMonthSub1)
-        Me.GroupBox25.Controls.Add(Me.txtArchivePeriodMonth)
-        Me.GroupBox25.Controls.Add(Me.txtArchivePeriodWeek)
-        Me.GroupBox25.Controls.Add(Me.chbArchivePeriodWeekSub1)
-        resources.ApplyResources(Me.GroupBox25, "GroupBox25")
-        Me.GroupBox25.Name = "GroupBox25"
-        Me.GroupBox25.TabStop = False
+        Me.GroupBoxProgram.Controls.Add(Me.LabelLogDays)
+        Me.GroupBoxProgram.Controls.Add(Me.LabelMessageHistory)
+        Me.GroupBoxProgram.Controls.Add(Me.TextLogHistory)
+        Me.GroupBoxProgram.Controls.Add(Me.LabelEnableVerbose)
+        Me.GroupBoxProgram.Controls.Add(Me.LabelPasswordRequired)
+        Me.GroupBoxProgram.Controls.Add(Me.LabelConfirmPassword)
+        Me.GroupBoxProgram.Controls.Add(Me.LabelEnterPassword)
+        Me.GroupBoxProgram.Controls.Add(Me.LabelLanguage)
+        Me.GroupBoxProgram.Controls.Add(Me.ComboLanguage)
+        Me.GroupBoxProgram.Controls.Add(Me.CheckVerbose)
+        Me.GroupBoxProgram.Controls.Add(Me.TextPassword2)
+        Me.GroupBoxProgram.Controls.Add(Me.TextPassword)
+        Me.GroupBoxProgram.Controls.Add(Me.CheckPassword)
+        resources.ApplyResources(Me.GroupBoxProgram, "GroupBoxProgram")
+        Me.GroupBoxProgram.Name = "GroupBoxProgram"
+        Me.GroupBoxProgram.TabStop = False
         '
-        'lblArchivePath
+        'LabelLogDays
         '
-        resources.ApplyResources(Me.lblArchivePath, "lblArchivePath")
-        Me.lblArchivePath.Name = "lblArchivePath"
+        resources.ApplyResources(Me.LabelLogDays, "LabelLogDays")
+        Me.LabelLogDays.Name = "LabelLogDays"
         '
-        'Label60
+        'LabelMessageHistory
         '
-        resources.ApplyResources(Me.Label60, "Label60")
-        Me.Label60.Name = "Label60"
+        resources.ApplyResources(Me.LabelMessageHistory, "LabelMessageHistory")
+        Me.LabelMessageHistory.Name = "LabelMessageHistory"
         '
-        'txtArchivePath
+        'TextLogHistory
         '
-        resources.ApplyResources(Me.txtArchivePath, "txtArchivePath")
-        Me.txtArchivePath.Name = "txtArchivePath"
+        resources.ApplyResources(Me.TextLogHistory, "TextLogHistory")
+        Me.TextLogHistory.Name = "TextLogHistory"
         '
-        'lblArchiveDB
+        'LabelEnableVerbose
         '
-        resources.ApplyResources(Me.lblArchiveDB, "lblArchiveDB")
-        Me.lblArchiveDB.Name = "lblArchiveDB"
+        resources.ApplyResources(Me.LabelEnableVerbose, "LabelEnableVerbose")
+        Me.LabelEnableVerbose.Name = "LabelEnableVerbose"
         '
-        'lblArchiveFiles
+        'LabelPasswordRequired
         '
-        resources.ApplyResources(Me.lblArchiveFiles, "lblArchiveFiles")
-        Me.lblArchiveFiles.Name = "lblArchiveFiles"
+        resources.ApplyResources(Me.LabelPasswordRequired, "LabelPasswordRequired")
+        Me.LabelPasswordRequired.Name = "LabelPasswordRequired"
         '
-        'lblArchiveWebServices
+        'LabelConfirmPassword
         '
-        resources.ApplyResources(Me.lblArchiveWebServices, "lblArchiveWebServices")
-        Me.lblArchiveWebServices.Name = "lblArchiveWebServices"
+        resources.ApplyResources(Me.LabelConfirmPassword, "LabelConfirmPassword")
+        Me.LabelConfirmPassword.Name = "LabelConfirmPassword"
         '
-        'lblArchiveLicense
+        'LabelEnterPassword
         '
-        resources.ApplyResources(Me.lblArchiveLicense, "lblArchiveLicense")
-        Me.lblArchiveLicense.Name = "lblArchiveLicense"
+        resources.ApplyResources(Me.LabelEnterPassword, "LabelEnterPassword")
+        Me.LabelEnterPassword.Name = "LabelEnterPassword"
         '
-        'lblArchiveLogBooks
+        'LabelLanguage
         '
-        resources.ApplyResources(Me.lblArchiveLogBooks, "lblArchiveLogBooks")
-        Me.lblArchiveLogBooks.Name = "lblArchiveLogBooks"
+        resources.ApplyResources(Me.LabelLanguage, "LabelLanguage")
+        Me.LabelLanguage.Name = "LabelLanguage"
         '
-        'cboArchivePerdiod
+        'ComboLanguage
         '
-        Me.cboArchivePerdiod.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.cboArchivePerdiod.FormattingEnabled = True
-        Me.cboArchivePerdiod.Items.AddRange(New Object() {resources.GetString("cboArchivePerdiod.Items"), resources.GetString("cboArchivePerdiod.Items1"), resources.GetString("cboArchivePerdiod.Items2"), resources.GetString("cboArchivePerdiod.Items3"), resources.GetString("cboArchivePerdiod.Items4")})
-        resources.ApplyResources(Me.cboArchivePerdiod, "cboArchivePerdiod")
-        Me.cboArchivePerdiod.Name = "cboArchivePerdiod"
+        Me.ComboLanguage.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.ComboLanguage.FormattingEnabled = True
+        Me.ComboLanguage.Items.AddRange(New Object() {resources.GetString("ComboLanguage.Items"), resources.GetString("ComboLanguage.Items1"), resources.GetString("ComboLanguage.Items2"), resources.GetString("ComboLanguage.Items3"), resources.GetString("ComboLanguage.Items4")})
+        resources.ApplyResources(Me.ComboLanguage, "ComboLanguage")
+        Me.ComboLanguage.Name = "ComboLanguage"
         '
-        'chbArchivePeriodMonthSub1
+        'CheckVerbose
         '
-        resources.ApplyResources(Me.chbArchivePeriodMonthSub1, "chbArchivePeriodMonthSub1")
-        Me.chbArchivePeriodMonthSub1.Name = "chbArchivePeriodMonthSub1"
-        Me.chbArchivePeriodMonthSub1.UseVisualStyleBackColor = True
+        resources.ApplyResources(Me.CheckVerbose, "CheckVerbose")
+        Me.CheckVerbose.Name = "CheckVerbose"
+        Me.CheckVerbose.UseVisualStyleBackColor = True
         '
-        'txtArchivePeriodMonth
+        'TextPassword2
         '
-        resources.ApplyResources(Me.txtArchivePeriodMonth, "txtArchivePeriodMonth")
-        Me.txtArchivePeriodMonth.Name = "txtArchivePeriodMonth"
+        resources.ApplyResources(Me.TextPassword2, "TextPassword2")
+        Me.TextPassword2.Name = "TextPassword2"
         '
-        'txtArchivePeriodWeek
+        'TextPassword
         '
-        resources.ApplyResources(Me.txtArchivePeriodWeek, "txtArchivePeriodWeek")
-        Me.txtArchivePeriodWeek.Name = "txtArchivePeriodWeek"
+        resources.ApplyResources(Me.TextPassword, "TextPassword")
+        Me.TextPassword.Name = "TextPassword"
         '
-        'chbArchivePeriodWeekSub1
+        'CheckPassword
         '
-        resources.ApplyResources(Me.chbArchivePeriodWeekSub1, "chbArchivePeriodWeekSub1")
-        Me.chbArchivePeriodWeekSub1.Name = "chbArchivePeriodWeekSub1"
-        Me.chbArchivePeriodWeekSub1.UseVisualStyleBackColor = True
+        resources.ApplyResources(Me.CheckPassword, "CheckPassword")
+        Me.CheckPassword.Name = "CheckPassword"
+        Me.CheckPassword.UseVisualStyleBackColor = True
         '
-        'GroupBox21
+        'GroupBoxVariables
         '
-        Me.GroupBox21.Controls.Add(Me.Label58)
-        Me.GroupBox21.Controls.Add(Me.txtGraphicsScale)
-        Me.GroupBox21.Controls.Add(Me.Label35)
-        Me.GroupBox21.Controls.Add(Me.txtGraphicsWidth)
-        Me.GroupBox21.Controls.Add(Me.Label61)
-        Me.GroupBox21.Controls.Add(Me.Label62)
-        Me.GroupBox21.Controls.Add(Me.TextBox1)
-        Me.GroupBox21.Controls.Add(Me.TextBox2)
-        resources.ApplyResources(Me.GroupBox21, "GroupBox21")
-        Me.GroupBox21.Name = "GroupBox21"
-        Me.GroupBox21.TabStop = False
+        Me.GroupBoxVariables.Controls.Add(Me.Label2)
+        Me.GroupBoxVariables.Controls.Add(Me.TextTagSMSWatchDog)
+        Me.GroupBoxVariables.Controls.Add(Me.LabelMessageTag)
+        Me.GroupBoxVariables.Controls.Add(Me.TextTagMessage)
+        Me.GroupBoxVariables.Controls.Add(Me.LabelTagSignal)
+        Me.GroupBoxVariables.Controls.Add(Me.LabelTagError)
+        Me.GroupBoxVariables.Controls.Add(Me.TextTagError)
+        Me.GroupBoxVariables.Controls.Add(Me.TextTagSignal)
+        resources.ApplyResources(Me.GroupBoxVariables, "GroupBoxVariables")
+        Me.GroupBoxVariables.Name = "GroupBoxVariables"
+        Me.GroupBoxVariables.TabStop = False
         '
-        'Label58
+        'Label2
         '
-        resources.ApplyResources(Me.Label58, "Label58")
-        Me.Label58.Name = "Label58"
+        resources.ApplyResources(Me.Label2, "Label2")
+        Me.Label2.Name = "Label2"
         '
-        'txtGraphicsScale
+        'TextTagSMSWatchDog
         '
-        resources.ApplyResources(Me.txtGraphicsScale, "txtGraphicsScale")
-        Me.txtGraphicsScale.Name = "txtGraphicsScale"
+        resources.ApplyResources(Me.TextTagSMSWatchDog, "TextTagSMSWatchDog")
+        Me.TextTagSMSWatchDog.Name = "TextTagSMSWatchDog"
         '
-        'Label35
+        'LabelMessageTag
         '
-        resources.ApplyResources(Me.Label35, "Label35")
-        Me.Label35.Name = "Label35"
+        resources.ApplyResources(Me.LabelMessageTag, "LabelMessageTag")
+        Me.LabelMessageTag.Name = "LabelMessageTag"
         '
-        'txtGraphicsWidth
+        'TextTagMessage
         '
-        resources.ApplyResources(Me.txtGraphicsWidth, "txtGraphicsWidth")
-        Me.txtGraphicsWidth.Name = "txtGraphicsWidth"
+        resources.ApplyResources(Me.TextTagMessage, "TextTagMessage")
+        Me.TextTagMessage.Name = "TextTagMessage"
         '
-        'Label61
+        'LabelTagSignal
         '
-        resources.ApplyResources(Me.Label61, "Label61")
-        Me.Label61.Name = "Label61"
+        resources.ApplyResources(Me.LabelTagSignal, "LabelTagSignal")
+        Me.LabelTagSignal.Name = "LabelTagSignal"
         '
-        'Label62
+        'LabelTagError
         '
-        resources.ApplyResources(Me.Label62, "Label62")
-        Me.Label62.Name = "Label62"
+        resources.ApplyResources(Me.LabelTagError, "LabelTagError")
+        Me.LabelTagError.Name = "LabelTagError"
         '
-        'TextBox1
+        'TextTagError
         '
-        resources.ApplyResources(Me.TextBox1, "TextBox1")
-        Me.TextBox1.Name = "TextBox1"
+        resources.ApplyResources(Me.TextTagError, "TextTagError")
+        Me.TextTagError.Name = "TextTagError"
         '
-        'TextBox2
+        'TextTagSignal
         '
-        resources.ApplyResources(Me.TextBox2, "TextBox2")
-        Me.TextBox2.Name = "TextBox2"
+        resources.ApplyResources(Me.TextTagSignal, "TextTagSignal")
+        Me.TextTagSignal.Name = "TextTagSignal"
         '
-        'TabPage3
+        'TabPageMessages
         '
-        Me.TabPage3.Controls.Add(Me.GroupBox7)
-        Me.TabPage3.Controls.Add(Me.GroupBox6)
-        Me.TabPage3.Controls.Add(Me.GroupBox10)
-        resources.ApplyResources(Me.TabPage3, "TabPage3")
-        Me.TabPage3.Name = "TabPage3"
-        Me.TabPage3.UseVisualStyleBackColor = True
+        Me.TabPageMessages.Controls.Add(Me.GroupBoxFilters)
+        Me.TabPageMessages.Controls.Add(Me.GroupBoxDetails)
+        Me.TabPageMessages.Controls.Add(Me.GroupBoxAlarms)
+        resources.ApplyResources(Me.TabPageMessages, "TabPageMessages")
+        Me.TabPageMessages.Name = "TabPageMessages"
+        Me.TabPageMessages.UseVisualStyleBackColor = True
         '
-        'GroupBox7
+        'GroupBoxFilters
         '
-        Me.GroupBox7.Controls.Add(Me.Label1)
-        Me.GroupBox7.Controls.Add(Me.chbLog)
-        Me.GroupBox7.Controls.Add(Me.Label3)
-        Me.GroupBox7.Controls.Add(Me.Label4)
-        Me.GroupBox7.Controls.Add(Me.Label41)
-        Me.GroupBox7.Controls.Add(Me.txtLogPath)
-        Me.GroupBox7.Controls.Add(Me.chbLogByDay)
-        Me.GroupBox7.Controls.Add(Me.Label5)
-        Me.GroupBox7.Controls.Add(Me.Label6)
-        Me.GroupBox7.Controls.Add(Me.Label7)
-        Me.GroupBox7.Controls.Add(Me.Label8)
-        Me.GroupBox7.Controls.Add(Me.Label9)
-        Me.GroupBox7.Controls.Add(Me.Label10)
-        Me.GroupBox7.Controls.Add(Me.txtLogServer)
-        Me.GroupBox7.Controls.Add(Me.chbWebCounterData)
-        Me.GroupBox7.Controls.Add(Me.TextBox3)
-        Me.GroupBox7.Controls.Add(Me.CheckBox1)
-        Me.GroupBox7.Controls.Add(Me.TextBox4)
-        Me.GroupBox7.Controls.Add(Me.CheckBox2)
-        resources.ApplyResources(Me.GroupBox7, "GroupBox7")
-        Me.GroupBox7.Name = "GroupBox7"
-        Me.GroupBox7.TabStop = False
+        Me.GroupBoxFilters.Controls.Add(Me.LabelUsePaging)
+        Me.GroupBoxFilters.Controls.Add(Me.CheckPaging)
+        Me.GroupBoxFilters.Controls.Add(Me.LabelUsePagingWarning)
+        Me.GroupBoxFilters.Controls.Add(Me.LabelOnlyAreas)
+        Me.GroupBoxFilters.Controls.Add(Me.LabelAllAreas)
+        Me.GroupBoxFilters.Controls.Add(Me.TextSceltaArea)
+        Me.GroupBoxFilters.Controls.Add(Me.CheckArea)
+        Me.GroupBoxFilters.Controls.Add(Me.LabelOnlyNames)
+        Me.GroupBoxFilters.Controls.Add(Me.LabelAllNames)
+        Me.GroupBoxFilters.Controls.Add(Me.LabelOnlyTags)
+        Me.GroupBoxFilters.Controls.Add(Me.LabelAllTags)
+        Me.GroupBoxFilters.Controls.Add(Me.LabelOnlyCategories)
+        Me.GroupBoxFilters.Controls.Add(Me.LabelAllcategories)
+        Me.GroupBoxFilters.Controls.Add(Me.TextSceltaName)
+        Me.GroupBoxFilters.Controls.Add(Me.CheckName)
+        Me.GroupBoxFilters.Controls.Add(Me.TextSceltaTag)
+        Me.GroupBoxFilters.Controls.Add(Me.CheckTag)
+        Me.GroupBoxFilters.Controls.Add(Me.TextCategories)
+        Me.GroupBoxFilters.Controls.Add(Me.CheckCategories)
+        resources.ApplyResources(Me.GroupBoxFilters, "GroupBoxFilters")
+        Me.GroupBoxFilters.Name = "GroupBoxFilters"
+        Me.GroupBoxFilters.TabStop = False
         '
-        'Label1
+        'LabelUsePaging
         '
-        resources.ApplyResources(Me.Label1, "Label1")
-        Me.Label1.Name = "Label1"
+        resources.ApplyResources(Me.LabelUsePaging, "LabelUsePaging")
+        Me.LabelUsePaging.Name = "LabelUsePaging"
         '
-        'chbLog
+        'CheckPaging
         '
-        resources.ApplyResources(Me.chbLog, "chbLog")
-        Me.chbLog.Name = "chbLog"
-        Me.chbLog.UseVisualStyleBackColor = True
+        resources.ApplyResources(Me.CheckPaging, "CheckPaging")
+        Me.CheckPaging.Name = "CheckPaging"
+        Me.CheckPaging.UseVisualStyleBackColor = True
         '
-        'Label3
+        'LabelUsePagingWarning
         '
-        resources.ApplyResources(Me.Label3, "Label3")
-        Me.Label3.Name = "Label3"
+        resources.ApplyResources(Me.LabelUsePagingWarning, "LabelUsePagingWarning")
+        Me.LabelUsePagingWarning.Name = "LabelUsePagingWarning"
         '
-        'Label4
+        'LabelOnlyAreas
         '
-        resources.ApplyResources(Me.Label4, "Label4")
-        Me.Label4.Name = "Label4"
+        resources.ApplyResources(Me.LabelOnlyAreas, "LabelOnlyAreas")
+        Me.LabelOnlyAreas.Name = "LabelOnlyAreas"
         '
-        'Label41
+        'LabelAllAreas
         '
-        resources.ApplyResources(Me.Label41, "Label41")
-        Me.Label41.Name = "Label41"
+        resources.ApplyResources(Me.LabelAllAreas, "LabelAllAreas")
+        Me.LabelAllAreas.Name = "LabelAllAreas"
         '
-        'txtLogPath
+        'TextSceltaArea
         '
-        resources.ApplyResources(Me.txtLogPath, "txtLogPath")
-        Me.txtLogPath.Name = "txtLogPath"
+        resources.ApplyResources(Me.TextSceltaArea, "TextSceltaArea")
+        Me.TextSceltaArea.Name = "TextSceltaArea"
         '
-        'chbLogByDay
+        'CheckArea
         '
-        resources.ApplyResources(Me.chbLogByDay, "chbLogByDay")
-        Me.chbLogByDay.Name = "chbLogByDay"
-        Me.chbLogByDay.UseVisualStyleBackColor = True
+        resources.ApplyResources(Me.CheckArea, "CheckArea")
+        Me.CheckArea.Name = "CheckArea"
+        Me.CheckArea.UseVisualStyleBackColor = True
         '
-        'Label5
+        'LabelOnlyNames
         '
-        resources.ApplyResources(Me.Label5, "Label5")
-        Me.Label5.Name = "Label5"
+        resources.ApplyResources(Me.LabelOnlyNames, "LabelOnlyNames")
+        Me.LabelOnlyNames.Name = "LabelOnlyNames"
         '
-        'Label6
+        'LabelAllNames
         '
-        resources.ApplyResources(Me.Label6, "Label6")
-        Me.Label6.Name = "Label6"
+        resources.ApplyResources(Me.LabelAllNames, "LabelAllNames")
+        Me.LabelAllNames.Name = "LabelAllNames"
         '
-        'Label7
+        'LabelOnlyTags
         '
-        resources.ApplyResources(Me.Label7, "Label7")
-        Me.Label7.Name = "Label7"
+        resources.ApplyResources(Me.LabelOnlyTags, "LabelOnlyTags")
+        Me.LabelOnlyTags.Name = "LabelOnlyTags"
         '
-        'Label8
+        'LabelAllTags
         '
-        resources.ApplyResources(Me.Label8, "Label8")
-        Me.Label8.Name = "Label8"
+        resources.ApplyResources(Me.LabelAllTags, "LabelAllTags")
+        Me.LabelAllTags.Name = "LabelAllTags"
         '
-        'Label9
+        'LabelOnlyCategories
         '
-        resources.ApplyResources(Me.Label9, "Label9")
-        Me.Label9.Name = "Label9"
+        resources.ApplyResources(Me.LabelOnlyCategories, "LabelOnlyCategories")
+        Me.LabelOnlyCategories.Name = "LabelOnlyCategories"
         '
-        'Label10
+        'LabelAllcategories
         '
-        resources.ApplyResources(Me.Label10, "Label10")
-        Me.Label10.Name = "Label10"
+        resources.ApplyResources(Me.LabelAllcategories, "LabelAllcategories")
+        Me.LabelAllcategories.Name = "LabelAllcategories"
         '
-        'txtLogServer
+        'TextSceltaName
         '
-        resources.ApplyResources(Me.txtLogServer, "txtLogServer")
-        Me.txtLogServer.Name = "txtLogServer"
+        resources.ApplyResources(Me.TextSceltaName, "TextSceltaName")
+        Me.TextSceltaName.Name = "TextSceltaName"
         '
-        'chbWebCounterData
+        'CheckName
         '
-        resources.ApplyResources(Me.chbWebCounterData, "chbWebCounterData")
-        Me.chbWebCounterData.Name = "chbWebCounterData"
-        Me.chbWebCounterData.UseVisualStyleBackColor = True
+        resources.ApplyResources(Me.CheckName, "CheckName")
+        Me.CheckName.Name = "CheckName"
+        Me.CheckName.UseVisualStyleBackColor = True
         '
-        'TextBox3
+        'TextSceltaTag
         '
-        resources.ApplyResources(Me.TextBox3, "TextBox3")
-        Me.TextBox3.Name = "TextBox3"
+        resources.ApplyResources(Me.TextSceltaTag, "TextSceltaTag")
+        Me.TextSceltaTag.Name = "TextSceltaTag"
         '
-        'CheckBox1
+        'CheckTag
         '
-        resources.ApplyResources(Me.CheckBox1, "CheckBox1")
-        Me.CheckBox1.Name = "CheckBox1"
-        Me.CheckBox1.UseVisualStyleBackColor = True
+        resources.ApplyResources(Me.CheckTag, "CheckTag")
+        Me.CheckTag.Name = "CheckTag"
+        Me.CheckTag.UseVisualStyleBackColor = True
         '
-        'TextBox4
+        'TextCategories
         '
-        resources.ApplyResources(Me.TextBox4, "TextBox4")
-        Me.TextBox4.Name = "TextBox4"
+        resources.ApplyResources(Me.TextCategories, "TextCategories")
+        Me.TextCategories.Name = "TextCategories"
         '
-        'CheckBox2
+        'CheckCategories
         '
-        resources.ApplyResources(Me.CheckBox2, "CheckBox2")
-        Me.CheckBox2.Name = "CheckBox2"
-        Me.CheckBox2.UseVisualStyleBackColor = True
+        resources.ApplyResources(Me.CheckCategories, "CheckCategories")
+        Me.CheckCategories.Name = "CheckCategories"
+        Me.CheckCategories.UseVisualStyleBackColor = True
         '
-        'GroupBox6
+        'GroupBoxDetails
         '
-        Me.GroupBox6.Controls.Add(Me.chbLogSendFiles2)
-        Me.GroupBox6.Controls.Add(Me.chbLogCreateFiles2)
-        Me.GroupBox6.Controls.Add(Me.chbLogError2)
-        Me.GroupBox6.Controls.Add(Me.chbLogReceiveFiles2)
-        Me.GroupBox6.Controls.Add(Me.chbLogCreateFiles1)
-        Me.GroupBox6.Controls.Add(Me.chbLogError1)
-        Me.GroupBox6.Controls.Add(Me.chbLogSendFiles1)
-        Me.GroupBox6.Controls.Add(Me.chbLogReceiveFiles1)
-        Me.GroupBox6.Controls.Add(Me.CheckBox3)
-        Me.GroupBox6.Controls.Add(Me.CheckBox4)
-        resources.ApplyResources(Me.GroupBox6, "GroupBox6")
-        Me.GroupBox6.Name = "GroupBox6"
-        Me.GroupBox6.TabStop = False
+        Me.GroupBoxDetails.Controls.Add(Me.CheckBoDettagli9)
+        Me.GroupBoxDetails.Controls.Add(Me.CheckBoDettagli8)
+        Me.GroupBoxDetails.Controls.Add(Me.CheckBoDettagli7)
+        Me.GroupBoxDetails.Controls.Add(Me.CheckBoDettagli6)
+        Me.GroupBoxDetails.Controls.Add(Me.CheckBoDettagli5)
+        Me.GroupBoxDetails.Controls.Add(Me.CheckBoDettagli4)
+        Me.GroupBoxDetails.Controls.Add(Me.CheckBoDettagli3)
+        Me.GroupBoxDetails.Controls.Add(Me.CheckBoDettagli1)
+        Me.GroupBoxDetails.Controls.Add(Me.CheckBoDettagli2)
+        Me.GroupBoxDetails.Controls.Add(Me.CheckBoDettagli0)
+        resources.ApplyResources(Me.GroupBoxDetails, "GroupBoxDetails")
+        Me.GroupBoxDetails.Name = "GroupBoxDetails"
+        Me.GroupBoxDetails.TabStop = False
         '
-        'chbLogSendFiles2
+        'CheckBoDettagli9
         '
-        resources.ApplyResources(Me.chbLogSendFiles2, "chbLogSendFiles2")
-        Me.chbLogSendFiles2.Name = "chbLogSendFiles2"
-        Me.chbLogSendFiles2.UseVisualStyleBackColor = True
+        resources.ApplyResources(Me.CheckBoDettagli9, "CheckBoDettagli9")
+        Me.CheckBoDettagli9.Name = "CheckBoDettagli9"
+        Me.CheckBoDettagli9.UseVisualStyleBackColor = True
         '
-        'chbLogCreateFiles2
+        'CheckBoDettagli8
         '
-        resources.ApplyResources(Me.chbLogCreateFiles2, "chbLogCreateFiles2")
-        Me.chbLogCreateFiles2.Name = "chbLogCreateFiles2"
-        Me.chbLogCreateFiles2.UseVisualStyleBackColor = True
+        resources.ApplyResources(Me.CheckBoDettagli8, "CheckBoDettagli8")
+        Me.CheckBoDettagli8.Name = "CheckBoDettagli8"
+        Me.CheckBoDettagli8.UseVisualStyleBackColor = True
         '
-        'chbLogError2
+        'CheckBoDettagli7
         '
-        resources.ApplyResources(Me.chbLogError2, "chbLogError2")
-        Me.chbLogError2.Name = "chbLogError2"
-        Me.chbLogError2.UseVisualStyleBackColor = True
+        resources.ApplyResources(Me.CheckBoDettagli7, "CheckBoDettagli7")
+        Me.CheckBoDettagli7.Name = "CheckBoDettagli7"
+        Me.CheckBoDettagli7.UseVisualStyleBackColor = True
         '
-        'chbLogReceiveFiles2
+        'CheckBoDettagli6
         '
-        resources.ApplyResources(Me.chbLogReceiveFiles2, "chbLogReceiveFiles2")
-        Me.chbLogReceiveFiles2.Name = "chbLogReceiveFiles2"
-        Me.chbLogReceiveFiles2.UseVisualStyleBackColor = True
+        resources.ApplyResources(Me.CheckBoDettagli6, "CheckBoDettagli6")
+        Me.CheckBoDettagli6.Name = "CheckBoDettagli6"
+        Me.CheckBoDettagli6.UseVisualStyleBackColor = True
         '
-        'chbLogCreateFiles1
+        'CheckBoDettagli5
         '
-        resources.ApplyResources(Me.chbLogCreateFiles1, "chbLogCreateFiles1")
-        Me.chbLogCreateFiles1.Name = "chbLogCreateFiles1"
-        Me.chbLogCreateFiles1.UseVisualStyleBackColor = True
+        resources.ApplyResources(Me.CheckBoDettagli5, "CheckBoDettagli5")
+        Me.CheckBoDettagli5.Name = "CheckBoDettagli5"
+        Me.CheckBoDettagli5.UseVisualStyleBackColor = True
         '
-        'chbLogError1
+        'CheckBoDettagli4
         '
-        resources.ApplyResources(Me.chbLogError1, "chbLogError1")
-        Me.chbLogError1.Name = "chbLogError1"
-        Me.chbLogError1.UseVisualStyleBackColor = True
+        resources.ApplyResources(Me.CheckBoDettagli4, "CheckBoDettagli4")
+        Me.CheckBoDettagli4.Name = "CheckBoDettagli4"
+        Me.CheckBoDettagli4.UseVisualStyleBackColor = True
         '
-        'chbLogSendFiles1
+        'CheckBoDettagli3
         '
-        resources.ApplyResources(Me.chbLogSendFiles1, "chbLogSendFiles1")
-        Me.chbLogSendFiles1.Name = "chbLogSendFiles1"
-        Me.chbLogSendFiles1.UseVisualStyleBackColor = True
+        resources.ApplyResources(Me.CheckBoDettagli3, "CheckBoDettagli3")
+        Me.CheckBoDettagli3.Name = "CheckBoDettagli3"
+        Me.CheckBoDettagli3.UseVisualStyleBackColor = True
         '
-        'chbLogReceiveFiles1
+        'CheckBoDettagli1
         '
-        resources.ApplyResources(Me.chbLogReceiveFiles1, "chbLogReceiveFiles1")
-        Me.chbLogReceiveFiles1.Name = "chbLogReceiveFiles1"
-        Me.chbLogReceiveFiles1.UseVisualStyleBackColor = True
+        resources.ApplyResources(Me.CheckBoDettagli1, "CheckBoDettagli1")
+        Me.CheckBoDettagli1.Name = "CheckBoDettagli1"
+        Me.CheckBoDettagli1.UseVisualStyleBackColor = True
         '
-        'CheckBox3
+        'CheckBoDettagli2
         '
-        resources.ApplyResources(Me.CheckBox3, "CheckBox3")
-        Me.CheckBox3.Name = "CheckBox3"
-        Me.CheckBox3.UseVisualStyleBackColor = True
+        resources.ApplyResources(Me.CheckBoDettagli2, "CheckBoDettagli2")
+        Me.CheckBoDettagli2.Name = "CheckBoDettagli2"
+        Me.CheckBoDettagli2.UseVisualStyleBackColor = True
         '
-        'CheckBox4
+        'CheckBoDettagli0
         '
-        resources.ApplyResources(Me.CheckBox4, "CheckBox4")
-        Me.CheckBox4.Name = "CheckBox4"
-        Me.CheckBox4.UseVisualStyleBackColor = True
+        resources.ApplyResources(Me.CheckBoDettagli0, "CheckBoDettagli0")
+        Me.CheckBoDettagli0.Name = "CheckBoDettagli0"
+        Me.CheckBoDettagli0.UseVisualStyleBackColor = True
         '
-        'GroupBox10
+        'GroupBoxAlarms
         '
-        Me.GroupBox10.Controls.Add(Me.chbLogArchivePeriod)
-        Me.GroupBox10.Controls.Add(Me.chbLogFuelTanks)
-        Me.GroupBox10.Controls.Add(Me.Label45)
-        Me.GroupBox10.Controls.Add(Me.txtLogArchivePeriod)
-        Me.GroupBox10.Controls.Add(Me.Label44)
-        Me.GroupBox10.Controls.Add(Me.chbLogContract)
-        Me.GroupBox10.Controls.Add(Me.Label43)
-        Me.GroupBox10.Controls.Add(Me.txtLogFuelTanks)
-        Me.GroupBox10.Controls.Add(Me.Label42)
-        Me.GroupBox10.Controls.Add(Me.chbLogProcessingCycle)
-        resources.ApplyResources(Me.GroupBox10, "GroupBox10")
-        Me.GroupBox10.Name = "GroupBox10"
-        Me.GroupBox10.TabStop = False
+        Me.GroupBoxAlarms.Controls.Add(Me.cbCheckNotifyAckedAlarms)
+        Me.GroupBoxAlarms.Controls.Add(Me.cbIgnoreOldAlarms)
+        Me.GroupBoxAlarms.Controls.Add(Me.LabelDelayMinutes)
+        Me.GroupBoxAlarms.Controls.Add(Me.TextNotifyDelay)
+        Me.GroupBoxAlarms.Controls.Add(Me.LabelNotifyDelay)
+        Me.GroupBoxAlarms.Controls.Add(Me.CheckNotifyOff)
+        Me.GroupBoxAlarms.Controls.Add(Me.LabelTimeoutMinutes)
+        Me.GroupBoxAlarms.Controls.Add(Me.TextNotifyTimeout)
+        Me.GroupBoxAlarms.Controls.Add(Me.LabelNotifyTimeout)
+        Me.GroupBoxAlarms.Controls.Add(Me.CheckNotifyAck)
+        resources.ApplyResources(Me.GroupBoxAlarms, "GroupBoxAlarms")
+        Me.GroupBoxAlarms.Name = "GroupBoxAlarms"
+        Me.GroupBoxAlarms.TabStop = False
         '
-        'chbLogArchivePeriod
+        'cbCheckNotifyAckedAlarms
         '
-        resources.ApplyResources(Me.chbLogArchivePeriod, "chbLogArchivePeriod")
-        Me.chbLogArchivePeriod.Name = "chbLogArchivePeriod"
-        Me.chbLogArchivePeriod.UseVisualStyleBackColor = True
+        resources.ApplyResources(Me.cbCheckNotifyAckedAlarms, "cbCheckNotifyAckedAlarms")
+        Me.cbCheckNotifyAckedAlarms.Name = "cbCheckNotifyAckedAlarms"
+        Me.cbCheckNotifyAckedAlarms.UseVisualStyleBackColor = True
         '
-        'chbLogFuelTanks
+        'cbIgnoreOldAlarms
         '
-        resources.ApplyResources(Me.chbLogFuelTanks, "chbLogFuelTanks")
-        Me.chbLogFuelTanks.Name = "chbLogFuelTanks"
-        Me.chbLogFuelTanks.UseVisualStyleBackColor = True
+        resources.ApplyResources(Me.cbIgnoreOldAlarms, "cbIgnoreOldAlarms")
+        Me.cbIgnoreOldAlarms.Name = "cbIgnoreOldAlarms"
+        Me.cbIgnoreOldAlarms.UseVisualStyleBackColor = True
         '
-        'Label45
+        'LabelDelayMinutes
         '
-        resources.ApplyResources(Me.Label45, "Label45")
-        Me.Label45.Name = "Label45"
+        resources.ApplyResources(Me.LabelDelayMinutes, "LabelDelayMinutes")
+        Me.LabelDelayMinutes.Name = "LabelDelayMinutes"
         '
-        'txtLogArchivePeriod
+        'TextNotifyDelay
         '
-        resources.ApplyResources(Me.txtLogArchivePeriod, "txtLogArchivePeriod")
-        Me.txtLogArchivePeriod.Name = "txtLogArchivePeriod"
+        resources.ApplyResources(Me.TextNotifyDelay, "TextNotifyDelay")
+        Me.TextNotifyDelay.Name = "TextNotifyDelay"
         '
-        'Label44
+        'LabelNotifyDelay
         '
-        resources.ApplyResources(Me.Label44, "Label44")
-        Me.Label44.Name = "Label44"
+        resources.ApplyResources(Me.LabelNotifyDelay, "LabelNotifyDelay")
+        Me.LabelNotifyDelay.Name = "LabelNotifyDelay"
         '
-        'chbLogContract
+        'CheckNotifyOff
         '
-        resources.ApplyResources(Me.chbLogContract, "chbLogContract")
-        Me.chbLogContract.Name = "chbLogContract"
-        Me.chbLogContract.UseVisualStyleBackColor = True
+        resources.ApplyResources(Me.CheckNotifyOff, "CheckNotifyOff")
+        Me.CheckNotifyOff.Name = "CheckNotifyOff"
+        Me.CheckNotifyOff.UseVisualStyleBackColor = True
         '
-        'Label43
+        'LabelTimeoutMinutes
         '
-        resources.ApplyResources(Me.Label43, "Label43")
-        Me.Label43.Name = "Label43"
+        resources.ApplyResources(Me.LabelTimeoutMinutes, "LabelTimeoutMinutes")
+        Me.LabelTimeoutMinutes.Name = "LabelTimeoutMinutes"
         '
-        'txtLogFuelTanks
+        'TextNotifyTimeout
         '
-        resources.ApplyResources(Me.txtLogFuelTanks, "txtLogFuelTanks")
-        Me.txtLogFuelTanks.Name = "txtLogFuelTanks"
+        resources.ApplyResources(Me.TextNotifyTimeout, "TextNotifyTimeout")
+        Me.TextNotifyTimeout.Name = "TextNotifyTimeout"
         '
-        'Label42
+        'LabelNotifyTimeout
         '
-        resources.ApplyResources(Me.Label42, "Label42")
-        Me.Label42.Name = "Label42"
+        resources.ApplyResources(Me.LabelNotifyTimeout, "LabelNotifyTimeout")
+        Me.LabelNotifyTimeout.Name = "LabelNotifyTimeout"
         '
-        'chbLogProcessingCycle
+        'CheckNotifyAck
         '
-        resources.ApplyResources(Me.chbLogProcessingCycle, "chbLogProcessingCycle")
-        Me.chbLogProcessingCycle.Name = "chbLogProcessingCycle"
-        Me.chbLogProcessingCycle.UseVisualStyleBackColor = True
+        resources.ApplyResources(Me.CheckNotifyAck, "CheckNotifyAck")
+        Me.CheckNotifyAck.Name = "CheckNotifyAck"
+        Me.CheckNotifyAck.UseVisualStyleBackColor = True
         '
-        'TabPage4
+        'TabPageAlarmServers
         '
-        Me.TabPage4.Controls.Add(Me.GroupBox11)
-        Me.TabPage4.Controls.Add(Me.Button1)
-        Me.TabPage4.Controls.Add(Me.Button2)
-        Me.TabPage4.Controls.Add(Me.Button3)
-        Me.TabPage4.Controls.Add(Me.Label28)
-        Me.TabPage4.Controls.Add(Me.ListView1)
-        resources.ApplyResources(Me.TabPage4, "TabPage4")
-        Me.TabPage4.Name = "TabPage4"
-        Me.TabPage4.UseVisualStyleBackColor = True
+        Me.TabPageAlarmServers.Controls.Add(Me.GroupBoxRedundancy)
+        Me.TabPageAlarmServers.Controls.Add(Me.ButtonEdit)
+        Me.TabPageAlarmServers.Controls.Add(Me.ButtonRemove)
+        Me.TabPageAlarmServers.Controls.Add(Me.ButtonAdd)
+        Me.TabPageAlarmServers.Controls.Add(Me.LabelClusters)
+        Me.TabPageAlarmServers.Controls.Add(Me.ListViewClusters)
+        resources.ApplyResources(Me.TabPageAlarmServers, "TabPageAlarmServers")
+        Me.TabPageAlarmServers.Name = "TabPageAlarmServers"
+        Me.TabPageAlarmServers.UseVisualStyleBackColor = True
         '
-        'GroupBox11
+        'GroupBoxRedundancy
         '
-        Me.GroupBox11.Controls.Add(Me.GroupBox12)
-        Me.GroupBox11.Controls.Add(Me.GroupBox13)
-        Me.GroupBox11.Controls.Add(Me.CheckBox7)
-        Me.GroupBox11.Controls.Add(Me.CheckBox8)
-        Me.GroupBox11.Controls.Add(Me.CheckBox9)
-        resources.ApplyResources(Me.GroupBox11, "GroupBox11")
-        Me.GroupBox11.Name = "GroupBox11"
-        Me.GroupBox11.TabStop = False
+        Me.GroupBoxRedundancy.Controls.Add(Me.GroupBoxStandbyServer)
+        Me.GroupBoxRedundancy.Controls.Add(Me.GroupBoxPrimaryServer)
+        Me.GroupBoxRedundancy.Controls.Add(Me.CheckSendOnlyFromActive)
+        Me.GroupBoxRedundancy.Controls.Add(Me.CheckEnableSwitchBack)
+        Me.GroupBoxRedundancy.Controls.Add(Me.CheckEnableRedundancy)
+        resources.ApplyResources(Me.GroupBoxRedundancy, "GroupBoxRedundancy")
+        Me.GroupBoxRedundancy.Name = "GroupBoxRedundancy"
+        Me.GroupBoxRedundancy.TabStop = False
         '
-        'GroupBox12
+        'GroupBoxStandbyServer
         '
-        Me.GroupBox12.Controls.Add(Me.Label11)
-        Me.GroupBox12.Controls.Add(Me.Label12)
-        Me.GroupBox12.Controls.Add(Me.Label13)
-        Me.GroupBox12.Controls.Add(Me.TextBox5)
-        Me.GroupBox12.Controls.Add(Me.Label14)
-        Me.GroupBox12.Controls.Add(Me.Label15)
-        Me.GroupBox12.Controls.Add(Me.Label16)
-        Me.GroupBox12.Controls.Add(Me.Label17)
-        Me.GroupBox12.Controls.Add(Me.TextBox6)
-        Me.GroupBox12.Controls.Add(Me.TextBox7)
-        Me.GroupBox12.Controls.Add(Me.TextBox8)
-        Me.GroupBox12.Controls.Add(Me.TextBox9)
-        Me.GroupBox12.Controls.Add(Me.TextBox10)
-        Me.GroupBox12.Controls.Add(Me.CheckBox5)
-        resources.ApplyResources(Me.GroupBox12, "GroupBox12")
-        Me.GroupBox12.Name = "GroupBox12"
-        Me.GroupBox12.TabStop = False
+        Me.GroupBoxStandbyServer.Controls.Add(Me.LabelPoint6)
+        Me.GroupBoxStandbyServer.Controls.Add(Me.LabelPoint5)
+        Me.GroupBoxStandbyServer.Controls.Add(Me.LabelPoint4)
+        Me.GroupBoxStandbyServer.Controls.Add(Me.IPStandby4)
+        Me.GroupBoxStandbyServer.Controls.Add(Me.LabelTCPIPS)
+        Me.GroupBoxStandbyServer.Controls.Add(Me.LabelCitectPasswordS)
+        Me.GroupBoxStandbyServer.Controls.Add(Me.LabelCitectUsernameS)
+        Me.GroupBoxStandbyServer.Controls.Add(Me.Label23)
+        Me.GroupBoxStandbyServer.Controls.Add(Me.txtStandbyPassword)
+        Me.GroupBoxStandbyServer.Controls.Add(Me.txtStandbyUsername)
+        Me.GroupBoxStandbyServer.Controls.Add(Me.IPStandby3)
+        Me.GroupBoxStandbyServer.Controls.Add(Me.IPStandby2)
+        Me.GroupBoxStandbyServer.Controls.Add(Me.IPStandby1)
+        Me.GroupBoxStandbyServer.Controls.Add(Me.CheckStandbyLocal)
+        resources.ApplyResources(Me.GroupBoxStandbyServer, "GroupBoxStandbyServer")
+        Me.GroupBoxStandbyServer.Name = "GroupBoxStandbyServer"
+        Me.GroupBoxStandbyServer.TabStop = False
         '
-        'Label11
+        'LabelPoint6
         '
-        resources.ApplyResources(Me.Label11, "Label11")
-        Me.Label11.Name = "Label11"
+        resources.ApplyResources(Me.LabelPoint6, "LabelPoint6")
+        Me.LabelPoint6.Name = "LabelPoint6"
         '
-        'Label12
+        'LabelPoint5
         '
-        resources.ApplyResources(Me.Label12, "Label12")
-        Me.Label12.Name = "Label12"
+        resources.ApplyResources(Me.LabelPoint5, "LabelPoint5")
+        Me.LabelPoint5.Name = "LabelPoint5"
         '
-        'Label13
+        'LabelPoint4
         '
-        resources.ApplyResources(Me.Label13, "Label13")
-        Me.Label13.Name = "Label13"
+        resources.ApplyResources(Me.LabelPoint4, "LabelPoint4")
+        Me.LabelPoint4.Name = "LabelPoint4"
         '
-        'TextBox5
+        'IPStandby4
         '
-        resources.ApplyResources(Me.TextBox5, "TextBox5")
-        Me.TextBox5.Name = "TextBox5"
+        resources.ApplyResources(Me.IPStandby4, "IPStandby4")
+        Me.IPStandby4.Name = "IPStandby4"
         '
-        'Label14
+        'LabelTCPIPS
         '
-        resources.ApplyResources(Me.Label14, "Label14")
-        Me.Label14.Name = "Label14"
+        resources.ApplyResources(Me.LabelTCPIPS, "LabelTCPIPS")
+        Me.LabelTCPIPS.Name = "LabelTCPIPS"
         '
-        'Label15
+        'LabelCitectPasswordS
         '
-        resources.ApplyResources(Me.Label15, "Label15")
-        Me.Label15.Name = "Label15"
+        resources.ApplyResources(Me.LabelCitectPasswordS, "LabelCitectPasswordS")
+        Me.LabelCitectPasswordS.Name = "LabelCitectPasswordS"
         '
-        'Label16
+        'LabelCitectUsernameS
         '
-        resources.ApplyResources(Me.Label16, "Label16")
-        Me.Label16.Name = "Label16"
+        resources.ApplyResources(Me.LabelCitectUsernameS, "LabelCitectUsernameS")
+        Me.LabelCitectUsernameS.Name = "LabelCitectUsernameS"
         '
-        'Label17
+        'Label23
         '
-        resources.ApplyResources(Me.Label17, "Label17")
-        Me.Label17.Name = "Label17"
+        resources.ApplyResources(Me.Label23, "Label23")
+        Me.Label23.Name = "Label23"
         '
-        'TextBox6
+        'txtStandbyPassword
         '
-        resources.ApplyResources(Me.TextBox6, "TextBox6")
-        Me.TextBox6.Name = "TextBox6"
+        resources.ApplyResources(Me.txtStandbyPassword, "txtStandbyPassword")
+        Me.txtStandbyPassword.Name = "txtStandbyPassword"
         '
-        'TextBox7
+        'txtStandbyUsername
         '
-        resources.ApplyResources(Me.TextBox7, "TextBox7")
-        Me.TextBox7.Name = "TextBox7"
+        resources.ApplyResources(Me.txtStandbyUsername, "txtStandbyUsername")
+        Me.txtStandbyUsername.Name = "txtStandbyUsername"
         '
-        'TextBox8
+        'IPStandby3
         '
-        resources.ApplyResources(Me.TextBox8, "TextBox8")
-        Me.TextBox8.Name = "TextBox8"
+        resources.ApplyResources(Me.IPStandby3, "IPStandby3")
+        Me.IPStandby3.Name = "IPStandby3"
         '
-        'TextBox9
+        'IPStandby2
         '
-        resources.ApplyResources(Me.TextBox9, "TextBox9")
-        Me.TextBox9.Name = "TextBox9"
+        resources.ApplyResources(Me.IPStandby2, "IPStandby2")
+        Me.IPStandby2.Name = "IPStandby2"
         '
-        'TextBox10
+        'IPStandby1
         '
-        resources.ApplyResources(Me.TextBox10, "TextBox10")
-        Me.TextBox10.Name = "TextBox10"
+        resources.ApplyResources(Me.IPStandby1, "IPStandby1")
+        Me.IPStandby1.Name = "IPStandby1"
         '
-        'CheckBox5
+        'CheckStandbyLocal
         '
-        resources.ApplyResources(Me.CheckBox5, "CheckBox5")
-        Me.CheckBox5.Name = "CheckBox5"
-        Me.CheckBox5.UseVisualStyleBackColor = True
+        resources.ApplyResources(Me.CheckStandbyLocal, "CheckStandbyLocal")
+        Me.CheckStandbyLocal.Name = "CheckStandbyLocal"
+        Me.CheckStandbyLocal.UseVisualStyleBackColor = True
         '
-        'GroupBox13
+        'GroupBoxPrimaryServer
         '
-        Me.GroupBox13.Controls.Add(Me.Label20)
-        Me.GroupBox13.Controls.Add(Me.TextBox11)
-        Me.GroupBox13.Controls.Add(Me.Label21)
-        Me.GroupBox13.Controls.Add(Me.Label24)
-        Me.GroupBox13.Controls.Add(Me.Label25)
-        Me.GroupBox13.Controls.Add(Me.Label26)
-        Me.GroupBox13.Controls.Add(Me.Label27)
-        Me.GroupBox13.Controls.Add(Me.TextBox12)
-        Me.GroupBox13.Controls.Add(Me.TextBox13)
-        Me.GroupBox13.Controls.Add(Me.TextBox14)
-        Me.GroupBox13.Controls.Add(Me.TextBox15)
-        Me.GroupBox13.Controls.Add(Me.TextBox16)
-        Me.GroupBox13.Controls.Add(Me.CheckBox6)
-        resources.ApplyResources(Me.GroupBox13, "GroupBox13")
-        Me.GroupBox13.Name = "GroupBox13"
-        Me.GroupBox13.TabStop = False
+        Me.GroupBoxPrimaryServer.Controls.Add(Me.LabelPoint3)
+        Me.GroupBoxPrimaryServer.Controls.Add(Me.IPPrimary4)
+        Me.GroupBoxPrimaryServer.Controls.Add(Me.LabelPoint2)
+        Me.GroupBoxPrimaryServer.Controls.Add(Me.LabelPoint1)
+        Me.GroupBoxPrimaryServer.Controls.Add(Me.LabelCitectPasswordP)
+        Me.GroupBoxPrimaryServer.Controls.Add(Me.LabelCitectUsernameP)
+        Me.GroupBoxPrimaryServer.Controls.Add(Me.LabelTCPIPP)
+        Me.GroupBoxPrimaryServer.Controls.Add(Me.txtPrimaryPassword)
+        Me.GroupBoxPrimaryServer.Controls.Add(Me.txtPrimaryUsername)
+        Me.GroupBoxPrimaryServer.Controls.Add(Me.IPPrimary3)
+        Me.GroupBoxPrimaryServer.Controls.Add(Me.IPPrimary2)
+        Me.GroupBoxPrimaryServer.Controls.Add(Me.IPPrimary1)
+        Me.GroupBoxPrimaryServer.Controls.Add(Me.CheckPrimaryLocal)
+        resources.ApplyResources(Me.GroupBoxPrimaryServer, "GroupBoxPrimaryServer")
+        Me.GroupBoxPrimaryServer.Name = "GroupBoxPrimaryServer"
+        Me.GroupBoxPrimaryServer.TabStop = False
         '
-        'Label20
+        'LabelPoint3
         '
-        resources.ApplyResources(Me.Label20, "Label20")
-        Me.Label20.Name = "Label20"
+        resources.ApplyResources(Me.LabelPoint3, "LabelPoint3")
+        Me.LabelPoint3.Name = "LabelPoint3"
         '
-        'TextBox11
+        'IPPrimary4
         '
-        resources.ApplyResources(Me.TextBox11, "TextBox11")
-        Me.TextBox11.Name = "TextBox11"
+        resources.ApplyResources(Me.IPPrimary4, "IPPrimary4")
+        Me.IPPrimary4.Name = "IPPrimary4"
         '
-        'Label21
+        'LabelPoint2
         '
-        resources.ApplyResources(Me.Label21, "Label21")
-        Me.Label21.Name = "Label21"
+        resources.ApplyResources(Me.LabelPoint2, "LabelPoint2")
+        Me.LabelPoint2.Name = "LabelPoint2"
         '
-        'Label24
+        'LabelPoint1
         '
-        resources.ApplyResources(Me.Label24, "Label24")
-        Me.Label24.Name = "Label24"
+        resources.ApplyResources(Me.LabelPoint1, "LabelPoint1")
+        Me.LabelPoint1.Name = "LabelPoint1"
         '
-        'Label25
+        'LabelCitectPasswordP
         '
-        resources.ApplyResources(Me.Label25, "Label25")
-        Me.Label25.Name = "Label25"
+        resources.ApplyResources(Me.LabelCitectPasswordP, "LabelCitectPasswordP")
+        Me.LabelCitectPasswordP.Name = "LabelCitectPasswordP"
         '
-        'Label26
+        'LabelCitectUsernameP
         '
-        resources.ApplyResources(Me.Label26, "Label26")
-        Me.Label26.Name = "Label26"
+        resources.ApplyResources(Me.LabelCitectUsernameP, "LabelCitectUsernameP")
+        Me.LabelCitectUsernameP.Name = "LabelCitectUsernameP"
         '
-        'Label27
+        'LabelTCPIPP
         '
-        resources.ApplyResources(Me.Label27, "Label27")
-        Me.Label27.Name = "Label27"
+        resources.ApplyResources(Me.LabelTCPIPP, "LabelTCPIPP")
+        Me.LabelTCPIPP.Name = "LabelTCPIPP"
         '
-        'TextBox12
+        'txtPrimaryPassword
         '
-        resources.ApplyResources(Me.TextBox12, "TextBox12")
-        Me.TextBox12.Name = "TextBox12"
+        resources.ApplyResources(Me.txtPrimaryPassword, "txtPrimaryPassword")
+        Me.txtPrimaryPassword.Name = "txtPrimaryPassword"
         '
-        'TextBox13
+        'txtPrimaryUsername
         '
-        resources.ApplyResources(Me.TextBox13, "TextBox13")
-        Me.TextBox13.Name = "TextBox13"
+        resources.ApplyResources(Me.txtPrimaryUsername, "txtPrimaryUsername")
+        Me.txtPrimaryUsername.Name = "txtPrimaryUsername"
         '
-        'TextBox14
+        'IPPrimary3
         '
-        resources.ApplyResources(Me.TextBox14, "TextBox14")
-        Me.TextBox14.Name = "TextBox14"
+        resources.ApplyResources(Me.IPPrimary3, "IPPrimary3")
+        Me.IPPrimary3.Name = "IPPrimary3"
         '
-        'TextBox15
+        'IPPrimary2
         '
-        resources.ApplyResources(Me.TextBox15, "TextBox15")
-        Me.TextBox15.Name = "TextBox15"
+        resources.ApplyResources(Me.IPPrimary2, "IPPrimary2")
+        Me.IPPrimary2.Name = "IPPrimary2"
         '
-        'TextBox16
+        'IPPrimary1
         '
-        resources.ApplyResources(Me.TextBox16, "TextBox16")
-        Me.TextBox16.Name = "TextBox16"
+        resources.ApplyResources(Me.IPPrimary1, "IPPrimary1")
+        Me.IPPrimary1.Name = "IPPrimary1"
         '
-        'CheckBox6
+        'CheckPrimaryLocal
         '
-        resources.ApplyResources(Me.CheckBox6, "CheckBox6")
-        Me.CheckBox6.Name = "CheckBox6"
-        Me.CheckBox6.UseVisualStyleBackColor = True
+        resources.ApplyResources(Me.CheckPrimaryLocal, "CheckPrimaryLocal")
+        Me.CheckPrimaryLocal.Name = "CheckPrimaryLocal"
+        Me.CheckPrimaryLocal.UseVisualStyleBackColor = True
         '
-        'CheckBox7
+        'CheckSendOnlyFromActive
         '
-        resources.ApplyResources(Me.CheckBox7, "CheckBox7")
-        Me.CheckBox7.Name = "CheckBox7"
-        Me.CheckBox7.UseVisualStyleBackColor = True
+        resources.ApplyResources(Me.CheckSendOnlyFromActive, "CheckSendOnlyFromActive")
+        Me.CheckSendOnlyFromActive.Name = "CheckSendOnlyFromActive"
+        Me.CheckSendOnlyFromActive.UseVisualStyleBackColor = True
         '
-        'CheckBox8
+        'CheckEnableSwitchBack
         '
-        resources.ApplyResources(Me.CheckBox8, "CheckBox8")
-        Me.CheckBox8.Name = "CheckBox8"
-        Me.CheckBox8.UseVisualStyleBackColor = True
+        resources.ApplyResources(Me.CheckEnableSwitchBack, "CheckEnableSwitchBack")
+        Me.CheckEnableSwitchBack.Name = "CheckEnableSwitchBack"
+        Me.CheckEnableSwitchBack.UseVisualStyleBackColor = True
         '
-        'CheckBox9
+        'CheckEnableRedundancy
         '
-        resources.ApplyResources(Me.CheckBox9, "CheckBox9")
-        Me.CheckBox9.Name = "CheckBox9"
-        Me.CheckBox9.UseVisualStyleBackColor = True
+        resources.ApplyResources(Me.CheckEnableRedundancy, "CheckEnableRedundancy")
+        Me.CheckEnableRedundancy.Name = "CheckEnableRedundancy"
+        Me.CheckEnableRedundancy.UseVisualStyleBackColor = True
         '
-        'Button1
+        'ButtonEdit
         '
-        resources.ApplyResources(Me.Button1, "Button1")
-        Me.Button1.Name = "Button1"
-        Me.Button1.UseVisualStyleBackColor = True
+        resources.ApplyResources(Me.ButtonEdit, "ButtonEdit")
+        Me.ButtonEdit.Name = "ButtonEdit"
+        Me.ButtonEdit.UseVisualStyleBackColor = True
         '
-        'Button2
+        'ButtonRemove
         '
-        resources.ApplyResources(Me.Button2, "Button2")
-        Me.Button2.Name = "Button2"
-        Me.Button2.UseVisualStyleBackColor = True
+        resources.ApplyResources(Me.ButtonRemove, "ButtonRemove")
+        Me.ButtonRemove.Name = "ButtonRemove"
+        Me.ButtonRemove.UseVisualStyleBackColor = True
         '
-        'Button3
+        'ButtonAdd
         '
-        resources.ApplyResources(Me.Button3, "Button3")
-        Me.Button3.Name = "Button3"
-        Me.Button3.UseVisualStyleBackColor = True
+        resources.ApplyResources(Me.ButtonAdd, "ButtonAdd")
+        Me.ButtonAdd.Name = "ButtonAdd"
+        Me.ButtonAdd.UseVisualStyleBackColor = True
         '
-        'Label28
+        'LabelClusters
         '
-        resources.ApplyResources(Me.Label28, "Label28")
-        Me.Label28.Name = "Label28"
+        resources.ApplyResources(Me.LabelClusters, "LabelClusters")
+        Me.LabelClusters.Name = "LabelClusters"
         '
-        'ListView1
+        'ListViewClusters
         '
-        Me.ListView1.FullRowSelect = True
-        resources.ApplyResources(Me.ListView1, "ListView1")
-        Me.ListView1.MultiSelect = False
-        Me.ListView1.Name = "ListView1"
-        Me.ListView1.ShowGroups = False
-        Me.ListView1.UseCompatibleStateImageBehavior = False
-        Me.ListView1.View = System.Windows.Forms.View.List
+        Me.ListViewClusters.FullRowSelect = True
+        resources.ApplyResources(Me.ListViewClusters, "ListViewClusters")
+        Me.ListViewClusters.MultiSelect = False
+        Me.ListViewClusters.Name = "ListViewClusters"
+        Me.ListViewClusters.ShowGroups = False
+        Me.ListViewClusters.UseCompatibleStateImageBehavior = False
+        Me.ListViewClusters.View = System.Windows.Forms.View.List
         '
-        'TabPage5
+        'TabPageSerialPort
         '
-        Me.TabPage5.Controls.Add(Me.GroupBox14)
-        resources.ApplyResources(Me.TabPage5, "TabPage5")
-        Me.TabPage5.Name = "TabPage5"
-        Me.TabPage5.UseVisualStyleBackColor = True
+        Me.TabPageSerialPort.Controls.Add(Me.GroupBoxSerial)
+        resources.ApplyResources(Me.TabPageSerialPort, "TabPageSerialPort")
+        Me.TabPageSerialPort.Name = "TabPageSerialPort"
+        Me.TabPageSerialPort.UseVisualStyleBackColor = True
         '
-        'GroupBox14
+        'GroupBoxSerial
         '
-        Me.GroupBox14.Controls.Add(Me.Label29)
-        Me.GroupBox14.Controls.Add(Me.CheckBox10)
-        Me.GroupBox14.Controls.Add(Me.ComboBox1)
-        Me.GroupBox14.Controls.Add(Me.Label30)
-        Me.GroupBox14.Controls.Add(Me.ComboBox2)
-        Me.GroupBox14.Controls.Add(Me.Label31)
-        Me.GroupBox14.Controls.Add(Me.ComboBox3)
-        Me.GroupBox14.Controls.Add(Me.Label32)
-        Me.GroupBox14.Controls.Add(Me.Label33)
-        Me.GroupBox14.Controls.Add(Me.ComboBox4)
-        Me.GroupBox14.Controls.Add(Me.Label34)
-        Me.GroupBox14.Controls.Add(Me.ComboBox5)
-        Me.GroupBox14.Controls.Add(Me.Label36)
-        Me.GroupBox14.Controls.Add(Me.ComboBox6)
-        Me.GroupBox14.Controls.Add(Me.Label37)
-        Me.GroupBox14.Controls.Add(Me.CheckBox11)
-        resources.ApplyResources(Me.GroupBox14, "GroupBox14")
-        Me.GroupBox14.Name = "GroupBox14"
-        Me.GroupBox14.TabStop = False
+        Me.GroupBoxSerial.Controls.Add(Me.LabelDTREnable)
+        Me.GroupBoxSerial.Controls.Add(Me.CheckDTREnable)
+        Me.GroupBoxSerial.Controls.Add(Me.ComboPort)
+        Me.GroupBoxSerial.Controls.Add(Me.LabelStopBits)
+        Me.GroupBoxSerial.Controls.Add(Me.ComboStopBits)
+        Me.GroupBoxSerial.Controls.Add(Me.LabelBaudRate)
+        Me.GroupBoxSerial.Controls.Add(Me.ComboBaudRate)
+        Me.GroupBoxSerial.Controls.Add(Me.LabelPortNumber)
+        Me.GroupBoxSerial.Controls.Add(Me.LabelParity)
+        Me.GroupBoxSerial.Controls.Add(Me.ComboParity)
+        Me.GroupBoxSerial.Controls.Add(Me.LabelDatabits)
+        Me.GroupBoxSerial.Controls.Add(Me.ComboDataBits)
+        Me.GroupBoxSerial.Controls.Add(Me.LabelHandshaking)
+        Me.GroupBoxSerial.Controls.Add(Me.ComboHandShaking)
+        Me.GroupBoxSerial.Controls.Add(Me.LabelRTSEnable)
+        Me.GroupBoxSerial.Controls.Add(Me.CheckRTSEnable)
+        resources.ApplyResources(Me.GroupBoxSerial, "GroupBoxSerial")
+        Me.GroupBoxSerial.Name = "GroupBoxSerial"
+        Me.GroupBoxSerial.TabStop = False
         '
-        'Label29
+        'LabelDTREnable
         '
-        resources.ApplyResources(Me.Label29, "Label29")
-        Me.Label29.Name = "Label29"
+        resources.ApplyResources(Me.LabelDTREnable, "LabelDTREnable")
+        Me.LabelDTREnable.Name = "LabelDTREnable"
         '
-        'CheckBox10
+        'CheckDTREnable
         '
-        resources.ApplyResources(Me.CheckBox10, "CheckBox10")
-        Me.CheckBox10.Name = "CheckBox10"
-        Me.CheckBox10.UseVisualStyleBackColor = True
+        resources.ApplyResources(Me.CheckDTREnable, "CheckDTREnable")
+        Me.CheckDTREnable.Name = "CheckDTREnable"
+        Me.CheckDTREnable.UseVisualStyleBackColor = True
         '
-        'ComboBox1
+        'ComboPort
         '
-        Me.ComboBox1.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        resources.ApplyResources(Me.ComboBox1, "ComboBox1")
-        Me.ComboBox1.Name = "ComboBox1"
-        Me.ComboBox1.Sorted = True
+        Me.ComboPort.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        resources.ApplyResources(Me.ComboPort, "ComboPort")
+        Me.ComboPort.Name = "ComboPort"
+        Me.ComboPort.Sorted = True
         '
-        'Label30
+        'LabelStopBits
         '
-        resources.ApplyResources(Me.Label30, "Label30")
-        Me.Label30.Name = "Label30"
+        resources.ApplyResources(Me.LabelStopBits, "LabelStopBits")
+        Me.LabelStopBits.Name = "LabelStopBits"
         '
-        'ComboBox2
+        'ComboStopBits
         '
-        Me.ComboBox2.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.ComboBox2.FormattingEnabled = True
-        Me.ComboBox2.Items.AddRange(New Object() {resources.GetString("ComboBox2.Items"), resources.GetString("ComboBox2.Items1"), resources.GetString("ComboBox2.Items2")})
-        resources.ApplyResources(Me.ComboBox2, "ComboBox2")
-        Me.ComboBox2.Name = "ComboBox2"
+        Me.ComboStopBits.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.ComboStopBits.FormattingEnabled = True
+        Me.ComboStopBits.Items.AddRange(New Object() {resources.GetString("ComboStopBits.Items"), resources.GetString("ComboStopBits.Items1"), resources.GetString("ComboStopBits.Items2")})
+        resources.ApplyResources(Me.ComboStopBits, "ComboStopBits")
+        Me.ComboStopBits.Name = "ComboStopBits"
         '
-        'Label31
+        'LabelBaudRate
         '
-        resources.ApplyResources(Me.Label31, "Label31")
-        Me.Label31.Name = "Label31"
+        resources.ApplyResources(Me.LabelBaudRate, "LabelBaudRate")
+        Me.LabelBaudRate.Name = "LabelBaudRate"
         '
-        'ComboBox3
+        'ComboBaudRate
         '
-        Me.ComboBox3.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.ComboBox3.FormattingEnabled = True
-        Me.ComboBox3.Items.AddRange(New Object() {resources.GetString("ComboBox3.Items"), resources.GetString("ComboBox3.Items1"), resources.GetString("ComboBox3.Items2"), resources.GetString("ComboBox3.Items3"), resources.GetString("ComboBox3.Items4"), resources.GetString("ComboBox3.Items5"), resources.GetString("ComboBox3.Items6"), resources.GetString("ComboBox3.Items7"), resources.GetString("ComboBox3.Items8"), resources.GetString("ComboBox3.Items9"), resources.GetString("ComboBox3.Items10")})
-        resources.ApplyResources(Me.ComboBox3, "ComboBox3")
-        Me.ComboBox3.Name = "ComboBox3"
+        Me.ComboBaudRate.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.ComboBaudRate.FormattingEnabled = True
+        Me.ComboBaudRate.Items.AddRange(New Object() {resources.GetString("ComboBaudRate.Items"), resources.GetString("ComboBaudRate.Items1"), resources.GetString("ComboBaudRate.Items2"), resources.GetString("ComboBaudRate.Items3"), resources.GetString("ComboBaudRate.Items4"), resources.GetString("ComboBaudRate.Items5"), resources.GetString("ComboBaudRate.Items6"), resources.GetString("ComboBaudRate.Items7"), resources.GetString("ComboBaudRate.Items8"), resources.GetString("ComboBaudRate.Items9"), resources.GetString("ComboBaudRate.Items10")})
+        resources.ApplyResources(Me.ComboBaudRate, "ComboBaudRate")
+        Me.ComboBaudRate.Name = "ComboBaudRate"
         '
-        'Label32
+        'LabelPortNumber
         '
-        resources.ApplyResources(Me.Label32, "Label32")
-        Me.Label32.Name = "Label32"
+        resources.ApplyResources(Me.LabelPortNumber, "LabelPortNumber")
+        Me.LabelPortNumber.Name = "LabelPortNumber"
         '
-        'Label33
+        'LabelParity
         '
-        resources.ApplyResources(Me.Label33, "Label33")
-        Me.Label33.Name = "Label33"
+        resources.ApplyResources(Me.LabelParity, "LabelParity")
+        Me.LabelParity.Name = "LabelParity"
         '
-        'ComboBox4
+        'ComboParity
         '
-        Me.ComboBox4.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.ComboBox4.FormattingEnabled = True
-        Me.ComboBox4.Items.AddRange(New Object() {resources.GetString("ComboBox4.Items"), resources.GetString("ComboBox4.Items1"), resources.GetString("ComboBox4.Items2"), resources.GetString("ComboBox4.Items3"), resources.GetString("ComboBox4.Items4")})
-        resources.ApplyResources(Me.ComboBox4, "ComboBox4")
-        Me.ComboBox4.Name = "ComboBox4"
+        Me.ComboParity.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.ComboParity.FormattingEnabled = True
+        Me.ComboParity.Items.AddRange(New Object() {resources.GetString("ComboParity.Items"), resources.GetString("ComboParity.Items1"), resources.GetString("ComboParity.Items2"), resources.GetString("ComboParity.Items3"), resources.GetString("ComboParity.Items4")})
+        resources.ApplyResources(Me.ComboParity, "ComboParity")
+        Me.ComboParity.Name = "ComboParity"
         '
-        'Label34
+        'LabelDatabits
         '
-        resources.ApplyResources(Me.Label34, "Label34")
-        Me.Label34.Name = "Label34"
+        resources.ApplyResources(Me.LabelDatabits, "LabelDatabits")
+        Me.LabelDatabits.Name = "LabelDatabits"
         '
-        'ComboBox5
+        'ComboDataBits
         '
-        Me.ComboBox5.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.ComboBox5.FormattingEnabled = True
-        Me.ComboBox5.Items.AddRange(New Object() {resources.GetString("ComboBox5.Items"), resources.GetString("ComboBox5.Items1"), resources.GetString("ComboBox5.Items2"), resources.GetString("ComboBox5.Items3"), resources.GetString("ComboBox5.Items4")})
-        resources.ApplyResources(Me.ComboBox5, "ComboBox5")
-        Me.ComboBox5.Name = "ComboBox5"
+        Me.ComboDataBits.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.ComboDataBits.FormattingEnabled = True
+        Me.ComboDataBits.Items.AddRange(New Object() {resources.GetString("ComboDataBits.Items"), resources.GetString("ComboDataBits.Items1"), resources.GetString("ComboDataBits.Items2"), resources.GetString("ComboDataBits.Items3"), resources.GetString("ComboDataBits.Items4")})
+        resources.ApplyResources(Me.ComboDataBits, "ComboDataBits")
+        Me.ComboDataBits.Name = "ComboDataBits"
         '
-        'Label36
+        'LabelHandshaking
         '
-        resources.ApplyResources(Me.Label36, "Label36")
-        Me.Label36.Name = "Label36"
+        resources.ApplyResources(Me.LabelHandshaking, "LabelHandshaking")
+        Me.LabelHandshaking.Name = "LabelHandshaking"
         '
-        'ComboBox6
+        'ComboHandShaking
         '
-        Me.ComboBox6.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.ComboBox6.FormattingEnabled = True
-        Me.ComboBox6.Items.AddRange(New Object() {resources.GetString("ComboBox6.Items"), resources.GetString("ComboBox6.Items1"), resources.GetString("ComboBox6.Items2"), resources.GetString("ComboBox6.Items3")})
-        resources.ApplyResources(Me.ComboBox6, "ComboBox6")
-        Me.ComboBox6.Name = "ComboBox6"
+        Me.ComboHandShaking.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.ComboHandShaking.FormattingEnabled = True
+        Me.ComboHandShaking.Items.AddRange(New Object() {resources.GetString("ComboHandShaking.Items"), resources.GetString("ComboHandShaking.Items1"), resources.GetString("ComboHandShaking.Items2"), resources.GetString("ComboHandShaking.Items3")})
+        resources.ApplyResources(Me.ComboHandShaking, "ComboHandShaking")
+        Me.ComboHandShaking.Name = "ComboHandShaking"
         '
-        'Label37
+        'LabelRTSEnable
         '
-        resources.ApplyResources(Me.Label37, "Label37")
-        Me.Label37.Name = "Label37"
+        resources.ApplyResources(Me.LabelRTSEnable, "LabelRTSEnable")
+        Me.LabelRTSEnable.Name = "LabelRTSEnable"
         '
-        'CheckBox11
+        'CheckRTSEnable
         '
-        resources.ApplyResources(Me.CheckBox11, "CheckBox11")
-        Me.CheckBox11.Name = "CheckBox11"
-        Me.CheckBox11.UseVisualStyleBackColor = True
+        resources.ApplyResources(Me.CheckRTSEnable, "CheckRTSEnable")
+        Me.CheckRTSEnable.Name = "CheckRTSEnable"
+        Me.CheckRTSEnable.UseVisualStyleBackColor = True
         '
-        'TabPage7
+        'TabPageSMS
         '
-        Me.TabPage7.Controls.Add(Me.GroupBox15)
-        Me.TabPage7.Controls.Add(Me.GroupBox16)
-        resources.ApplyResources(Me.TabPage7, "TabPage7")
-        Me.TabPage7.Name = "TabPage7"
-        Me.TabPage7.UseVisualStyleBackColor = True
+        Me.TabPageSMS.Controls.Add(Me.GroupBoxModemRedundancy)
+        Me.TabPageSMS.Controls.Add(Me.GroupBoxSMS)
+        resources.ApplyResources(Me.TabPageSMS, "TabPageSMS")
+        Me.TabPageSMS.Name = "TabPageSMS"
+        Me.TabPageSMS.UseVisualStyleBackColor = True
         '
-        'GroupBox15
+        'GroupBoxModemRedundancy
         '
-        Me.GroupBox15.Controls.Add(Me.Label38)
-        Me.GroupBox15.Controls.Add(Me.Label39)
-        Me.GroupBox15.Controls.Add(Me.TextBox17)
-        Me.GroupBox15.Controls.Add(Me.Label40)
-        Me.GroupBox15.Controls.Add(Me.Label46)
-        Me.GroupBox15.Controls.Add(Me.TextBox18)
-        Me.GroupBox15.Controls.Add(Me.CheckBox12)
-        resources.ApplyResources(Me.GroupBox15, "GroupBox15")
-        Me.GroupBox15.Name = "GroupBox15"
-        Me.GroupBox15.TabStop = False
+        Me.GroupBoxModemRedundancy.Controls.Add(Me.Label38)
+        Me.GroupBoxModemRedundancy.Controls.Add(Me.Label39)
+        Me.GroupBoxModemRedundancy.Controls.Add(Me.TextModemRedundancyIP)
+        Me.GroupBoxModemRedundancy.Controls.Add(Me.Label40)
+        Me.GroupBoxModemRedundancy.Controls.Add(Me.Label46)
+        Me.GroupBoxModemRedundancy.Controls.Add(Me.TextModemRedundancyPort)
+        Me.GroupBoxModemRedundancy.Controls.Add(Me.CheckModemRedundancy)
+        resources.ApplyResources(Me.GroupBoxModemRedundancy, "GroupBoxModemRedundancy")
+        Me.GroupBoxModemRedundancy.Name = "GroupBoxModemRedundancy"
+        Me.GroupBoxModemRedundancy.TabStop = False
         '
         'Label38
         '
@@ -1119,10 +1119,10 @@ Partial Class frmParameter
         resources.ApplyResources(Me.Label39, "Label39")
         Me.Label39.Name = "Label39"
         '
-        'TextBox17
+        'TextModemRedundancyIP
         '
-        resources.ApplyResources(Me.TextBox17, "TextBox17")
-        Me.TextBox17.Name = "TextBox17"
+        resources.ApplyResources(Me.TextModemRedundancyIP, "TextModemRedundancyIP")
+        Me.TextModemRedundancyIP.Name = "TextModemRedundancyIP"
         '
         'Label40
         '
@@ -1134,542 +1134,542 @@ Partial Class frmParameter
         resources.ApplyResources(Me.Label46, "Label46")
         Me.Label46.Name = "Label46"
         '
-        'TextBox18
+        'TextModemRedundancyPort
         '
-        resources.ApplyResources(Me.TextBox18, "TextBox18")
-        Me.TextBox18.Name = "TextBox18"
+        resources.ApplyResources(Me.TextModemRedundancyPort, "TextModemRedundancyPort")
+        Me.TextModemRedundancyPort.Name = "TextModemRedundancyPort"
         '
-        'CheckBox12
+        'CheckModemRedundancy
         '
-        resources.ApplyResources(Me.CheckBox12, "CheckBox12")
-        Me.CheckBox12.Name = "CheckBox12"
-        Me.CheckBox12.UseVisualStyleBackColor = True
+        resources.ApplyResources(Me.CheckModemRedundancy, "CheckModemRedundancy")
+        Me.CheckModemRedundancy.Name = "CheckModemRedundancy"
+        Me.CheckModemRedundancy.UseVisualStyleBackColor = True
         '
-        'GroupBox16
+        'GroupBoxSMS
         '
-        Me.GroupBox16.Controls.Add(Me.Label47)
-        Me.GroupBox16.Controls.Add(Me.Label48)
-        Me.GroupBox16.Controls.Add(Me.CheckBox13)
-        Me.GroupBox16.Controls.Add(Me.Label49)
-        Me.GroupBox16.Controls.Add(Me.TextBox19)
-        Me.GroupBox16.Controls.Add(Me.Label50)
-        Me.GroupBox16.Controls.Add(Me.Label52)
-        Me.GroupBox16.Controls.Add(Me.CheckBox14)
-        Me.GroupBox16.Controls.Add(Me.Label53)
-        Me.GroupBox16.Controls.Add(Me.CheckBox15)
-        Me.GroupBox16.Controls.Add(Me.Label54)
-        Me.GroupBox16.Controls.Add(Me.TextBox20)
-        Me.GroupBox16.Controls.Add(Me.Label55)
-        Me.GroupBox16.Controls.Add(Me.Label56)
-        Me.GroupBox16.Controls.Add(Me.CheckBox16)
-        Me.GroupBox16.Controls.Add(Me.Label57)
-        Me.GroupBox16.Controls.Add(Me.Label59)
-        Me.GroupBox16.Controls.Add(Me.Label63)
-        Me.GroupBox16.Controls.Add(Me.Label64)
-        Me.GroupBox16.Controls.Add(Me.TextBox21)
-        Me.GroupBox16.Controls.Add(Me.CheckBox17)
-        Me.GroupBox16.Controls.Add(Me.CheckBox18)
-        Me.GroupBox16.Controls.Add(Me.TextBox22)
-        Me.GroupBox16.Controls.Add(Me.Label65)
-        Me.GroupBox16.Controls.Add(Me.Label66)
-        Me.GroupBox16.Controls.Add(Me.CheckBox19)
-        resources.ApplyResources(Me.GroupBox16, "GroupBox16")
-        Me.GroupBox16.Name = "GroupBox16"
-        Me.GroupBox16.TabStop = False
+        Me.GroupBoxSMS.Controls.Add(Me.LabelOR)
+        Me.GroupBoxSMS.Controls.Add(Me.LabelStopAckCitect)
+        Me.GroupBoxSMS.Controls.Add(Me.CheckStopAckCitect)
+        Me.GroupBoxSMS.Controls.Add(Me.LabelHierm)
+        Me.GroupBoxSMS.Controls.Add(Me.TextNextLevelTime)
+        Me.GroupBoxSMS.Controls.Add(Me.LabelHierMinutes)
+        Me.GroupBoxSMS.Controls.Add(Me.LabelHier)
+        Me.GroupBoxSMS.Controls.Add(Me.CheckHierarchy)
+        Me.GroupBoxSMS.Controls.Add(Me.LabelSplit)
+        Me.GroupBoxSMS.Controls.Add(Me.CheckHierarchyTimeSplit)
+        Me.GroupBoxSMS.Controls.Add(Me.LabelMinutes)
+        Me.GroupBoxSMS.Controls.Add(Me.TextTimeRepeat)
+        Me.GroupBoxSMS.Controls.Add(Me.LabelRepeatPeriod)
+        Me.GroupBoxSMS.Controls.Add(Me.LabelRipeti)
+        Me.GroupBoxSMS.Controls.Add(Me.CheckRipeti)
+        Me.GroupBoxSMS.Controls.Add(Me.LabelHours)
+        Me.GroupBoxSMS.Controls.Add(Me.LabelNome)
+        Me.GroupBoxSMS.Controls.Add(Me.LabelAck)
+        Me.GroupBoxSMS.Controls.Add(Me.LabelSmsActive)
+        Me.GroupBoxSMS.Controls.Add(Me.TextTimeout)
+        Me.GroupBoxSMS.Controls.Add(Me.CheckNome)
+        Me.GroupBoxSMS.Controls.Add(Me.CheckAck)
+        Me.GroupBoxSMS.Controls.Add(Me.TextPin)
+        Me.GroupBoxSMS.Controls.Add(Me.LabelTimeout)
+        Me.GroupBoxSMS.Controls.Add(Me.LabelPin)
+        Me.GroupBoxSMS.Controls.Add(Me.CheckSmsEnable)
+        resources.ApplyResources(Me.GroupBoxSMS, "GroupBoxSMS")
+        Me.GroupBoxSMS.Name = "GroupBoxSMS"
+        Me.GroupBoxSMS.TabStop = False
         '
-        'Label47
+        'LabelOR
         '
-        resources.ApplyResources(Me.Label47, "Label47")
-        Me.Label47.Name = "Label47"
+        resources.ApplyResources(Me.LabelOR, "LabelOR")
+        Me.LabelOR.Name = "LabelOR"
         '
-        'Label48
+        'LabelStopAckCitect
         '
-        resources.ApplyResources(Me.Label48, "Label48")
-        Me.Label48.Name = "Label48"
+        resources.ApplyResources(Me.LabelStopAckCitect, "LabelStopAckCitect")
+        Me.LabelStopAckCitect.Name = "LabelStopAckCitect"
         '
-        'CheckBox13
+        'CheckStopAckCitect
         '
-        resources.ApplyResources(Me.CheckBox13, "CheckBox13")
-        Me.CheckBox13.Name = "CheckBox13"
-        Me.CheckBox13.UseVisualStyleBackColor = True
+        resources.ApplyResources(Me.CheckStopAckCitect, "CheckStopAckCitect")
+        Me.CheckStopAckCitect.Name = "CheckStopAckCitect"
+        Me.CheckStopAckCitect.UseVisualStyleBackColor = True
         '
-        'Label49
+        'LabelHierm
         '
-        resources.ApplyResources(Me.Label49, "Label49")
-        Me.Label49.Name = "Label49"
+        resources.ApplyResources(Me.LabelHierm, "LabelHierm")
+        Me.LabelHierm.Name = "LabelHierm"
         '
-        'TextBox19
+        'TextNextLevelTime
         '
-        resources.ApplyResources(Me.TextBox19, "TextBox19")
-        Me.TextBox19.Name = "TextBox19"
+        resources.ApplyResources(Me.TextNextLevelTime, "TextNextLevelTime")
+        Me.TextNextLevelTime.Name = "TextNextLevelTime"
         '
-        'Label50
+        'LabelHierMinutes
         '
-        resources.ApplyResources(Me.Label50, "Label50")
-        Me.Label50.Name = "Label50"
+        resources.ApplyResources(Me.LabelHierMinutes, "LabelHierMinutes")
+        Me.LabelHierMinutes.Name = "LabelHierMinutes"
         '
-        'Label52
+        'LabelHier
         '
-        resources.ApplyResources(Me.Label52, "Label52")
-        Me.Label52.Name = "Label52"
+        resources.ApplyResources(Me.LabelHier, "LabelHier")
+        Me.LabelHier.Name = "LabelHier"
         '
-        'CheckBox14
+        'CheckHierarchy
         '
-        resources.ApplyResources(Me.CheckBox14, "CheckBox14")
-        Me.CheckBox14.Name = "CheckBox14"
-        Me.CheckBox14.UseVisualStyleBackColor = True
+        resources.ApplyResources(Me.CheckHierarchy, "CheckHierarchy")
+        Me.CheckHierarchy.Name = "CheckHierarchy"
+        Me.CheckHierarchy.UseVisualStyleBackColor = True
         '
-        'Label53
+        'LabelSplit
         '
-        resources.ApplyResources(Me.Label53, "Label53")
-        Me.Label53.Name = "Label53"
+        resources.ApplyResources(Me.LabelSplit, "LabelSplit")
+        Me.LabelSplit.Name = "LabelSplit"
         '
-        'CheckBox15
+        'CheckHierarchyTimeSplit
         '
-        resources.ApplyResources(Me.CheckBox15, "CheckBox15")
-        Me.CheckBox15.Name = "CheckBox15"
-        Me.CheckBox15.UseVisualStyleBackColor = True
+        resources.ApplyResources(Me.CheckHierarchyTimeSplit, "CheckHierarchyTimeSplit")
+        Me.CheckHierarchyTimeSplit.Name = "CheckHierarchyTimeSplit"
+        Me.CheckHierarchyTimeSplit.UseVisualStyleBackColor = True
         '
-        'Label54
+        'LabelMinutes
         '
-        resources.ApplyResources(Me.Label54, "Label54")
-        Me.Label54.Name = "Label54"
+        resources.ApplyResources(Me.LabelMinutes, "LabelMinutes")
+        Me.LabelMinutes.Name = "LabelMinutes"
         '
-        'TextBox20
+        'TextTimeRepeat
         '
-        resources.ApplyResources(Me.TextBox20, "TextBox20")
-        Me.TextBox20.Name = "TextBox20"
+        resources.ApplyResources(Me.TextTimeRepeat, "TextTimeRepeat")
+        Me.TextTimeRepeat.Name = "TextTimeRepeat"
         '
-        'Label55
+        'LabelRepeatPeriod
         '
-        resources.ApplyResources(Me.Label55, "Label55")
-        Me.Label55.Name = "Label55"
+        resources.ApplyResources(Me.LabelRepeatPeriod, "LabelRepeatPeriod")
+        Me.LabelRepeatPeriod.Name = "LabelRepeatPeriod"
         '
-        'Label56
+        'LabelRipeti
         '
-        resources.ApplyResources(Me.Label56, "Label56")
-        Me.Label56.Name = "Label56"
+        resources.ApplyResources(Me.LabelRipeti, "LabelRipeti")
+        Me.LabelRipeti.Name = "LabelRipeti"
         '
-        'CheckBox16
+        'CheckRipeti
         '
-        resources.ApplyResources(Me.CheckBox16, "CheckBox16")
-        Me.CheckBox16.Name = "CheckBox16"
-        Me.CheckBox16.UseVisualStyleBackColor = True
+        resources.ApplyResources(Me.CheckRipeti, "CheckRipeti")
+        Me.CheckRipeti.Name = "CheckRipeti"
+        Me.CheckRipeti.UseVisualStyleBackColor = True
         '
-        'Label57
+        'LabelHours
         '
-        resources.ApplyResources(Me.Label57, "Label57")
-        Me.Label57.Name = "Label57"
+        resources.ApplyResources(Me.LabelHours, "LabelHours")
+        Me.LabelHours.Name = "LabelHours"
         '
-        'Label59
+        'LabelNome
         '
-        resources.ApplyResources(Me.Label59, "Label59")
-        Me.Label59.Name = "Label59"
+        resources.ApplyResources(Me.LabelNome, "LabelNome")
+        Me.LabelNome.Name = "LabelNome"
         '
-        'Label63
+        'LabelAck
         '
-        resources.ApplyResources(Me.Label63, "Label63")
-        Me.Label63.Name = "Label63"
+        resources.ApplyResources(Me.LabelAck, "LabelAck")
+        Me.LabelAck.Name = "LabelAck"
         '
-        'Label64
+        'LabelSmsActive
         '
-        resources.ApplyResources(Me.Label64, "Label64")
-        Me.Label64.Name = "Label64"
+        resources.ApplyResources(Me.LabelSmsActive, "LabelSmsActive")
+        Me.LabelSmsActive.Name = "LabelSmsActive"
         '
-        'TextBox21
+        'TextTimeout
         '
-        resources.ApplyResources(Me.TextBox21, "TextBox21")
-        Me.TextBox21.Name = "TextBox21"
+        resources.ApplyResources(Me.TextTimeout, "TextTimeout")
+        Me.TextTimeout.Name = "TextTimeout"
         '
-        'CheckBox17
+        'CheckNome
         '
-        resources.ApplyResources(Me.CheckBox17, "CheckBox17")
-        Me.CheckBox17.Name = "CheckBox17"
-        Me.CheckBox17.UseVisualStyleBackColor = True
+        resources.ApplyResources(Me.CheckNome, "CheckNome")
+        Me.CheckNome.Name = "CheckNome"
+        Me.CheckNome.UseVisualStyleBackColor = True
         '
-        'CheckBox18
+        'CheckAck
         '
-        resources.ApplyResources(Me.CheckBox18, "CheckBox18")
-        Me.CheckBox18.Name = "CheckBox18"
-        Me.CheckBox18.UseVisualStyleBackColor = True
+        resources.ApplyResources(Me.CheckAck, "CheckAck")
+        Me.CheckAck.Name = "CheckAck"
+        Me.CheckAck.UseVisualStyleBackColor = True
         '
-        'TextBox22
+        'TextPin
         '
-        resources.ApplyResources(Me.TextBox22, "TextBox22")
-        Me.TextBox22.Name = "TextBox22"
+        resources.ApplyResources(Me.TextPin, "TextPin")
+        Me.TextPin.Name = "TextPin"
         '
-        'Label65
+        'LabelTimeout
         '
-        resources.ApplyResources(Me.Label65, "Label65")
-        Me.Label65.Name = "Label65"
+        resources.ApplyResources(Me.LabelTimeout, "LabelTimeout")
+        Me.LabelTimeout.Name = "LabelTimeout"
         '
-        'Label66
+        'LabelPin
         '
-        resources.ApplyResources(Me.Label66, "Label66")
-        Me.Label66.Name = "Label66"
+        resources.ApplyResources(Me.LabelPin, "LabelPin")
+        Me.LabelPin.Name = "LabelPin"
         '
-        'CheckBox19
+        'CheckSmsEnable
         '
-        resources.ApplyResources(Me.CheckBox19, "CheckBox19")
-        Me.CheckBox19.Name = "CheckBox19"
-        Me.CheckBox19.UseVisualStyleBackColor = True
+        resources.ApplyResources(Me.CheckSmsEnable, "CheckSmsEnable")
+        Me.CheckSmsEnable.Name = "CheckSmsEnable"
+        Me.CheckSmsEnable.UseVisualStyleBackColor = True
         '
-        'TabPage8
+        'TabPageEmail
         '
-        Me.TabPage8.Controls.Add(Me.GroupBox17)
-        resources.ApplyResources(Me.TabPage8, "TabPage8")
-        Me.TabPage8.Name = "TabPage8"
-        Me.TabPage8.UseVisualStyleBackColor = True
+        Me.TabPageEmail.Controls.Add(Me.GroupBoxEmail)
+        resources.ApplyResources(Me.TabPageEmail, "TabPageEmail")
+        Me.TabPageEmail.Name = "TabPageEmail"
+        Me.TabPageEmail.UseVisualStyleBackColor = True
         '
-        'GroupBox17
+        'GroupBoxEmail
         '
-        Me.GroupBox17.Controls.Add(Me.Label67)
-        Me.GroupBox17.Controls.Add(Me.ComboBox7)
-        Me.GroupBox17.Controls.Add(Me.Label68)
-        Me.GroupBox17.Controls.Add(Me.Label69)
-        Me.GroupBox17.Controls.Add(Me.Label70)
-        Me.GroupBox17.Controls.Add(Me.CheckBox20)
-        Me.GroupBox17.Controls.Add(Me.TextBox23)
-        Me.GroupBox17.Controls.Add(Me.Label71)
-        Me.GroupBox17.Controls.Add(Me.Label72)
-        Me.GroupBox17.Controls.Add(Me.TextBox24)
-        Me.GroupBox17.Controls.Add(Me.Label73)
-        Me.GroupBox17.Controls.Add(Me.CheckBox21)
-        Me.GroupBox17.Controls.Add(Me.Label74)
-        Me.GroupBox17.Controls.Add(Me.TextBox25)
-        Me.GroupBox17.Controls.Add(Me.Label75)
-        Me.GroupBox17.Controls.Add(Me.TextBox26)
-        Me.GroupBox17.Controls.Add(Me.Label76)
-        Me.GroupBox17.Controls.Add(Me.Button4)
-        Me.GroupBox17.Controls.Add(Me.TextBox27)
-        Me.GroupBox17.Controls.Add(Me.Label77)
-        Me.GroupBox17.Controls.Add(Me.TextBox28)
-        Me.GroupBox17.Controls.Add(Me.Label78)
-        Me.GroupBox17.Controls.Add(Me.TextBox29)
-        Me.GroupBox17.Controls.Add(Me.Label79)
-        Me.GroupBox17.Controls.Add(Me.TextBox30)
-        Me.GroupBox17.Controls.Add(Me.Label80)
-        Me.GroupBox17.Controls.Add(Me.TextBox31)
-        Me.GroupBox17.Controls.Add(Me.Label81)
-        Me.GroupBox17.Controls.Add(Me.TextBox32)
-        Me.GroupBox17.Controls.Add(Me.TextBox33)
-        Me.GroupBox17.Controls.Add(Me.Label82)
-        Me.GroupBox17.Controls.Add(Me.CheckBox22)
-        resources.ApplyResources(Me.GroupBox17, "GroupBox17")
-        Me.GroupBox17.Name = "GroupBox17"
-        Me.GroupBox17.TabStop = False
+        Me.GroupBoxEmail.Controls.Add(Me.LabelTextEncoding)
+        Me.GroupBoxEmail.Controls.Add(Me.cbxEncoding)
+        Me.GroupBoxEmail.Controls.Add(Me.LabelCheckEmail)
+        Me.GroupBoxEmail.Controls.Add(Me.LabelCheckAutRich)
+        Me.GroupBoxEmail.Controls.Add(Me.LabelCheckSSL)
+        Me.GroupBoxEmail.Controls.Add(Me.Check_EnableSSL)
+        Me.GroupBoxEmail.Controls.Add(Me.TextSmtpPort)
+        Me.GroupBoxEmail.Controls.Add(Me.LabelKB)
+        Me.GroupBoxEmail.Controls.Add(Me.LabelPort)
+        Me.GroupBoxEmail.Controls.Add(Me.Text_AuthPassw)
+        Me.GroupBoxEmail.Controls.Add(Me.LabelMailPassword)
+        Me.GroupBoxEmail.Controls.Add(Me.Check_AuthRich)
+        Me.GroupBoxEmail.Controls.Add(Me.LabelSenderName)
+        Me.GroupBoxEmail.Controls.Add(Me.Text_AuthUser)
+        Me.GroupBoxEmail.Controls.Add(Me.LabelMailUser)
+        Me.GroupBoxEmail.Controls.Add(Me.TextMaxDim)
+        Me.GroupBoxEmail.Controls.Add(Me.LabelMaxAttach)
+        Me.GroupBoxEmail.Controls.Add(Me.ButtonBrowseAttach)
+        Me.GroupBoxEmail.Controls.Add(Me.TextAttach)
+        Me.GroupBoxEmail.Controls.Add(Me.LabelAttach)
+        Me.GroupBoxEmail.Controls.Add(Me.TextOptional2)
+        Me.GroupBoxEmail.Controls.Add(Me.LabelEndFiled)
+        Me.GroupBoxEmail.Controls.Add(Me.TextOptional1)
+        Me.GroupBoxEmail.Controls.Add(Me.LabelTopField)
+        Me.GroupBoxEmail.Controls.Add(Me.TextObject)
+        Me.GroupBoxEmail.Controls.Add(Me.LabelSenderMail)
+        Me.GroupBoxEmail.Controls.Add(Me.TextMittente)
+        Me.GroupBoxEmail.Controls.Add(Me.LabelObject)
+        Me.GroupBoxEmail.Controls.Add(Me.TextNomeMittente)
+        Me.GroupBoxEmail.Controls.Add(Me.TextServer)
+        Me.GroupBoxEmail.Controls.Add(Me.LabelSMTP)
+        Me.GroupBoxEmail.Controls.Add(Me.CheckEmailEnable)
+        resources.ApplyResources(Me.GroupBoxEmail, "GroupBoxEmail")
+        Me.GroupBoxEmail.Name = "GroupBoxEmail"
+        Me.GroupBoxEmail.TabStop = False
         '
-        'Label67
+        'LabelTextEncoding
         '
-        resources.ApplyResources(Me.Label67, "Label67")
-        Me.Label67.Name = "Label67"
+        resources.ApplyResources(Me.LabelTextEncoding, "LabelTextEncoding")
+        Me.LabelTextEncoding.Name = "LabelTextEncoding"
         '
-        'ComboBox7
+        'cbxEncoding
         '
-        Me.ComboBox7.FormattingEnabled = True
-        Me.ComboBox7.Items.AddRange(New Object() {resources.GetString("ComboBox7.Items"), resources.GetString("ComboBox7.Items1"), resources.GetString("ComboBox7.Items2"), resources.GetString("ComboBox7.Items3"), resources.GetString("ComboBox7.Items4"), resources.GetString("ComboBox7.Items5"), resources.GetString("ComboBox7.Items6")})
-        resources.ApplyResources(Me.ComboBox7, "ComboBox7")
-        Me.ComboBox7.Name = "ComboBox7"
+        Me.cbxEncoding.FormattingEnabled = True
+        Me.cbxEncoding.Items.AddRange(New Object() {resources.GetString("cbxEncoding.Items"), resources.GetString("cbxEncoding.Items1"), resources.GetString("cbxEncoding.Items2"), resources.GetString("cbxEncoding.Items3"), resources.GetString("cbxEncoding.Items4"), resources.GetString("cbxEncoding.Items5"), resources.GetString("cbxEncoding.Items6")})
+        resources.ApplyResources(Me.cbxEncoding, "cbxEncoding")
+        Me.cbxEncoding.Name = "cbxEncoding"
         '
-        'Label68
+        'LabelCheckEmail
         '
-        resources.ApplyResources(Me.Label68, "Label68")
-        Me.Label68.Name = "Label68"
+        resources.ApplyResources(Me.LabelCheckEmail, "LabelCheckEmail")
+        Me.LabelCheckEmail.Name = "LabelCheckEmail"
         '
-        'Label69
+        'LabelCheckAutRich
         '
-        resources.ApplyResources(Me.Label69, "Label69")
-        Me.Label69.Name = "Label69"
+        resources.ApplyResources(Me.LabelCheckAutRich, "LabelCheckAutRich")
+        Me.LabelCheckAutRich.Name = "LabelCheckAutRich"
         '
-        'Label70
+        'LabelCheckSSL
         '
-        resources.ApplyResources(Me.Label70, "Label70")
-        Me.Label70.Name = "Label70"
+        resources.ApplyResources(Me.LabelCheckSSL, "LabelCheckSSL")
+        Me.LabelCheckSSL.Name = "LabelCheckSSL"
         '
-        'CheckBox20
+        'Check_EnableSSL
         '
-        resources.ApplyResources(Me.CheckBox20, "CheckBox20")
-        Me.CheckBox20.Name = "CheckBox20"
-        Me.CheckBox20.UseVisualStyleBackColor = True
+        resources.ApplyResources(Me.Check_EnableSSL, "Check_EnableSSL")
+        Me.Check_EnableSSL.Name = "Check_EnableSSL"
+        Me.Check_EnableSSL.UseVisualStyleBackColor = True
         '
-        'TextBox23
+        'TextSmtpPort
         '
-        resources.ApplyResources(Me.TextBox23, "TextBox23")
-        Me.TextBox23.Name = "TextBox23"
+        resources.ApplyResources(Me.TextSmtpPort, "TextSmtpPort")
+        Me.TextSmtpPort.Name = "TextSmtpPort"
         '
-        'Label71
+        'LabelKB
         '
-        resources.ApplyResources(Me.Label71, "Label71")
-        Me.Label71.Name = "Label71"
+        resources.ApplyResources(Me.LabelKB, "LabelKB")
+        Me.LabelKB.Name = "LabelKB"
         '
-        'Label72
+        'LabelPort
         '
-        resources.ApplyResources(Me.Label72, "Label72")
-        Me.Label72.Name = "Label72"
+        resources.ApplyResources(Me.LabelPort, "LabelPort")
+        Me.LabelPort.Name = "LabelPort"
         '
-        'TextBox24
+        'Text_AuthPassw
         '
-        resources.ApplyResources(Me.TextBox24, "TextBox24")
-        Me.TextBox24.Name = "TextBox24"
+        resources.ApplyResources(Me.Text_AuthPassw, "Text_AuthPassw")
+        Me.Text_AuthPassw.Name = "Text_AuthPassw"
         '
-        'Label73
+        'LabelMailPassword
         '
-        resources.ApplyResources(Me.Label73, "Label73")
-        Me.Label73.Name = "Label73"
+        resources.ApplyResources(Me.LabelMailPassword, "LabelMailPassword")
+        Me.LabelMailPassword.Name = "LabelMailPassword"
         '
-        'CheckBox21
+        'Check_AuthRich
         '
-        resources.ApplyResources(Me.CheckBox21, "CheckBox21")
-        Me.CheckBox21.Name = "CheckBox21"
-        Me.CheckBox21.UseVisualStyleBackColor = True
+        resources.ApplyResources(Me.Check_AuthRich, "Check_AuthRich")
+        Me.Check_AuthRich.Name = "Check_AuthRich"
+        Me.Check_AuthRich.UseVisualStyleBackColor = True
         '
-        'Label74
+        'LabelSenderName
         '
-        resources.ApplyResources(Me.Label74, "Label74")
-        Me.Label74.Name = "Label74"
+        resources.ApplyResources(Me.LabelSenderName, "LabelSenderName")
+        Me.LabelSenderName.Name = "LabelSenderName"
         '
-        'TextBox25
+        'Text_AuthUser
         '
-        resources.ApplyResources(Me.TextBox25, "TextBox25")
-        Me.TextBox25.Name = "TextBox25"
+        resources.ApplyResources(Me.Text_AuthUser, "Text_AuthUser")
+        Me.Text_AuthUser.Name = "Text_AuthUser"
         '
-        'Label75
+        'LabelMailUser
         '
-        resources.ApplyResources(Me.Label75, "Label75")
-        Me.Label75.Name = "Label75"
+        resources.ApplyResources(Me.LabelMailUser, "LabelMailUser")
+        Me.LabelMailUser.Name = "LabelMailUser"
         '
-        'TextBox26
+        'TextMaxDim
         '
-        resources.ApplyResources(Me.TextBox26, "TextBox26")
-        Me.TextBox26.Name = "TextBox26"
+        resources.ApplyResources(Me.TextMaxDim, "TextMaxDim")
+        Me.TextMaxDim.Name = "TextMaxDim"
         '
-        'Label76
+        'LabelMaxAttach
         '
-        resources.ApplyResources(Me.Label76, "Label76")
-        Me.Label76.Name = "Label76"
+        resources.ApplyResources(Me.LabelMaxAttach, "LabelMaxAttach")
+        Me.LabelMaxAttach.Name = "LabelMaxAttach"
         '
-        'Button4
+        'ButtonBrowseAttach
         '
-        Me.Button4.Image = Global.SMSServerCOM.My.Resources.Resources.folder
-        resources.ApplyResources(Me.Button4, "Button4")
-        Me.Button4.Name = "Button4"
-        Me.Button4.UseVisualStyleBackColor = True
+        Me.ButtonBrowseAttach.Image = Global.SMSServerCOM.My.Resources.Resources.folder
+        resources.ApplyResources(Me.ButtonBrowseAttach, "ButtonBrowseAttach")
+        Me.ButtonBrowseAttach.Name = "ButtonBrowseAttach"
+        Me.ButtonBrowseAttach.UseVisualStyleBackColor = True
         '
-        'TextBox27
+        'TextAttach
         '
-        resources.ApplyResources(Me.TextBox27, "TextBox27")
-        Me.TextBox27.Name = "TextBox27"
+        resources.ApplyResources(Me.TextAttach, "TextAttach")
+        Me.TextAttach.Name = "TextAttach"
         '
-        'Label77
+        'LabelAttach
         '
-        resources.ApplyResources(Me.Label77, "Label77")
-        Me.Label77.Name = "Label77"
+        resources.ApplyResources(Me.LabelAttach, "LabelAttach")
+        Me.LabelAttach.Name = "LabelAttach"
         '
-        'TextBox28
+        'TextOptional2
         '
-        resources.ApplyResources(Me.TextBox28, "TextBox28")
-        Me.TextBox28.Name = "TextBox28"
+        resources.ApplyResources(Me.TextOptional2, "TextOptional2")
+        Me.TextOptional2.Name = "TextOptional2"
         '
-        'Label78
+        'LabelEndFiled
         '
-        resources.ApplyResources(Me.Label78, "Label78")
-        Me.Label78.Name = "Label78"
+        resources.ApplyResources(Me.LabelEndFiled, "LabelEndFiled")
+        Me.LabelEndFiled.Name = "LabelEndFiled"
         '
-        'TextBox29
+        'TextOptional1
         '
-        resources.ApplyResources(Me.TextBox29, "TextBox29")
-        Me.TextBox29.Name = "TextBox29"
+        resources.ApplyResources(Me.TextOptional1, "TextOptional1")
+        Me.TextOptional1.Name = "TextOptional1"
         '
-        'Label79
+        'LabelTopField
         '
-        resources.ApplyResources(Me.Label79, "Label79")
-        Me.Label79.Name = "Label79"
+        resources.ApplyResources(Me.LabelTopField, "LabelTopField")
+        Me.LabelTopField.Name = "LabelTopField"
         '
-        'TextBox30
+        'TextObject
         '
-        resources.ApplyResources(Me.TextBox30, "TextBox30")
-        Me.TextBox30.Name = "TextBox30"
+        resources.ApplyResources(Me.TextObject, "TextObject")
+        Me.TextObject.Name = "TextObject"
         '
-        'Label80
+        'LabelSenderMail
         '
-        resources.ApplyResources(Me.Label80, "Label80")
-        Me.Label80.Name = "Label80"
+        resources.ApplyResources(Me.LabelSenderMail, "LabelSenderMail")
+        Me.LabelSenderMail.Name = "LabelSenderMail"
         '
-        'TextBox31
+        'TextMittente
         '
-        resources.ApplyResources(Me.TextBox31, "TextBox31")
-        Me.TextBox31.Name = "TextBox31"
+        resources.ApplyResources(Me.TextMittente, "TextMittente")
+        Me.TextMittente.Name = "TextMittente"
         '
-        'Label81
+        'LabelObject
         '
-        resources.ApplyResources(Me.Label81, "Label81")
-        Me.Label81.Name = "Label81"
+        resources.ApplyResources(Me.LabelObject, "LabelObject")
+        Me.LabelObject.Name = "LabelObject"
         '
-        'TextBox32
+        'TextNomeMittente
         '
-        resources.ApplyResources(Me.TextBox32, "TextBox32")
-        Me.TextBox32.Name = "TextBox32"
+        resources.ApplyResources(Me.TextNomeMittente, "TextNomeMittente")
+        Me.TextNomeMittente.Name = "TextNomeMittente"
         '
-        'TextBox33
+        'TextServer
         '
-        resources.ApplyResources(Me.TextBox33, "TextBox33")
-        Me.TextBox33.Name = "TextBox33"
+        resources.ApplyResources(Me.TextServer, "TextServer")
+        Me.TextServer.Name = "TextServer"
         '
-        'Label82
+        'LabelSMTP
         '
-        resources.ApplyResources(Me.Label82, "Label82")
-        Me.Label82.Name = "Label82"
+        resources.ApplyResources(Me.LabelSMTP, "LabelSMTP")
+        Me.LabelSMTP.Name = "LabelSMTP"
         '
-        'CheckBox22
+        'CheckEmailEnable
         '
-        resources.ApplyResources(Me.CheckBox22, "CheckBox22")
-        Me.CheckBox22.Name = "CheckBox22"
-        Me.CheckBox22.UseVisualStyleBackColor = True
+        resources.ApplyResources(Me.CheckEmailEnable, "CheckEmailEnable")
+        Me.CheckEmailEnable.Name = "CheckEmailEnable"
+        Me.CheckEmailEnable.UseVisualStyleBackColor = True
         '
-        'TabPage6
+        'TabPageTest
         '
-        Me.TabPage6.Controls.Add(Me.GroupBox18)
-        Me.TabPage6.Controls.Add(Me.GroupBox23)
-        resources.ApplyResources(Me.TabPage6, "TabPage6")
-        Me.TabPage6.Name = "TabPage6"
-        Me.TabPage6.UseVisualStyleBackColor = True
+        Me.TabPageTest.Controls.Add(Me.gbFileMgmt)
+        Me.TabPageTest.Controls.Add(Me.GroupBoxTest)
+        resources.ApplyResources(Me.TabPageTest, "TabPageTest")
+        Me.TabPageTest.Name = "TabPageTest"
+        Me.TabPageTest.UseVisualStyleBackColor = True
         '
-        'GroupBox18
+        'gbFileMgmt
         '
-        Me.GroupBox18.Controls.Add(Me.GroupBox19)
-        Me.GroupBox18.Controls.Add(Me.GroupBox_FuelData2CSVSettingsAdd)
-        Me.GroupBox18.Controls.Add(Me.GroupBox22)
-        Me.GroupBox18.Controls.Add(Me.GroupBox20)
-        resources.ApplyResources(Me.GroupBox18, "GroupBox18")
-        Me.GroupBox18.Name = "GroupBox18"
-        Me.GroupBox18.TabStop = False
+        Me.gbFileMgmt.Controls.Add(Me.GroupBox2)
+        Me.gbFileMgmt.Controls.Add(Me.GroupBox4)
+        Me.gbFileMgmt.Controls.Add(Me.GroupBox1)
+        Me.gbFileMgmt.Controls.Add(Me.GroupBox3)
+        resources.ApplyResources(Me.gbFileMgmt, "gbFileMgmt")
+        Me.gbFileMgmt.Name = "gbFileMgmt"
+        Me.gbFileMgmt.TabStop = False
         '
-        'GroupBox19
+        'GroupBox2
         '
-        Me.GroupBox19.Controls.Add(Me.ListBox_Header)
-        resources.ApplyResources(Me.GroupBox19, "GroupBox19")
-        Me.GroupBox19.Name = "GroupBox19"
-        Me.GroupBox19.TabStop = False
+        Me.GroupBox2.Controls.Add(Me.LBConfigFiles)
+        resources.ApplyResources(Me.GroupBox2, "GroupBox2")
+        Me.GroupBox2.Name = "GroupBox2"
+        Me.GroupBox2.TabStop = False
         '
-        'ListBox_Header
+        'LBConfigFiles
         '
-        Me.ListBox_Header.FormattingEnabled = True
-        resources.ApplyResources(Me.ListBox_Header, "ListBox_Header")
-        Me.ListBox_Header.Name = "ListBox_Header"
-        Me.ListBox_Header.SelectionMode = System.Windows.Forms.SelectionMode.None
+        Me.LBConfigFiles.FormattingEnabled = True
+        resources.ApplyResources(Me.LBConfigFiles, "LBConfigFiles")
+        Me.LBConfigFiles.Name = "LBConfigFiles"
+        Me.LBConfigFiles.SelectionMode = System.Windows.Forms.SelectionMode.None
         '
-        'GroupBox_FuelData2CSVSettingsAdd
+        'GroupBox4
         '
-        Me.GroupBox_FuelData2CSVSettingsAdd.Controls.Add(Me.ListBox_Column)
-        Me.GroupBox_FuelData2CSVSettingsAdd.Controls.Add(Me.Button_FuelData2CSVDeleteTab)
-        Me.GroupBox_FuelData2CSVSettingsAdd.Controls.Add(Me.Button_FuelData2CSVAddTab)
-        resources.ApplyResources(Me.GroupBox_FuelData2CSVSettingsAdd, "GroupBox_FuelData2CSVSettingsAdd")
-        Me.GroupBox_FuelData2CSVSettingsAdd.Name = "GroupBox_FuelData2CSVSettingsAdd"
-        Me.GroupBox_FuelData2CSVSettingsAdd.TabStop = False
+        Me.GroupBox4.Controls.Add(Me.LBOtherFiles)
+        Me.GroupBox4.Controls.Add(Me.cbDelAllOthers)
+        Me.GroupBox4.Controls.Add(Me.cbDelOtherFile)
+        resources.ApplyResources(Me.GroupBox4, "GroupBox4")
+        Me.GroupBox4.Name = "GroupBox4"
+        Me.GroupBox4.TabStop = False
         '
-        'ListBox_Column
+        'LBOtherFiles
         '
-        Me.ListBox_Column.FormattingEnabled = True
-        resources.ApplyResources(Me.ListBox_Column, "ListBox_Column")
-        Me.ListBox_Column.Name = "ListBox_Column"
-        Me.ListBox_Column.SelectionMode = System.Windows.Forms.SelectionMode.MultiExtended
+        Me.LBOtherFiles.FormattingEnabled = True
+        resources.ApplyResources(Me.LBOtherFiles, "LBOtherFiles")
+        Me.LBOtherFiles.Name = "LBOtherFiles"
+        Me.LBOtherFiles.SelectionMode = System.Windows.Forms.SelectionMode.MultiExtended
         '
-        'Button_FuelData2CSVDeleteTab
+        'cbDelAllOthers
         '
-        resources.ApplyResources(Me.Button_FuelData2CSVDeleteTab, "Button_FuelData2CSVDeleteTab")
-        Me.Button_FuelData2CSVDeleteTab.Name = "Button_FuelData2CSVDeleteTab"
-        Me.Button_FuelData2CSVDeleteTab.UseVisualStyleBackColor = True
+        resources.ApplyResources(Me.cbDelAllOthers, "cbDelAllOthers")
+        Me.cbDelAllOthers.Name = "cbDelAllOthers"
+        Me.cbDelAllOthers.UseVisualStyleBackColor = True
         '
-        'Button_FuelData2CSVAddTab
+        'cbDelOtherFile
         '
-        resources.ApplyResources(Me.Button_FuelData2CSVAddTab, "Button_FuelData2CSVAddTab")
-        Me.Button_FuelData2CSVAddTab.Name = "Button_FuelData2CSVAddTab"
-        Me.Button_FuelData2CSVAddTab.UseVisualStyleBackColor = True
+        resources.ApplyResources(Me.cbDelOtherFile, "cbDelOtherFile")
+        Me.cbDelOtherFile.Name = "cbDelOtherFile"
+        Me.cbDelOtherFile.UseVisualStyleBackColor = True
         '
-        'GroupBox22
+        'GroupBox1
         '
-        Me.GroupBox22.Controls.Add(Me.ListBox1)
-        Me.GroupBox22.Controls.Add(Me.Button5)
-        Me.GroupBox22.Controls.Add(Me.Button6)
-        resources.ApplyResources(Me.GroupBox22, "GroupBox22")
-        Me.GroupBox22.Name = "GroupBox22"
-        Me.GroupBox22.TabStop = False
+        Me.GroupBox1.Controls.Add(Me.LBLogFiles)
+        Me.GroupBox1.Controls.Add(Me.cbDelAllLogs)
+        Me.GroupBox1.Controls.Add(Me.cbDelLogFile)
+        resources.ApplyResources(Me.GroupBox1, "GroupBox1")
+        Me.GroupBox1.Name = "GroupBox1"
+        Me.GroupBox1.TabStop = False
         '
-        'ListBox1
+        'LBLogFiles
         '
-        Me.ListBox1.FormattingEnabled = True
-        resources.ApplyResources(Me.ListBox1, "ListBox1")
-        Me.ListBox1.Name = "ListBox1"
-        Me.ListBox1.SelectionMode = System.Windows.Forms.SelectionMode.MultiSimple
+        Me.LBLogFiles.FormattingEnabled = True
+        resources.ApplyResources(Me.LBLogFiles, "LBLogFiles")
+        Me.LBLogFiles.Name = "LBLogFiles"
+        Me.LBLogFiles.SelectionMode = System.Windows.Forms.SelectionMode.MultiSimple
         '
-        'Button5
+        'cbDelAllLogs
         '
-        resources.ApplyResources(Me.Button5, "Button5")
-        Me.Button5.Name = "Button5"
-        Me.Button5.UseVisualStyleBackColor = True
+        resources.ApplyResources(Me.cbDelAllLogs, "cbDelAllLogs")
+        Me.cbDelAllLogs.Name = "cbDelAllLogs"
+        Me.cbDelAllLogs.UseVisualStyleBackColor = True
         '
-        'Button6
+        'cbDelLogFile
         '
-        resources.ApplyResources(Me.Button6, "Button6")
-        Me.Button6.Name = "Button6"
-        Me.Button6.UseVisualStyleBackColor = True
+        resources.ApplyResources(Me.cbDelLogFile, "cbDelLogFile")
+        Me.cbDelLogFile.Name = "cbDelLogFile"
+        Me.cbDelLogFile.UseVisualStyleBackColor = True
         '
-        'GroupBox20
+        'GroupBox3
         '
-        Me.GroupBox20.Controls.Add(Me.ListBox_Rows)
-        resources.ApplyResources(Me.GroupBox20, "GroupBox20")
-        Me.GroupBox20.Name = "GroupBox20"
-        Me.GroupBox20.TabStop = False
+        Me.GroupBox3.Controls.Add(Me.LBHistFiles)
+        resources.ApplyResources(Me.GroupBox3, "GroupBox3")
+        Me.GroupBox3.Name = "GroupBox3"
+        Me.GroupBox3.TabStop = False
         '
-        'ListBox_Rows
+        'LBHistFiles
         '
-        Me.ListBox_Rows.FormattingEnabled = True
-        resources.ApplyResources(Me.ListBox_Rows, "ListBox_Rows")
-        Me.ListBox_Rows.Name = "ListBox_Rows"
-        Me.ListBox_Rows.SelectionMode = System.Windows.Forms.SelectionMode.None
+        Me.LBHistFiles.FormattingEnabled = True
+        resources.ApplyResources(Me.LBHistFiles, "LBHistFiles")
+        Me.LBHistFiles.Name = "LBHistFiles"
+        Me.LBHistFiles.SelectionMode = System.Windows.Forms.SelectionMode.None
         '
-        'GroupBox23
+        'GroupBoxTest
         '
-        Me.GroupBox23.Controls.Add(Me.Label19)
-        Me.GroupBox23.Controls.Add(Me.Button_FuelData2CSVFollow)
-        Me.GroupBox23.Controls.Add(Me.Button_FuelData2CSVCancel)
-        Me.GroupBox23.Controls.Add(Me.Label22)
-        resources.ApplyResources(Me.GroupBox23, "GroupBox23")
-        Me.GroupBox23.Name = "GroupBox23"
-        Me.GroupBox23.TabStop = False
+        Me.GroupBoxTest.Controls.Add(Me.LabelTestSMS)
+        Me.GroupBoxTest.Controls.Add(Me.btnSMSTest)
+        Me.GroupBoxTest.Controls.Add(Me.btnEmailTest)
+        Me.GroupBoxTest.Controls.Add(Me.Label22)
+        resources.ApplyResources(Me.GroupBoxTest, "GroupBoxTest")
+        Me.GroupBoxTest.Name = "GroupBoxTest"
+        Me.GroupBoxTest.TabStop = False
         '
-        'Label19
+        'LabelTestSMS
         '
-        resources.ApplyResources(Me.Label19, "Label19")
-        Me.Label19.Name = "Label19"
+        resources.ApplyResources(Me.LabelTestSMS, "LabelTestSMS")
+        Me.LabelTestSMS.Name = "LabelTestSMS"
         '
-        'Button_FuelData2CSVFollow
+        'btnSMSTest
         '
-        resources.ApplyResources(Me.Button_FuelData2CSVFollow, "Button_FuelData2CSVFollow")
-        Me.Button_FuelData2CSVFollow.Name = "Button_FuelData2CSVFollow"
-        Me.Button_FuelData2CSVFollow.UseVisualStyleBackColor = True
+        resources.ApplyResources(Me.btnSMSTest, "btnSMSTest")
+        Me.btnSMSTest.Name = "btnSMSTest"
+        Me.btnSMSTest.UseVisualStyleBackColor = True
         '
-        'Button_FuelData2CSVCancel
+        'btnEmailTest
         '
-        resources.ApplyResources(Me.Button_FuelData2CSVCancel, "Button_FuelData2CSVCancel")
-        Me.Button_FuelData2CSVCancel.Name = "Button_FuelData2CSVCancel"
-        Me.Button_FuelData2CSVCancel.UseVisualStyleBackColor = True
+        resources.ApplyResources(Me.btnEmailTest, "btnEmailTest")
+        Me.btnEmailTest.Name = "btnEmailTest"
+        Me.btnEmailTest.UseVisualStyleBackColor = True
         '
         'Label22
         '
         resources.ApplyResources(Me.Label22, "Label22")
         Me.Label22.Name = "Label22"
         '
-        'ImageList_ParameterTabs
+        'ImageList1
         '
-        Me.ImageList_ParameterTabs.ImageStream = CType(resources.GetObject("ImageList_ParameterTabs.ImageStream"), System.Windows.Forms.ImageListStreamer)
-        Me.ImageList_ParameterTabs.TransparentColor = System.Drawing.Color.Teal
-        Me.ImageList_ParameterTabs.Images.SetKeyName(0, "")
-        Me.ImageList_ParameterTabs.Images.SetKeyName(1, "")
-        Me.ImageList_ParameterTabs.Images.SetKeyName(2, "")
-        Me.ImageList_ParameterTabs.Images.SetKeyName(3, "")
-        Me.ImageList_ParameterTabs.Images.SetKeyName(4, "")
-        Me.ImageList_ParameterTabs.Images.SetKeyName(5, "")
+        Me.ImageList1.ImageStream = CType(resources.GetObject("ImageList1.ImageStream"), System.Windows.Forms.ImageListStreamer)
+        Me.ImageList1.TransparentColor = System.Drawing.Color.Teal
+        Me.ImageList1.Images.SetKeyName(0, "")
+        Me.ImageList1.Images.SetKeyName(1, "")
+        Me.ImageList1.Images.SetKeyName(2, "")
+        Me.ImageList1.Images.SetKeyName(3, "")
+        Me.ImageList1.Images.SetKeyName(4, "")
+        Me.ImageList1.Images.SetKeyName(5, "")
         '
         'Label18
         '
@@ -1677,69 +1677,69 @@ Partial Class frmParameter
         Me.Label18.ForeColor = System.Drawing.Color.FromArgb(CType(CType(11, Byte), Integer), CType(CType(55, Byte), Integer), CType(CType(105, Byte), Integer))
         Me.Label18.Name = "Label18"
         '
-        'Panel_FuelData2CSVSettings
+        'Panel1
         '
-        Me.Panel_FuelData2CSVSettings.Controls.Add(Me.ToolStrip_FuelData2CSVSettings)
-        resources.ApplyResources(Me.Panel_FuelData2CSVSettings, "Panel_FuelData2CSVSettings")
-        Me.Panel_FuelData2CSVSettings.Name = "Panel_FuelData2CSVSettings"
+        Me.Panel1.Controls.Add(Me.ToolStrip1)
+        resources.ApplyResources(Me.Panel1, "Panel1")
+        Me.Panel1.Name = "Panel1"
         '
-        'ToolStrip_FuelData2CSVSettings
+        'ToolStrip1
         '
-        Me.ToolStrip_FuelData2CSVSettings.BackgroundImage = Global.SMSServerCOM.My.Resources.Resources.at_logo
-        resources.ApplyResources(Me.ToolStrip_FuelData2CSVSettings, "ToolStrip_FuelData2CSVSettings")
-        Me.ToolStrip_FuelData2CSVSettings.GripStyle = System.Windows.Forms.ToolStripGripStyle.Hidden
-        Me.ToolStrip_FuelData2CSVSettings.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripButton_FuelData2CSVSettingsNew, Me.ToolStripButton_FuelData2CSVSettingsOpen, Me.ToolStripButton_FuelData2CSVSaveSettings, Me.ToolStripSeparator4, Me.ToolStripButton_FuelData2CSVDeleteSettings, Me.ToolStripButton_FuelData2CVSPrintSettings, Me.ToolStripSeparator5, Me.ToolStripButton_FuelData2CVSPrintSample})
-        Me.ToolStrip_FuelData2CSVSettings.Name = "ToolStrip_FuelData2CSVSettings"
-        Me.ToolStrip_FuelData2CSVSettings.RenderMode = System.Windows.Forms.ToolStripRenderMode.System
+        Me.ToolStrip1.BackgroundImage = Global.SMSServerCOM.My.Resources.Resources.at_logo
+        resources.ApplyResources(Me.ToolStrip1, "ToolStrip1")
+        Me.ToolStrip1.GripStyle = System.Windows.Forms.ToolStripGripStyle.Hidden
+        Me.ToolStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tsbModify, Me.tsbApply, Me.tsbDiscard, Me.ToolStripSeparator1, Me.tsbExport, Me.tsbImport, Me.ToolStripSeparator2, Me.tsbHelp})
+        Me.ToolStrip1.Name = "ToolStrip1"
+        Me.ToolStrip1.RenderMode = System.Windows.Forms.ToolStripRenderMode.System
         '
-        'ToolStripButton_FuelData2CSVSettingsNew
+        'tsbModify
         '
-        Me.ToolStripButton_FuelData2CSVSettingsNew.Image = Global.SMSServerCOM.My.Resources.Resources.neu
-        resources.ApplyResources(Me.ToolStripButton_FuelData2CSVSettingsNew, "ToolStripButton_FuelData2CSVSettingsNew")
-        Me.ToolStripButton_FuelData2CSVSettingsNew.Name = "ToolStripButton_FuelData2CSVSettingsNew"
+        Me.tsbModify.Image = Global.SMSServerCOM.My.Resources.Resources.neu
+        resources.ApplyResources(Me.tsbModify, "tsbModify")
+        Me.tsbModify.Name = "tsbModify"
         '
-        'ToolStripButton_FuelData2CSVSettingsOpen
+        'tsbApply
         '
-        resources.ApplyResources(Me.ToolStripButton_FuelData2CSVSettingsOpen, "ToolStripButton_FuelData2CSVSettingsOpen")
-        Me.ToolStripButton_FuelData2CSVSettingsOpen.Image = Global.SMSServerCOM.My.Resources.Resources.open
-        Me.ToolStripButton_FuelData2CSVSettingsOpen.Name = "ToolStripButton_FuelData2CSVSettingsOpen"
+        resources.ApplyResources(Me.tsbApply, "tsbApply")
+        Me.tsbApply.Image = Global.SMSServerCOM.My.Resources.Resources.open
+        Me.tsbApply.Name = "tsbApply"
         '
-        'ToolStripButton_FuelData2CSVSaveSettings
+        'tsbDiscard
         '
-        resources.ApplyResources(Me.ToolStripButton_FuelData2CSVSaveSettings, "ToolStripButton_FuelData2CSVSaveSettings")
-        Me.ToolStripButton_FuelData2CSVSaveSettings.Image = Global.SMSServerCOM.My.Resources.Resources.disc
-        Me.ToolStripButton_FuelData2CSVSaveSettings.Name = "ToolStripButton_FuelData2CSVSaveSettings"
+        resources.ApplyResources(Me.tsbDiscard, "tsbDiscard")
+        Me.tsbDiscard.Image = Global.SMSServerCOM.My.Resources.Resources.disc
+        Me.tsbDiscard.Name = "tsbDiscard"
         '
-        'ToolStripSeparator4
+        'ToolStripSeparator1
         '
-        Me.ToolStripSeparator4.Name = "ToolStripSeparator4"
-        resources.ApplyResources(Me.ToolStripSeparator4, "ToolStripSeparator4")
+        Me.ToolStripSeparator1.Name = "ToolStripSeparator1"
+        resources.ApplyResources(Me.ToolStripSeparator1, "ToolStripSeparator1")
         '
-        'ToolStripButton_FuelData2CSVDeleteSettings
+        'tsbExport
         '
-        Me.ToolStripButton_FuelData2CSVDeleteSettings.Image = Global.SMSServerCOM.My.Resources.Resources.Delete
-        resources.ApplyResources(Me.ToolStripButton_FuelData2CSVDeleteSettings, "ToolStripButton_FuelData2CSVDeleteSettings")
-        Me.ToolStripButton_FuelData2CSVDeleteSettings.Name = "ToolStripButton_FuelData2CSVDeleteSettings"
+        Me.tsbExport.Image = Global.SMSServerCOM.My.Resources.Resources.Delete
+        resources.ApplyResources(Me.tsbExport, "tsbExport")
+        Me.tsbExport.Name = "tsbExport"
         '
-        'ToolStripButton_FuelData2CVSPrintSettings
+        'tsbImport
         '
-        Me.ToolStripButton_FuelData2CVSPrintSettings.Image = Global.SMSServerCOM.My.Resources.Resources.print
-        resources.ApplyResources(Me.ToolStripButton_FuelData2CVSPrintSettings, "ToolStripButton_FuelData2CVSPrintSettings")
-        Me.ToolStripButton_FuelData2CVSPrintSettings.Name = "ToolStripButton_FuelData2CVSPrintSettings"
+        Me.tsbImport.Image = Global.SMSServerCOM.My.Resources.Resources.print
+        resources.ApplyResources(Me.tsbImport, "tsbImport")
+        Me.tsbImport.Name = "tsbImport"
         '
-        'ToolStripSeparator5
+        'ToolStripSeparator2
         '
-        Me.ToolStripSeparator5.Name = "ToolStripSeparator5"
-        resources.ApplyResources(Me.ToolStripSeparator5, "ToolStripSeparator5")
+        Me.ToolStripSeparator2.Name = "ToolStripSeparator2"
+        resources.ApplyResources(Me.ToolStripSeparator2, "ToolStripSeparator2")
         '
-        'ToolStripButton_FuelData2CVSPrintSample
+        'tsbHelp
         '
-        Me.ToolStripButton_FuelData2CVSPrintSample.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
-        Me.ToolStripButton_FuelData2CVSPrintSample.Image = Global.SMSServerCOM.My.Resources.Resources.B012
-        Me.ToolStripButton_FuelData2CVSPrintSample.Name = "ToolStripButton_FuelData2CVSPrintSample"
-        resources.ApplyResources(Me.ToolStripButton_FuelData2CVSPrintSample, "ToolStripButton_FuelData2CVSPrintSample")
+        Me.tsbHelp.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.tsbHelp.Image = Global.SMSServerCOM.My.Resources.Resources.B012
+        Me.tsbHelp.Name = "tsbHelp"
+        resources.ApplyResources(Me.tsbHelp, "tsbHelp")
         '
-        'OpenFileDialog_FuelData2CSVSettings
+        'OpenFileDialog
         '
         '
         'frmParameter
@@ -1747,288 +1747,67 @@ Partial Class frmParameter
         resources.ApplyResources(Me, "$this")
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.BackColor = System.Drawing.Color.White
-        Me.Controls.Add(Me.Panel_FuelData2CSVSettings)
+        Me.Controls.Add(Me.Panel1)
         Me.Controls.Add(Me.Label18)
-        Me.Controls.Add(Me.TabControl_Main)
+        Me.Controls.Add(Me.TabControl1)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.None
         Me.MaximizeBox = False
         Me.MinimizeBox = False
         Me.Name = "frmParameter"
         Me.ShowInTaskbar = False
-        Me.TabControl_Main.ResumeLayout(False)
-        Me.TabPage2.ResumeLayout(False)
-        Me.GroupBox25.ResumeLayout(False)
-        Me.GroupBox25.PerformLayout()
-        Me.GroupBox21.ResumeLayout(False)
-        Me.GroupBox21.PerformLayout()
-        Me.TabPage3.ResumeLayout(False)
-        Me.GroupBox7.ResumeLayout(False)
-        Me.GroupBox7.PerformLayout()
-        Me.GroupBox6.ResumeLayout(False)
-        Me.GroupBox6.PerformLayout()
-        Me.GroupBox10.ResumeLayout(False)
-        Me.GroupBox10.PerformLayout()
-        Me.TabPage4.ResumeLayout(False)
-        Me.TabPage4.PerformLayout()
-        Me.GroupBox11.ResumeLayout(False)
-        Me.GroupBox11.PerformLayout()
-        Me.GroupBox12.ResumeLayout(False)
-        Me.GroupBox12.PerformLayout()
-        Me.GroupBox13.ResumeLayout(False)
-        Me.GroupBox13.PerformLayout()
-        Me.TabPage5.ResumeLayout(False)
-        Me.GroupBox14.ResumeLayout(False)
-        Me.GroupBox14.PerformLayout()
-        Me.TabPage7.ResumeLayout(False)
-        Me.GroupBox15.ResumeLayout(False)
-        Me.GroupBox15.PerformLayout()
-        Me.GroupBox16.ResumeLayout(False)
-        Me.GroupBox16.PerformLayout()
-        Me.TabPage8.ResumeLayout(False)
-        Me.GroupBox17.ResumeLayout(False)
-        Me.GroupBox17.PerformLayout()
-        Me.TabPage6.ResumeLayout(False)
-        Me.GroupBox18.ResumeLayout(False)
-        Me.GroupBox19.ResumeLayout(False)
-        Me.GroupBox_FuelData2CSVSettingsAdd.ResumeLayout(False)
-        Me.GroupBox22.ResumeLayout(False)
-        Me.GroupBox20.ResumeLayout(False)
-        Me.GroupBox23.ResumeLayout(False)
-        Me.GroupBox23.PerformLayout()
-        Me.Panel_FuelData2CSVSettings.ResumeLayout(False)
-        Me.Panel_FuelData2CSVSettings.PerformLayout()
-        Me.ToolStrip_FuelData2CSVSettings.ResumeLayout(False)
-        Me.ToolStrip_FuelData2CSVSettings.PerformLayout()
+        Me.TabControl1.ResumeLayout(False)
+        Me.TabPageOptions.ResumeLayout(False)
+        Me.GroupBoxProgram.ResumeLayout(False)
+        Me.GroupBoxProgram.PerformLayout()
+        Me.GroupBoxVariables.ResumeLayout(False)
+        Me.GroupBoxVariables.PerformLayout()
+        Me.TabPageMessages.ResumeLayout(False)
+        Me.GroupBoxFilters.ResumeLayout(False)
+        Me.GroupBoxFilters.PerformLayout()
+        Me.GroupBoxDetails.ResumeLayout(False)
+        Me.GroupBoxDetails.PerformLayout()
+        Me.GroupBoxAlarms.ResumeLayout(False)
+        Me.GroupBoxAlarms.PerformLayout()
+        Me.TabPageAlarmServers.ResumeLayout(False)
+        Me.TabPageAlarmServers.PerformLayout()
+        Me.GroupBoxRedundancy.ResumeLayout(False)
+        Me.GroupBoxRedundancy.PerformLayout()
+        Me.GroupBoxStandbyServer.ResumeLayout(False)
+        Me.GroupBoxStandbyServer.PerformLayout()
+        Me.GroupBoxPrimaryServer.ResumeLayout(False)
+        Me.GroupBoxPrimaryServer.PerformLayout()
+        Me.TabPageSerialPort.ResumeLayout(False)
+        Me.GroupBoxSerial.ResumeLayout(False)
+        Me.GroupBoxSerial.PerformLayout()
+        Me.TabPageSMS.ResumeLayout(False)
+        Me.GroupBoxModemRedundancy.ResumeLayout(False)
+        Me.GroupBoxModemRedundancy.PerformLayout()
+        Me.GroupBoxSMS.ResumeLayout(False)
+        Me.GroupBoxSMS.PerformLayout()
+        Me.TabPageEmail.ResumeLayout(False)
+        Me.GroupBoxEmail.ResumeLayout(False)
+        Me.GroupBoxEmail.PerformLayout()
+        Me.TabPageTest.ResumeLayout(False)
+        Me.gbFileMgmt.ResumeLayout(False)
+        Me.GroupBox2.ResumeLayout(False)
+        Me.GroupBox4.ResumeLayout(False)
+        Me.GroupBox1.ResumeLayout(False)
+        Me.GroupBox3.ResumeLayout(False)
+        Me.GroupBoxTest.ResumeLayout(False)
+        Me.GroupBoxTest.PerformLayout()
+        Me.Panel1.ResumeLayout(False)
+        Me.Panel1.PerformLayout()
+        Me.ToolStrip1.ResumeLayout(False)
+        Me.ToolStrip1.PerformLayout()
         Me.ResumeLayout(False)
         Me.PerformLayout()
 
     End Sub
-    Friend WithEvents TabControl_Main As System.Windows.Forms.TabControl
-    Friend WithEvents TabPage2 As System.Windows.Forms.TabPage
-    Friend WithEvents GroupBox25 As System.Windows.Forms.GroupBox
-    Friend WithEvents lblArchivePath As System.Windows.Forms.Label
-    Friend WithEvents Label60 As System.Windows.Forms.Label
-    Friend WithEvents txtArchivePath As System.Windows.Forms.TextBox
-    Friend WithEvents lblArchiveDB As System.Windows.Forms.Label
-    Friend WithEvents lblArchiveFiles As System.Windows.Forms.Label
-    Friend WithEvents lblArchiveWebServices As System.Windows.Forms.Label
-    Friend WithEvents lblArchiveLicense As System.Windows.Forms.Label
-    Friend WithEvents lblArchiveLogBooks As System.Windows.Forms.Label
-    Friend WithEvents cboArchivePerdiod As System.Windows.Forms.ComboBox
-    Friend WithEvents chbArchivePeriodMonthSub1 As System.Windows.Forms.CheckBox
-    Friend WithEvents txtArchivePeriodMonth As System.Windows.Forms.TextBox
-    Friend WithEvents txtArchivePeriodWeek As System.Windows.Forms.TextBox
-    Friend WithEvents chbArchivePeriodWeekSub1 As System.Windows.Forms.CheckBox
-    Friend WithEvents GroupBox21 As System.Windows.Forms.GroupBox
-    Friend WithEvents Label58 As System.Windows.Forms.Label
-    Friend WithEvents txtGraphicsScale As System.Windows.Forms.TextBox
-    Friend WithEvents Label35 As System.Windows.Forms.Label
-    Friend WithEvents txtGraphicsWidth As System.Windows.Forms.TextBox
-    Friend WithEvents Label61 As System.Windows.Forms.Label
-    Friend WithEvents Label62 As System.Windows.Forms.Label
-    Friend WithEvents TextBox1 As System.Windows.Forms.TextBox
-    Friend WithEvents TextBox2 As System.Windows.Forms.TextBox
-    Friend WithEvents TabPage3 As System.Windows.Forms.TabPage
-    Friend WithEvents GroupBox7 As System.Windows.Forms.GroupBox
-    Friend WithEvents Label1 As System.Windows.Forms.Label
-    Friend WithEvents chbLog As System.Windows.Forms.CheckBox
-    Friend WithEvents Label3 As System.Windows.Forms.Label
-    Friend WithEvents Label4 As System.Windows.Forms.Label
-    Friend WithEvents Label41 As System.Windows.Forms.Label
-    Friend WithEvents txtLogPath As System.Windows.Forms.TextBox
-    Friend WithEvents chbLogByDay As System.Windows.Forms.CheckBox
-    Friend WithEvents Label5 As System.Windows.Forms.Label
-    Friend WithEvents Label6 As System.Windows.Forms.Label
-    Friend WithEvents Label7 As System.Windows.Forms.Label
-    Friend WithEvents Label8 As System.Windows.Forms.Label
-    Friend WithEvents Label9 As System.Windows.Forms.Label
-    Friend WithEvents Label10 As System.Windows.Forms.Label
-    Friend WithEvents txtLogServer As System.Windows.Forms.TextBox
-    Friend WithEvents chbWebCounterData As System.Windows.Forms.CheckBox
-    Friend WithEvents TextBox3 As System.Windows.Forms.TextBox
-    Friend WithEvents CheckBox1 As System.Windows.Forms.CheckBox
-    Friend WithEvents TextBox4 As System.Windows.Forms.TextBox
-    Friend WithEvents CheckBox2 As System.Windows.Forms.CheckBox
-    Friend WithEvents GroupBox6 As System.Windows.Forms.GroupBox
-    Friend WithEvents chbLogSendFiles2 As System.Windows.Forms.CheckBox
-    Friend WithEvents chbLogCreateFiles2 As System.Windows.Forms.CheckBox
-    Friend WithEvents chbLogError2 As System.Windows.Forms.CheckBox
-    Friend WithEvents chbLogReceiveFiles2 As System.Windows.Forms.CheckBox
-    Friend WithEvents chbLogCreateFiles1 As System.Windows.Forms.CheckBox
-    Friend WithEvents chbLogError1 As System.Windows.Forms.CheckBox
-    Friend WithEvents chbLogSendFiles1 As System.Windows.Forms.CheckBox
-    Friend WithEvents chbLogReceiveFiles1 As System.Windows.Forms.CheckBox
-    Friend WithEvents CheckBox3 As System.Windows.Forms.CheckBox
-    Friend WithEvents CheckBox4 As System.Windows.Forms.CheckBox
-    Friend WithEvents GroupBox10 As System.Windows.Forms.GroupBox
-    Friend WithEvents chbLogArchivePeriod As System.Windows.Forms.CheckBox
-    Friend WithEvents chbLogFuelTanks As System.Windows.Forms.CheckBox
-    Friend WithEvents Label45 As System.Windows.Forms.Label
-    Friend WithEvents txtLogArchivePeriod As System.Windows.Forms.TextBox
-    Friend WithEvents Label44 As System.Windows.Forms.Label
-    Friend WithEvents chbLogContract As System.Windows.Forms.CheckBox
-    Friend WithEvents Label43 As System.Windows.Forms.Label
-    Friend WithEvents txtLogFuelTanks As System.Windows.Forms.TextBox
-    Friend WithEvents Label42 As System.Windows.Forms.Label
-    Friend WithEvents chbLogProcessingCycle As System.Windows.Forms.CheckBox
-    Friend WithEvents TabPage4 As System.Windows.Forms.TabPage
-    Friend WithEvents GroupBox11 As System.Windows.Forms.GroupBox
-    Friend WithEvents GroupBox12 As System.Windows.Forms.GroupBox
-    Friend WithEvents Label11 As System.Windows.Forms.Label
-    Friend WithEvents Label12 As System.Windows.Forms.Label
-    Friend WithEvents Label13 As System.Windows.Forms.Label
-    Friend WithEvents TextBox5 As System.Windows.Forms.TextBox
-    Friend WithEvents Label14 As System.Windows.Forms.Label
-    Friend WithEvents Label15 As System.Windows.Forms.Label
-    Friend WithEvents Label16 As System.Windows.Forms.Label
-    Friend WithEvents Label17 As System.Windows.Forms.Label
-    Friend WithEvents TextBox6 As System.Windows.Forms.TextBox
-    Friend WithEvents TextBox7 As System.Windows.Forms.TextBox
-    Friend WithEvents TextBox8 As System.Windows.Forms.TextBox
-    Friend WithEvents TextBox9 As System.Windows.Forms.TextBox
-    Friend WithEvents TextBox10 As System.Windows.Forms.TextBox
-    Friend WithEvents CheckBox5 As System.Windows.Forms.CheckBox
-    Friend WithEvents GroupBox13 As System.Windows.Forms.GroupBox
-    Friend WithEvents Label20 As System.Windows.Forms.Label
-    Friend WithEvents TextBox11 As System.Windows.Forms.TextBox
-    Friend WithEvents Label21 As System.Windows.Forms.Label
-    Friend WithEvents Label24 As System.Windows.Forms.Label
-    Friend WithEvents Label25 As System.Windows.Forms.Label
-    Friend WithEvents Label26 As System.Windows.Forms.Label
-    Friend WithEvents Label27 As System.Windows.Forms.Label
-    Friend WithEvents TextBox12 As System.Windows.Forms.TextBox
-    Friend WithEvents TextBox13 As System.Windows.Forms.TextBox
-    Friend WithEvents TextBox14 As System.Windows.Forms.TextBox
-    Friend WithEvents TextBox15 As System.Windows.Forms.TextBox
-    Friend WithEvents TextBox16 As System.Windows.Forms.TextBox
-    Friend WithEvents CheckBox6 As System.Windows.Forms.CheckBox
-    Friend WithEvents CheckBox7 As System.Windows.Forms.CheckBox
-    Friend WithEvents CheckBox8 As System.Windows.Forms.CheckBox
-    Friend WithEvents CheckBox9 As System.Windows.Forms.CheckBox
-    Friend WithEvents Button1 As System.Windows.Forms.Button
-    Friend WithEvents Button2 As System.Windows.Forms.Button
-    Friend WithEvents Button3 As System.Windows.Forms.Button
-    Friend WithEvents Label28 As System.Windows.Forms.Label
-    Friend WithEvents ListView1 As System.Windows.Forms.ListView
-    Friend WithEvents TabPage5 As System.Windows.Forms.TabPage
-    Friend WithEvents GroupBox14 As System.Windows.Forms.GroupBox
-    Friend WithEvents Label29 As System.Windows.Forms.Label
-    Friend WithEvents CheckBox10 As System.Windows.Forms.CheckBox
-    Friend WithEvents ComboBox1 As System.Windows.Forms.ComboBox
-    Friend WithEvents Label30 As System.Windows.Forms.Label
-    Friend WithEvents ComboBox2 As System.Windows.Forms.ComboBox
-    Friend WithEvents Label31 As System.Windows.Forms.Label
-    Friend WithEvents ComboBox3 As System.Windows.Forms.ComboBox
-    Friend WithEvents Label32 As System.Windows.Forms.Label
-    Friend WithEvents Label33 As System.Windows.Forms.Label
-    Friend WithEvents ComboBox4 As System.Windows.Forms.ComboBox
-    Friend WithEvents Label34 As System.Windows.Forms.Label
-    Friend WithEvents ComboBox5 As System.Windows.Forms.ComboBox
-    Friend WithEvents Label36 As System.Windows.Forms.Label
-    Friend WithEvents ComboBox6 As System.Windows.Forms.ComboBox
-    Friend WithEvents Label37 As System.Windows.Forms.Label
-    Friend WithEvents CheckBox11 As System.Windows.Forms.CheckBox
-    Friend WithEvents TabPage7 As System.Windows.Forms.TabPage
-    Friend WithEvents GroupBox15 As System.Windows.Forms.GroupBox
     Friend WithEvents Label38 As System.Windows.Forms.Label
     Friend WithEvents Label39 As System.Windows.Forms.Label
-    Friend WithEvents TextBox17 As System.Windows.Forms.TextBox
     Friend WithEvents Label40 As System.Windows.Forms.Label
     Friend WithEvents Label46 As System.Windows.Forms.Label
-    Friend WithEvents TextBox18 As System.Windows.Forms.TextBox
-    Friend WithEvents CheckBox12 As System.Windows.Forms.CheckBox
-    Friend WithEvents GroupBox16 As System.Windows.Forms.GroupBox
-    Friend WithEvents Label47 As System.Windows.Forms.Label
-    Friend WithEvents Label48 As System.Windows.Forms.Label
-    Friend WithEvents CheckBox13 As System.Windows.Forms.CheckBox
-    Friend WithEvents Label49 As System.Windows.Forms.Label
-    Friend WithEvents TextBox19 As System.Windows.Forms.TextBox
-    Friend WithEvents Label50 As System.Windows.Forms.Label
-    Friend WithEvents Label52 As System.Windows.Forms.Label
-    Friend WithEvents CheckBox14 As System.Windows.Forms.CheckBox
-    Friend WithEvents Label53 As System.Windows.Forms.Label
-    Friend WithEvents CheckBox15 As System.Windows.Forms.CheckBox
-    Friend WithEvents Label54 As System.Windows.Forms.Label
-    Friend WithEvents TextBox20 As System.Windows.Forms.TextBox
-    Friend WithEvents Label55 As System.Windows.Forms.Label
-    Friend WithEvents Label56 As System.Windows.Forms.Label
-    Friend WithEvents CheckBox16 As System.Windows.Forms.CheckBox
-    Friend WithEvents Label57 As System.Windows.Forms.Label
-    Friend WithEvents Label59 As System.Windows.Forms.Label
-    Friend WithEvents Label63 As System.Windows.Forms.Label
-    Friend WithEvents Label64 As System.Windows.Forms.Label
-    Friend WithEvents TextBox21 As System.Windows.Forms.TextBox
-    Friend WithEvents CheckBox17 As System.Windows.Forms.CheckBox
-    Friend WithEvents CheckBox18 As System.Windows.Forms.CheckBox
-    Friend WithEvents TextBox22 As System.Windows.Forms.TextBox
-    Friend WithEvents Label65 As System.Windows.Forms.Label
-    Friend WithEvents Label66 As System.Windows.Forms.Label
-    Friend WithEvents CheckBox19 As System.Windows.Forms.CheckBox
-    Friend WithEvents TabPage8 As System.Windows.Forms.TabPage
-    Friend WithEvents GroupBox17 As System.Windows.Forms.GroupBox
-    Friend WithEvents Label67 As System.Windows.Forms.Label
-    Friend WithEvents ComboBox7 As System.Windows.Forms.ComboBox
-    Friend WithEvents Label68 As System.Windows.Forms.Label
-    Friend WithEvents Label69 As System.Windows.Forms.Label
-    Friend WithEvents Label70 As System.Windows.Forms.Label
-    Friend WithEvents CheckBox20 As System.Windows.Forms.CheckBox
-    Friend WithEvents TextBox23 As System.Windows.Forms.TextBox
-    Friend WithEvents Label71 As System.Windows.Forms.Label
-    Friend WithEvents Label72 As System.Windows.Forms.Label
-    Friend WithEvents TextBox24 As System.Windows.Forms.TextBox
-    Friend WithEvents Label73 As System.Windows.Forms.Label
-    Friend WithEvents CheckBox21 As System.Windows.Forms.CheckBox
-    Friend WithEvents Label74 As System.Windows.Forms.Label
-    Friend WithEvents TextBox25 As System.Windows.Forms.TextBox
-    Friend WithEvents Label75 As System.Windows.Forms.Label
-    Friend WithEvents TextBox26 As System.Windows.Forms.TextBox
-    Friend WithEvents Label76 As System.Windows.Forms.Label
-    Friend WithEvents Button4 As System.Windows.Forms.Button
-    Friend WithEvents TextBox27 As System.Windows.Forms.TextBox
-    Friend WithEvents Label77 As System.Windows.Forms.Label
-    Friend WithEvents TextBox28 As System.Windows.Forms.TextBox
-    Friend WithEvents Label78 As System.Windows.Forms.Label
-    Friend WithEvents TextBox29 As System.Windows.Forms.TextBox
-    Friend WithEvents Label79 As System.Windows.Forms.Label
-    Friend WithEvents TextBox30 As System.Windows.Forms.TextBox
-    Friend WithEvents Label80 As System.Windows.Forms.Label
-    Friend WithEvents TextBox31 As System.Windows.Forms.TextBox
-    Friend WithEvents Label81 As System.Windows.Forms.Label
-    Friend WithEvents TextBox32 As System.Windows.Forms.TextBox
-    Friend WithEvents TextBox33 As System.Windows.Forms.TextBox
-    Friend WithEvents Label82 As System.Windows.Forms.Label
-    Friend WithEvents CheckBox22 As System.Windows.Forms.CheckBox
-    Friend WithEvents TabPage6 As System.Windows.Forms.TabPage
-    Friend WithEvents GroupBox18 As System.Windows.Forms.GroupBox
-    Friend WithEvents GroupBox19 As System.Windows.Forms.GroupBox
-    Friend WithEvents ListBox_Header As System.Windows.Forms.ListBox
-    Friend WithEvents GroupBox_FuelData2CSVSettingsAdd As System.Windows.Forms.GroupBox
-    Friend WithEvents ListBox_Column As System.Windows.Forms.ListBox
-    Friend WithEvents Button_FuelData2CSVDeleteTab As System.Windows.Forms.Button
-    Friend WithEvents Button_FuelData2CSVAddTab As System.Windows.Forms.Button
-    Friend WithEvents GroupBox22 As System.Windows.Forms.GroupBox
-    Friend WithEvents ListBox1 As System.Windows.Forms.ListBox
-    Friend WithEvents Button5 As System.Windows.Forms.Button
-    Friend WithEvents Button6 As System.Windows.Forms.Button
-    Friend WithEvents GroupBox20 As System.Windows.Forms.GroupBox
-    Friend WithEvents ListBox_Rows As System.Windows.Forms.ListBox
-    Friend WithEvents GroupBox23 As System.Windows.Forms.GroupBox
-    Friend WithEvents Label19 As System.Windows.Forms.Label
-    Friend WithEvents Button_FuelData2CSVFollow As System.Windows.Forms.Button
-    Friend WithEvents Button_FuelData2CSVCancel As System.Windows.Forms.Button
     Friend WithEvents Label22 As System.Windows.Forms.Label
-    Friend WithEvents ImageList_ParameterTabs As System.Windows.Forms.ImageList
     Friend WithEvents Label18 As System.Windows.Forms.Label
-    Friend WithEvents Panel_FuelData2CSVSettings As System.Windows.Forms.Panel
-    Friend WithEvents ToolStrip_FuelData2CSVSettings As System.Windows.Forms.ToolStrip
-    Friend WithEvents ToolStripButton_FuelData2CSVSettingsNew As System.Windows.Forms.ToolStripButton
-    Friend WithEvents ToolStripButton_FuelData2CSVSettingsOpen As System.Windows.Forms.ToolStripButton
-    Friend WithEvents ToolStripButton_FuelData2CSVSaveSettings As System.Windows.Forms.ToolStripButton
-    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents ToolStripButton_FuelData2CSVDeleteSettings As System.Windows.Forms.ToolStripButton
-    Friend WithEvents ToolStripButton_FuelData2CVSPrintSettings As System.Windows.Forms.ToolStripButton
-    Friend WithEvents ToolStripSeparator5 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents ToolStripButton_FuelData2CVSPrintSample As System.Windows.Forms.ToolStripButton
-    Friend WithEvents OpenFileDialog_FuelData2CSVSettings As System.Windows.Forms.OpenFileDialog
 
 End Class
