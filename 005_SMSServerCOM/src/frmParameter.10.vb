@@ -76,11 +76,11 @@ Partial Public Class frmParameter
 
         Try
             ' The first character is dropped on each pass and the loop runs Len - 1 times, so
-            ' every character but the last must be a digit or "|". An empty or one-character
+            ' every character but the last must be a digit or ",". An empty or one-character
             ' string returns True. After an exception the function returns False.
             For lRif = 1 To Len(strElenco) - 1
                 If Not IsNumeric(Strings.Left(strElenco, 1)) Then
-                    If Strings.Left(strElenco, 1) <> "|" Then
+                    If Strings.Left(strElenco, 1) <> "," Then
                         Return False
                     Else
                         strElenco = Strings.Right(strElenco, Len(strElenco) - 1)
@@ -97,21 +97,21 @@ Partial Public Class frmParameter
     End Function
 
     Private Sub ModifierEnabled(ByVal Enable As Boolean)
-        Me.grpFlaggato.Enabled = Enable
-        Me.cmdApri.Enabled = Enable
-        Me.cmdApriAllegatoErr.Enabled = Enable
-        Me.cmdApriRisposta.Enabled = Enable
-        Me.cmdApriRispostaErr.Enabled = Enable
-        Me.cmdApriStatoRiferimento.Enabled = Enable
-        Me.cmdApriStatoRiferimentoErr.Enabled = Enable
-        Me.cmdApriTesto.Enabled = Enable
-        Me.cmdEdit.Enabled = Enable
-        Me.cmdNew.Enabled = Enable
-        Me.gbRetryInterval.Enabled = Enable
-        Me.gbRetryCount.Enabled = Enable
-        Me.GroupBoxLimitattoreMessaggiUscita.Enabled = Enable
-        Me.gbFormatoCodicePosSMS.Enabled = Enable
-        Me.gbTipoTestoInput.Enabled = Enable
+        Me.GroupBoxProgram.Enabled = Enable
+        Me.GroupBoxVariables.Enabled = Enable
+        Me.GroupBoxFilters.Enabled = Enable
+        Me.GroupBoxDetails.Enabled = Enable
+        Me.GroupBoxAlarms.Enabled = Enable
+        Me.GroupBoxRedundancy.Enabled = Enable
+        Me.GroupBoxSerial.Enabled = Enable
+        Me.GroupBoxModemRedundancy.Enabled = Enable
+        Me.GroupBoxSMS.Enabled = Enable
+        Me.GroupBoxEmail.Enabled = Enable
+        Me.ButtonAdd.Enabled = Enable
+        Me.ButtonEdit.Enabled = Enable
+        Me.ButtonRemove.Enabled = Enable
+        Me.tsbApply.Enabled = Enable
+        Me.tsbDiscard.Enabled = Enable
     End Sub
 
     Private Function IsOnlyNumberValidate(ByVal number As String) As Boolean
@@ -131,15 +131,15 @@ Partial Public Class frmParameter
         ' An index of 1 fills the ABS boxes, any other value the DAS boxes.
         ipBytes = Split(ipAddress, ".")
         If textBoxIndex = 1 Then
-            Me.txtSindromeABS1.Text = ipBytes(0)
-            Me.txtSindromeABS2.Text = ipBytes(1)
-            Me.txtSindromeABS3.Text = ipBytes(2)
-            Me.txtSindromeABS4.Text = ipBytes(3)
+            Me.IPPrimary1.Text = ipBytes(0)
+            Me.IPPrimary2.Text = ipBytes(1)
+            Me.IPPrimary3.Text = ipBytes(2)
+            Me.IPPrimary4.Text = ipBytes(3)
         Else
-            Me.txtSindromeDAS1.Text = ipBytes(0)
-            Me.txtSindromeDAS2.Text = ipBytes(1)
-            Me.txtSindromeDAS3.Text = ipBytes(2)
-            Me.txtSindromeDAS4.Text = ipBytes(3)
+            Me.IPStandby1.Text = ipBytes(0)
+            Me.IPStandby2.Text = ipBytes(1)
+            Me.IPStandby3.Text = ipBytes(2)
+            Me.IPStandby4.Text = ipBytes(3)
         End If
     End Sub
 
@@ -159,21 +159,21 @@ Partial Public Class frmParameter
         ' Flags are only recorded while modifyMode is True, and a bit is added only if it is not
         ' already set, because adding the same value twice would carry into another flag (Messages
         ' + Messages is not Messages).
-        If Me.modifyMode AndAlso (Me._pageModified And Page) = 0 Then
-            Me._pageModified += Page
+        If Me.modifyMode AndAlso (Me.modified And Page) = 0 Then
+            Me.modified += Page
         End If
     End Sub
 
-    Private Sub cmdTestSms_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmdTestSms_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSMSTest.Click
         RaiseEvent TestMessage(Me, New TestMessageEventArgs(My.Resources.TEST_FROM_SMS_DIALOG, TestMessageEventArgs.TestMessageType.SMS))
     End Sub
-    Private Sub cmdTestEmail_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmdTestEmail_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEmailTest.Click
         RaiseEvent TestMessage(Me, New TestMessageEventArgs(My.Resources.TEST_FROM_EMAIL_DIALOG, TestMessageEventArgs.TestMessageType.Email))
     End Sub
 #End Region
 
 #Region " Editor cmd "
-    Private Sub CmdApriHelp_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub CmdApriHelp_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsbHelp.Click
         ' The topic resource is appended straight to the help file name, so it must carry its own
         ' separator.
         Shell(System.Environment.GetEnvironmentVariable("windir") & "\hh.exe " & Application.StartupPath & "\" & SMSServer.HelpFileName & My.Resources.HELP_PARAMETER_TOPIC, AppWinStyle.NormalFocus)
@@ -199,31 +199,31 @@ Partial Public Class frmParameter
     Private Sub txtIDApplicazione_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
         SetPageModified(PageModified.Messages)
     End Sub
-    Private Sub cmbPathLimitatore_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmbPathLimitatore_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TabControl1.SelectedIndexChanged
         ' Only selection index 6 reloads the file lists; other selections change nothing here.
-        If Me.cmbPathLimitatore.SelectedIndex = 6 Then
+        If Me.TabControl1.SelectedIndex = 6 Then
             ReloadFileInListBox()
         End If
     End Sub
 #End Region
 
 #Region " Delete/View button on list boxes "
-    Private Sub controllaCmdCaricaBuoni(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub controllaCmdCaricaBuoni(ByVal sender As Object, ByVal e As System.EventArgs) Handles LBLogFiles.SelectedIndexChanged
         ' Delete is enabled only when some but not all items are selected; removing every item
         ' goes through the Delete All button.
-        Me.cmdDeleteBuoni.Enabled = Not (Me.lstVoucher.SelectedItems.Count = 0 Or Me.lstVoucher.SelectedItems.Count = Me.lstVoucher.Items.Count)
+        Me.cbDelLogFile.Enabled = Not (Me.LBLogFiles.SelectedItems.Count = 0 Or Me.LBLogFiles.SelectedItems.Count = Me.LBLogFiles.Items.Count)
     End Sub
-    Private Sub controllaCmdCaricaStatiPrevisti(ByVal sender As Object, ByVal e As System.EventArgs)
-        Me.cmdDeleteStatiPrevisti.Enabled = Not (Me.lstStatiPrevisti.SelectedItems.Count = 0 Or Me.lstStatiPrevisti.SelectedItems.Count = Me.lstStatiPrevisti.Items.Count)
+    Private Sub controllaCmdCaricaStatiPrevisti(ByVal sender As Object, ByVal e As System.EventArgs) Handles LBOtherFiles.SelectedIndexChanged
+        Me.cbDelOtherFile.Enabled = Not (Me.LBOtherFiles.SelectedItems.Count = 0 Or Me.LBOtherFiles.SelectedItems.Count = Me.LBOtherFiles.Items.Count)
     End Sub
 
-    Private Sub cmdDeleteVoucher_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmdDeleteVoucher_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cbDelLogFile.Click
         Dim i As Integer
         Dim selectedFilesInListBox As New List(Of String)
-        For i = 0 To lstVoucher.SelectedItems.Count - 1
+        For i = 0 To LBLogFiles.SelectedItems.Count - 1
             ' Names are collected before the confirmation so the count shown matches the files
             ' that will be deleted.
-            selectedFilesInListBox.Add(CorrectItemName(CType(lstVoucher.SelectedItems(i), String)))
+            selectedFilesInListBox.Add(CorrectItemName(CType(LBLogFiles.SelectedItems(i), String)))
         Next
         If MsgBox(My.Resources.MSG_BOX_1 & selectedFilesInListBox.Count & My.Resources.MSG_BOX_2, MsgBoxStyle.OkCancel) = MsgBoxResult.Ok Then
             Try
@@ -234,11 +234,11 @@ Partial Public Class frmParameter
             End Try
         End If
     End Sub
-    Private Sub cmdDeleteAllVoucher_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmdDeleteAllVoucher_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cbDelAllLogs.Click
         Dim i As Integer
         Dim filesInListBox As New List(Of String)
-        For i = 0 To lstVoucher.Items.Count - 1
-            filesInListBox.Add(CorrectItemName(CType(lstVoucher.Items(i), String)))
+        For i = 0 To LBLogFiles.Items.Count - 1
+            filesInListBox.Add(CorrectItemName(CType(LBLogFiles.Items(i), String)))
         Next
         If MsgBox(My.Resources.MSG_BOX_1 & filesInListBox.Count & My.Resources.MSG_BOX_2, MsgBoxStyle.OkCancel) = MsgBoxResult.Ok Then
             Try
@@ -249,11 +249,11 @@ Partial Public Class frmParameter
             End Try
         End If
     End Sub
-    Private Sub cmdDeleteStatiPrevisti_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmdDeleteStatiPrevisti_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cbDelOtherFile.Click
         Dim i As Integer
         Dim selectedFilesInListBox As New List(Of String)
-        For i = 0 To lstStatiPrevisti.SelectedItems.Count - 1
-            selectedFilesInListBox.Add(CorrectItemName(CType(lstStatiPrevisti.SelectedItems(i), String)))
+        For i = 0 To LBOtherFiles.SelectedItems.Count - 1
+            selectedFilesInListBox.Add(CorrectItemName(CType(LBOtherFiles.SelectedItems(i), String)))
         Next
         If MsgBox(My.Resources.MSG_BOX_1 & selectedFilesInListBox.Count & My.Resources.MSG_BOX_3, MsgBoxStyle.OkCancel) = MsgBoxResult.Ok Then
             Try
@@ -264,11 +264,11 @@ Partial Public Class frmParameter
             End Try
         End If
     End Sub
-    Private Sub cmdDeleteAllStatiPrevisti_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmdDeleteAllStatiPrevisti_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cbDelAllOthers.Click
         Dim i As Integer
         Dim filesInListBox As New List(Of String)
-        For i = 0 To lstStatiPrevisti.Items.Count - 1
-            filesInListBox.Add(CorrectItemName(CType(lstStatiPrevisti.Items(i), String)))
+        For i = 0 To LBOtherFiles.Items.Count - 1
+            filesInListBox.Add(CorrectItemName(CType(LBOtherFiles.Items(i), String)))
         Next
         If MsgBox(My.Resources.MSG_BOX_1 & filesInListBox.Count & My.Resources.MSG_BOX_3, MsgBoxStyle.OkCancel) = MsgBoxResult.Ok Then
             Try
@@ -288,27 +288,25 @@ Partial Public Class frmParameter
         Next
     End Sub
     Private Sub DeleteFileFromPathLog(ByVal FileName As String)
-        Dim sourceFile As String = Utility.IniConfig.Instance.PathMessageLog
-        Dim BackcopyDirectory As String = My.Resources.BACKCOPY_DIRECTORY
-        ' The parts are joined with no separator added, so the resources must supply their own
-        ' backslashes.
-        System.IO.File.Delete(sourceFile & BackcopyDirectory & FileName)
+        ' The folder the lists show and the view opens from.
+        Dim sourceFile As String = Utility.IniConfig.Instance.PathLog
+        System.IO.File.Delete(sourceFile & "\" & FileName)
     End Sub
     Private Sub ReloadFileInListBox()
         Dim infoFile As System.IO.FileInfo
-        Dim directoryLog As String = Utility.IniConfig.Instance.PathMessageLog
+        Dim directoryLog As String = Utility.IniConfig.Instance.PathLog
         Try
             ' All delete buttons start disabled; each Delete All button is re-enabled only when at
             ' least one file lands in its list.
-            Me.cmdDeleteBuoni.Enabled = False
-            Me.cmdDeleteStatiPrevisti.Enabled = False
-            Me.cmdDeleteAllBuoni.Enabled = False
-            Me.cmdDeleteAllStatiPrevisti.Enabled = False
+            Me.cbDelLogFile.Enabled = False
+            Me.cbDelOtherFile.Enabled = False
+            Me.cbDelAllLogs.Enabled = False
+            Me.cbDelAllOthers.Enabled = False
 
-            Me.lstFlag.Items.Clear()
-            Me.lstAnnullati.Items.Clear()
-            Me.lstVoucher.Items.Clear()
-            Me.lstStatiPrevisti.Items.Clear()
+            Me.LBConfigFiles.Items.Clear()
+            Me.LBHistFiles.Items.Clear()
+            Me.LBLogFiles.Items.Clear()
+            Me.LBOtherFiles.Items.Clear()
             Dim di As New IO.DirectoryInfo(directoryLog)
             Dim fi As IO.FileInfo() = di.GetFiles()
             For Each infoFile In fi
@@ -318,16 +316,16 @@ Partial Public Class frmParameter
                 If infoFile.Name.ToLower() = My.Resources.BACKUP_FILE_RESTART_CONF Or infoFile.Name.ToLower() = My.Resources.BACKUP_SEED Or infoFile.Name.ToLower() = My.Resources.BACKUP_FILE_TABLE_CHECK_ID Then
                     ' Size is bytes / 1024 rounded by CType to the nearest even integer on a tie,
                     ' so 1536 bytes shows 2 and 2560 bytes also shows 2.
-                    Me.lstFlag.Items.Add(infoFile.Name & My.Resources.MSG_BYTES & CType(infoFile.Length / 1024, Integer) & My.Resources.MSG_KB)
+                    Me.LBConfigFiles.Items.Add(infoFile.Name & My.Resources.MSG_BYTES & CType(infoFile.Length / 1024, Integer) & My.Resources.MSG_KB)
                 ElseIf infoFile.Name.ToLower = My.Resources.BACKUP_KEY_FILE Or infoFile.Name.ToLower = My.Resources.BACKUP_BUONI_FILE Then
-                    Me.lstAnnullati.Items.Add(infoFile.Name & My.Resources.MSG_BYTES & CType(infoFile.Length / 1024, Integer) & My.Resources.MSG_KB)
+                    Me.LBHistFiles.Items.Add(infoFile.Name & My.Resources.MSG_BYTES & CType(infoFile.Length / 1024, Integer) & My.Resources.MSG_KB)
                 ElseIf infoFile.Extension.ToLower = My.Resources.BACKUP_STATE_FILE_EXTENSION And (infoFile.Name.Length = 11 Or _
                 infoFile.Name.Length = 21) Then
-                    Me.lstVoucher.Items.Add(infoFile.Name & My.Resources.MSG_BYTES & CType(infoFile.Length / 1024, Integer) & My.Resources.MSG_KB)
-                    Me.cmdDeleteAllBuoni.Enabled = True
+                    Me.LBLogFiles.Items.Add(infoFile.Name & My.Resources.MSG_BYTES & CType(infoFile.Length / 1024, Integer) & My.Resources.MSG_KB)
+                    Me.cbDelAllLogs.Enabled = True
                 Else
-                    Me.lstStatiPrevisti.Items.Add(infoFile.Name & My.Resources.MSG_BYTES & CType(infoFile.Length / 1024, Integer) & My.Resources.MSG_KB)
-                    Me.cmdDeleteAllStatiPrevisti.Enabled = True
+                    Me.LBOtherFiles.Items.Add(infoFile.Name & My.Resources.MSG_BYTES & CType(infoFile.Length / 1024, Integer) & My.Resources.MSG_KB)
+                    Me.cbDelAllOthers.Enabled = True
                 End If
             Next infoFile
         Catch ex As Exception
@@ -340,7 +338,7 @@ Partial Public Class frmParameter
         ' which throws.
         Return Strings.Left(FullFileName, InStr(FullFileName, My.Resources.MSG_BYTES) - 1)
     End Function
-    Private Sub cmdVisualizzaVoucher_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmdVisualizzaVoucher_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles LBLogFiles.DoubleClick, LBOtherFiles.DoubleClick
         Try
             ' Sender is read late-bound, with property names taken from resources, so any list box
             ' wired here must expose those members.

@@ -6,7 +6,7 @@ Partial Public Class frmParameter
     Inherits System.Windows.Forms.Form
 
 #Region "Configuration Backup"
-    Private Sub mnuParametersProgramConfigBackupToFile_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub mnuParametersProgramConfigRestoreFromFile_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsbImport.Click
 
         Dim directoryIniFiles As DirectoryInfo
         Dim counter As Integer
@@ -28,7 +28,7 @@ Partial Public Class frmParameter
 
         Try
             findDlg.ShowNewFolderButton = False
-            findDlg.Description = ResourceManagerContainer.Instance.Resourcer.GetString("configBackupDescr")
+            findDlg.Description = ResourceManagerContainer.Instance.Resourcer.GetString("configRestoreDescr")
 
             If findDlg.ShowDialog() = Windows.Forms.DialogResult.OK Then
 
@@ -57,8 +57,8 @@ Partial Public Class frmParameter
                         End If
                     End If
                 Next
-                MsgBox(ResourceManagerContainer.Instance.Resourcer.GetString("configBackupOK"), MsgBoxStyle.OkOnly)
-                WriteToLogFile("Backup eseguito: ", New StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.Information)
+                MsgBox(ResourceManagerContainer.Instance.Resourcer.GetString("configRestore"), MsgBoxStyle.OkOnly)
+                WriteToLogFile("Restore eseguito: ", New StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.Information)
                 ' Reloads the settings so the values in memory match the .ini files just copied
                 ' into the log folder.
                 IniConfig.Instance.LeggiFileIni()
@@ -66,14 +66,14 @@ Partial Public Class frmParameter
             End If
 
         Catch ex As Exception
-            MsgBox(ResourceManagerContainer.Instance.Resourcer.GetString("errorBackup"), MsgBoxStyle.OkOnly)
-            WriteToLogFile("Backup error " & ex.ToString, New StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.Error)
+            MsgBox(ResourceManagerContainer.Instance.Resourcer.GetString("configRestoreError"), MsgBoxStyle.OkOnly)
+            WriteToLogFile("Restore Error: " & ex.ToString, New StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.Error)
 
         End Try
 
     End Sub
 
-    Private Sub mnuParametersProgramConfigRestoreFromFile_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub mnuParametersProgramConfigBackupToFile_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsbExport.Click
 
         Dim logFilePath As String = IniConfig.Instance.PathMessageLog
         Dim findDlg As New FolderBrowserDialog
@@ -89,7 +89,7 @@ Partial Public Class frmParameter
 
         Try
 
-            findDlg.Description = ResourceManagerContainer.Instance.Resourcer.GetString("configRestoreDescr")
+            findDlg.Description = ResourceManagerContainer.Instance.Resourcer.GetString("configBackupDescr")
 
             If findDlg.ShowDialog() = Windows.Forms.DialogResult.OK Then
 
@@ -134,13 +134,13 @@ Partial Public Class frmParameter
                     End If
                 Next
 
-                MsgBox(ResourceManagerContainer.Instance.Resourcer.GetString("configRestore"), MsgBoxStyle.OkOnly)
-                WriteToLogFile("Restore eseguito: " & findDlg.SelectedPath, New StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.Information)
+                MsgBox(ResourceManagerContainer.Instance.Resourcer.GetString("configBackupOK"), MsgBoxStyle.OkOnly)
+                WriteToLogFile("Backup eseguito: " & findDlg.SelectedPath, New StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.Information)
             End If
 
         Catch ex As Exception
-            MsgBox(ResourceManagerContainer.Instance.Resourcer.GetString("configRestoreError"), MsgBoxStyle.OkOnly)
-            WriteToLogFile("Restore Error: " & ex.ToString, New StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.Information)
+            MsgBox(ResourceManagerContainer.Instance.Resourcer.GetString("errorBackup"), MsgBoxStyle.OkOnly)
+            WriteToLogFile("Backup error " & ex.ToString, New StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.Information)
 
         End Try
 
@@ -150,35 +150,14 @@ Partial Public Class frmParameter
 
 #Region "Helpers"
 
-    Private Sub mnuTestMessageSenderRecipient_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-        ' The recipient box is enabled only when the recipient option is checked and the
-        ' sender-recipient option is not. The recipient handler below uses the same rule.
-        txtTestMessageRecipient.Enabled = mnuTestMessageRecipient.Checked And Not mnuTestMessageSenderRecipient.Checked
-    End Sub
-
-    Private Sub mnuTestMessageRecipient_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-        txtTestMessageRecipient.Enabled = mnuTestMessageRecipient.Checked And Not mnuTestMessageSenderRecipient.Checked
-        ' The sender-recipient option is available only while the recipient option is checked.
-        mnuTestMessageSenderRecipient.Enabled = mnuTestMessageRecipient.Checked
-
-    End Sub
-
-    Private Sub cbxEncoding_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cbxEncoding_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbxEncoding.SelectedIndexChanged
         ' Stores the raw index. It is -1 when nothing is selected.
         IniConfig.Instance.Encoding = cbxEncoding.SelectedIndex
     End Sub
 
     Private Sub txtTestMessageString_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
-        ahf(PageModified.Messages)
+        SetPageModified(PageModified.Messages)
     End Sub
-    Private Sub txtTestMessage_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
-        ahf(PageModified.Messages)
-
-        ' The swap option means nothing when "None" is chosen, so it is disabled then.
-        chkTestMessageStringSwap.Enabled = Not rbTestMessageStringNone.Checked
-
-    End Sub
-
 #End Region
 
     Public Delegate Sub LanguageChangedEventHandler()
@@ -197,6 +176,14 @@ Partial Public Class frmParameter
         SMS = 16
         Email = 32
         DataSource = 64
+        ' The names FrmScheduler tests. No page of this form sets DataSource, so the agenda and
+        ' the server count are never reported from here.
+        parameter_recipient = Messages
+        parameter_cluster = AlarmServer
+        parameter_modem = SerialPort
+        parameter_device = SMS
+        parameter_agenda = DataSource
+        parameter_vbserver = DataSource
     End Enum
 
     Public Delegate Sub TestMessageEventHandler(ByVal sender As Object, ByVal e As TestMessageEventArgs)

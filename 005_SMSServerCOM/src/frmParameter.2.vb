@@ -14,6 +14,12 @@ Partial Public Class frmParameter
 
     Public Sub New()
         InitializeComponent()
+        WatchPage(TabPageOptions, PageModified.Program)
+        WatchPage(TabPageMessages, PageModified.Messages)
+        WatchPage(TabPageAlarmServers, PageModified.AlarmServer)
+        WatchPage(TabPageSerialPort, PageModified.SerialPort)
+        WatchPage(TabPageSMS, PageModified.SMS)
+        WatchPage(TabPageEmail, PageModified.Email)
     End Sub
 
     <System.Diagnostics.DebuggerNonUserCode()> _

@@ -19,8 +19,8 @@ Partial Public Class frmParameter
 #End Region
 
     ''' <summary>
-    ''' Stores the password encrypted with Cripto.CryptDES in the Options row whose Type matches, so
-    ''' there is one row per type.
+    ''' Stores the password encrypted with Cripto.CryptDES in the Password row whose tipo matches,
+    ''' where IniConfig reads it, so there is one row per type.
     ''' </summary>
     Public Sub SalvaPass(ByVal password As String, ByVal type As String)
         Try
@@ -32,16 +32,16 @@ Partial Public Class frmParameter
 
             Dim sqlCommand As OleDbCommand = sqlConnectionRubrica.CreateCommand()
             sqlCommand.CommandText = "SELECT COUNT(*) [Conteggio]
-                                    FROM [Options]
-                                    WHERE [Options].[Type] = ?"
+                                    FROM [Password]
+                                    WHERE [Password].[tipo] = ?"
             sqlCommand.Parameters.AddWithValue("Type", type)
             Dim conteggio As Object = sqlCommand.ExecuteScalar
             ' Clear the parameters before reusing the command: OleDb binds "?" placeholders by
             ' position, so a leftover Type parameter would fill the next statement's first slot.
             sqlCommand.Parameters.Clear()
-            If conteggio Is Nothing Then
+            If CInt(conteggio) = 0 Then
                 sqlCommand.CommandText = "INSERT INTO 
-                                            [Options]([Options].[Type], [Options].[Data])
+                                            [Password]([Password].[tipo], [Password].[Password])
                                         VALUES(?,?)"
                 sqlCommand.Parameters.AddWithValue("Type", type)
                 ' Parameters
@@ -50,9 +50,9 @@ Partial Public Class frmParameter
             Else
                 ' Data is added before Type because the UPDATE's placeholders appear in that
                 ' order; swapping them would write the type into Data.
-                sqlCommand.CommandText = "UPDATE [Options]
-                                    SET [Options].[Data] = ?
-                                    WHERE [Options].[Type] = ?"
+                sqlCommand.CommandText = "UPDATE [Password]
+                                    SET [Password].[Password] = ?
+                                    WHERE [Password].[tipo] = ?"
                 ' Parameters
                 ' Cryptare
                 sqlCommand.Parameters.AddWithValue("Data", Cripto.CryptDES(password))
@@ -84,7 +84,7 @@ Partial Public Class frmParameter
             da.SelectCommand = sqlConnectionRubrica.CreateCommand()
             da.SelectCommand.CommandText = "SELECT [Options].Data
                                     FROM     [Options]
-                                    WHERE [1] = 1
+                                    WHERE 1 = 1
                                     AND [Options].[Type] LIKE ?"
             ' The value feeds a LIKE, so wildcard characters in tipo act as patterns, not literal
             ' text.
@@ -112,21 +112,22 @@ Partial Public Class frmParameter
     ''' Nothing or no name matches.
     ''' </summary>
     Function WasRemoved(ByVal strClusterName As String) As Boolean
-        If clusters Is Nothing Then Return False
+        If clustersToRemove Is Nothing Then Return False
 
-        For Each clusterItem As Cluster In clusters
+        For Each clusterItem As Cluster In clustersToRemove
             If clusterItem.Name = strClusterName Then Return True
         Next
     End Function
 
 
     Public Sub SetLanguage()
-        ' Any value other than de, es, en or fr is overwritten with "OS" in the configuration, so
-        ' the language then follows the system.
+        ' Any value other than de, es, en, fr or it is overwritten with "OS" in the configuration,
+        ' so the language then follows the system.
         If Not (Utilities.PulisciStringa(IniConfig.Instance.Language) = "de" Or
            Utilities.PulisciStringa(IniConfig.Instance.Language) = "es" Or
            Utilities.PulisciStringa(IniConfig.Instance.Language) = "en" Or
-           Utilities.PulisciStringa(IniConfig.Instance.Language) = "fr") Then
+           Utilities.PulisciStringa(IniConfig.Instance.Language) = "fr" Or
+           Utilities.PulisciStringa(IniConfig.Instance.Language) = "it") Then
             IniConfig.Instance.Language = "OS"
         End If
 

@@ -22,47 +22,47 @@ Partial Public Class frmParameter
         Try
             ' Any nonzero value counts as password protection on.
             If IniConfig.Instance.EnablePassword <> 0 Then
-                ChkPwd.Checked = True
+                CheckPassword.Checked = True
             Else
-                ChkPwd.Checked = False
+                CheckPassword.Checked = False
             End If
 
-            TxtPwd.Enabled = ChkPwd.Checked
-            TxtPwdConferma.Enabled = ChkPwd.Checked
+            TextPassword.Enabled = CheckPassword.Checked
+            TextPassword2.Enabled = CheckPassword.Checked
 
-            TxTagError.Text = Utilities.PulisciStringa(IniConfig.Instance.NomeErrorTag)
-            TxTaglevel.Text = Utilities.PulisciStringa(IniConfig.Instance.NomeSignalLevelTag)
-            TxTmessage.Text = Utilities.PulisciStringa(IniConfig.Instance.NomeMessageTag)
-            TxTSMSWD.Text = Utilities.PulisciStringa(IniConfig.Instance.NomeSMSWatchDogTag)
+            TextTagError.Text = Utilities.PulisciStringa(IniConfig.Instance.NomeErrorTag)
+            TextTagSignal.Text = Utilities.PulisciStringa(IniConfig.Instance.NomeSignalLevelTag)
+            TextTagMessage.Text = Utilities.PulisciStringa(IniConfig.Instance.NomeMessageTag)
+            TextTagSMSWatchDog.Text = Utilities.PulisciStringa(IniConfig.Instance.NomeSMSWatchDogTag)
 
             ' The log file group is shown only when file management is nonzero.
-            GrpFileLog.Visible = IniConfig.Instance.EnaFileMgmt <> 0
+            gbFileMgmt.Visible = IniConfig.Instance.EnaFileMgmt <> 0
             If IniConfig.Instance.Verbose Then
-                chkVerbose.Checked = True
+                CheckVerbose.Checked = True
             Else
-                chkVerbose.Checked = False
+                CheckVerbose.Checked = False
             End If
-            TxtVeroboseValidity.Text = Utilities.PulisciStringa(IniConfig.Instance.GiorniFileLog)
+            TextLogHistory.Text = Utilities.PulisciStringa(IniConfig.Instance.GiorniFileLog)
 
             ' The password boxes are filled only while protection is on.
-            If ChkPwd.Checked = True Then
-                TxtPwd.Text = IniConfig.Instance.PwdParam
-                TxtPwdConferma.Text = IniConfig.Instance.PwdParam
+            If CheckPassword.Checked = True Then
+                TextPassword.Text = IniConfig.Instance.PwdParam
+                TextPassword2.Text = IniConfig.Instance.PwdParam
             End If
 
             TmpLanguage = Utilities.PulisciStringa(IniConfig.Instance.Language)
             ' Any unrecognised language falls back to the English label.
             Select Case TmpLanguage
-                Case "Italiano"
-                    LingueToolStripMenuItem.Text = "Lingua: ITALIANO"
-                Case "Svizzera Italiana"
-                    LingueToolStripMenuItem.Text = "Lingua: SVIZZERO ITALIANO"
-                Case "Francais"
-                    LingueToolStripMenuItem.Text = "Lingua: FRANÇAIS"
-                Case "Deutsch"
-                    LingueToolStripMenuItem.Text = "Lingua: DEUTSCH"
+                Case "it"
+                    ComboLanguage.Text = "Italiano"
+                Case "es"
+                    ComboLanguage.Text = "Español"
+                Case "fr"
+                    ComboLanguage.Text = "Français"
+                Case "de"
+                    ComboLanguage.Text = "Deutsch"
                 Case Else
-                    LingueToolStripMenuItem.Text = "English language"
+                    ComboLanguage.Text = "English"
             End Select
 
         Catch ex As Exception
@@ -70,38 +70,40 @@ Partial Public Class frmParameter
         End Try
 
         Try
-            CmbPort.Items.Clear()
+            ComboPort.Items.Clear()
             For indice = 0 To System.IO.Ports.SerialPort.GetPortNames().Length - 1
                 nomeport = System.IO.Ports.SerialPort.GetPortNames()(indice)
-                CmbPort.Items.Add(nomeport)
+                ComboPort.Items.Add(nomeport)
             Next
-            ' The text is built from the stored number rather than picked from the list, so it
-            ' shows even when that port is not present now.
-            CmbPort.Text = "Port No. " & IniConfig.Instance.ComPortNumber
+            ' The stored port is added to the list when it is not present now, so it still shows
+            ' and Apply reads its number back.
+            nomeport = "COM" & IniConfig.Instance.ComPortNumber
+            If Not ComboPort.Items.Contains(nomeport) Then ComboPort.Items.Add(nomeport)
+            ComboPort.Text = nomeport
 
-            TxtDatabit.Text = IniConfig.Instance.ComPortDataBits
-            TxtBoud.Text = IniConfig.Instance.ComPortBaudRate
-            TxtStopbit.Text = IniConfig.Instance.ComPortStopBits
-            CmbParità.SelectedIndex = 0
+            ComboDataBits.Text = IniConfig.Instance.ComPortDataBits
+            ComboBaudRate.Text = IniConfig.Instance.ComPortBaudRate
+            ComboStopBits.Text = IniConfig.Instance.ComPortStopBits
+            ComboParity.SelectedIndex = 0
             ' VB copies the property into TryParse and writes it back after the call. On a parse
             ' failure TryParse writes 0, so a non-numeric parity selects the first entry. A number
             ' outside the list throws and skips the rest of this block.
-            Integer.TryParse(IniConfig.Instance.ComPortParity, CmbParità.SelectedIndex)
+            Integer.TryParse(IniConfig.Instance.ComPortParity, ComboParity.SelectedIndex)
 
             ' The handshaking value is used directly as a list index. A value outside the list
             ' throws and leaves the RTS and DTR boxes unset.
-            cmbHandshake.SelectedIndex = IniConfig.Instance.ComPortHandshaking
+            ComboHandShaking.SelectedIndex = IniConfig.Instance.ComPortHandshaking
 
             If IniConfig.Instance.ComPortRSTEnable Then
-                chkRTSEnable.Checked = True
+                CheckRTSEnable.Checked = True
             Else
-                chkRTSEnable.Checked = False
+                CheckRTSEnable.Checked = False
             End If
 
             If IniConfig.Instance.ComPortDTREnable Then
-                chkDTREnable.Checked = True
+                CheckDTREnable.Checked = True
             Else
-                chkDTREnable.Checked = False
+                CheckDTREnable.Checked = False
             End If
 
         Catch ex As Exception
@@ -111,63 +113,63 @@ Partial Public Class frmParameter
         'Mail
         Try
             If IniConfig.Instance.Email Then
-                chkMail.Checked = True
+                CheckEmailEnable.Checked = True
             Else
-                chkMail.Checked = False
+                CheckEmailEnable.Checked = False
             End If
 
             If IniConfig.Instance.Aut_Rich Then
-                chkAuth.Checked = True
+                Check_AuthRich.Checked = True
             Else
-                chkAuth.Checked = False
+                Check_AuthRich.Checked = False
             End If
 
             ' Only a positive value turns SSL on; zero or negative means off.
             If IniConfig.Instance.EnableSSL > 0 Then
-                chkSSL.Checked = True
+                Check_EnableSSL.Checked = True
             Else
-                chkSSL.Checked = False
+                Check_EnableSSL.Checked = False
             End If
 
-            If chkMail.Checked = 0 Then
-                TxtAllegatoMAX.Enabled = False
+            If CheckEmailEnable.Checked = 0 Then
+                TextMaxDim.Enabled = False
             End If
 
-            cmbmail.Enabled = chkMail.Checked
-            txtPortMail.Enabled = chkMail.Checked
-            TxetName.Enabled = chkMail.Checked
-            TxtMittente.Enabled = chkMail.Checked
-            TxtAllegatoMAX.Enabled = chkMail.Checked
-            txtAttachment.Enabled = chkMail.Checked
-            TxtOggettoMail.Enabled = chkMail.Checked
-            TxtBody.Enabled = chkMail.Checked
-            TxtBody2.Enabled = chkMail.Checked
-            chkSSL.Enabled = chkMail.Checked
-            chkAuth.Enabled = chkMail.Checked
-            txtPassword.Enabled = chkMail.Checked And chkAuth.Checked
-            TxtUserName.Enabled = chkMail.Checked And chkAuth.Checked
+            TextServer.Enabled = CheckEmailEnable.Checked
+            TextSmtpPort.Enabled = CheckEmailEnable.Checked
+            TextNomeMittente.Enabled = CheckEmailEnable.Checked
+            TextMittente.Enabled = CheckEmailEnable.Checked
+            TextMaxDim.Enabled = CheckEmailEnable.Checked
+            TextAttach.Enabled = CheckEmailEnable.Checked
+            TextObject.Enabled = CheckEmailEnable.Checked
+            TextOptional1.Enabled = CheckEmailEnable.Checked
+            TextOptional2.Enabled = CheckEmailEnable.Checked
+            Check_EnableSSL.Enabled = CheckEmailEnable.Checked
+            Check_AuthRich.Enabled = CheckEmailEnable.Checked
+            Text_AuthPassw.Enabled = CheckEmailEnable.Checked And Check_AuthRich.Checked
+            Text_AuthUser.Enabled = CheckEmailEnable.Checked And Check_AuthRich.Checked
 
-            cmbmail.Text = Utilities.PulisciStringa(IniConfig.Instance.ServerMail)
-            txtPortMail.Text = IniConfig.Instance.ServerPort
-            TxetName.Text = Utilities.PulisciStringa(IniConfig.Instance.NameMittente)
-            TxtMittente.Text = Utilities.PulisciStringa(IniConfig.Instance.AddressMittente)
-            TxtOggettoMail.Text = Utilities.PulisciStringa(IniConfig.Instance.ObjectMail)
-            TxtBody.Text = Utilities.PulisciStringa(IniConfig.Instance.Comment1)
-            TxtBody2.Text = Utilities.PulisciStringa(IniConfig.Instance.Comment2)
-            cmbEncoding.SelectedIndex = IniConfig.Instance.Encoding
-            TxtUserName.Text = Utilities.PulisciStringa(IniConfig.Instance.AuthUser)
-            txtAttachment.Text = Utilities.PulisciStringa(IniConfig.Instance.FilePathAttach)
-            TxtAllegatoMAX.Text = IniConfig.Instance.FileMaxDim
+            TextServer.Text = Utilities.PulisciStringa(IniConfig.Instance.ServerMail)
+            TextSmtpPort.Text = IniConfig.Instance.ServerPort
+            TextNomeMittente.Text = Utilities.PulisciStringa(IniConfig.Instance.NameMittente)
+            TextMittente.Text = Utilities.PulisciStringa(IniConfig.Instance.AddressMittente)
+            TextObject.Text = Utilities.PulisciStringa(IniConfig.Instance.ObjectMail)
+            TextOptional1.Text = Utilities.PulisciStringa(IniConfig.Instance.Comment1)
+            TextOptional2.Text = Utilities.PulisciStringa(IniConfig.Instance.Comment2)
+            cbxEncoding.SelectedIndex = IniConfig.Instance.Encoding
+            Text_AuthUser.Text = Utilities.PulisciStringa(IniConfig.Instance.AuthUser)
+            TextAttach.Text = Utilities.PulisciStringa(IniConfig.Instance.FilePathAttach)
+            TextMaxDim.Text = IniConfig.Instance.FileMaxDim
 
             ' This must stay after the bulk enable above, which would otherwise switch the
             ' max-size box back on. With no attachment path the size limit stays locked even when
             ' mail is on.
-            If (txtAttachment.Text = String.Empty) Then
-                TxtAllegatoMAX.Enabled = False
+            If (TextAttach.Text = String.Empty) Then
+                TextMaxDim.Enabled = False
             End If
             ' An empty stored password leaves whatever the box already holds.
             If IniConfig.Instance.AuthPassword <> String.Empty Then
-                txtPassword.Text = IniConfig.Instance.AuthPassword
+                Text_AuthPassw.Text = IniConfig.Instance.AuthPassword
             End If
 
         Catch ex As Exception
@@ -176,40 +178,40 @@ Partial Public Class frmParameter
 
         'Legge i dati dal file ini e li visualizza 
         Try
-            ChkSMSOnOff.Enabled = True
-            ChkSMSOnOff.Checked = IniConfig.Instance.AbilitaSms
-            ChkAcknowledge.Enabled = ChkSMSOnOff.Checked
-            ChkAcknowledge.Checked = IniConfig.Instance.AckParameter
+            CheckSmsEnable.Enabled = True
+            CheckSmsEnable.Checked = IniConfig.Instance.AbilitaSms
+            CheckAck.Enabled = CheckSmsEnable.Checked
+            CheckAck.Checked = IniConfig.Instance.AckParameter
             ' Each Enabled here reads checkboxes that were set just above it.
-            ' ChkAcknowledge.Checked must be loaded before this line, or the previous state would
+            ' CheckAck.Checked must be loaded before this line, or the previous state would
             ' be used.
-            ChkInsert.Enabled = ChkSMSOnOff.Checked And ChkAcknowledge.Checked
-            ChkInsert.Checked = IniConfig.Instance.InsertName
-            ChkRepeatSms.Enabled = ChkSMSOnOff.Checked
-            ChkRepeatSms.Checked = IniConfig.Instance.RepeatSend
-            ChkStopForAck.Enabled = ChkSMSOnOff.Checked And ChkRepeatSms.Checked
-            ChkStopForAck.Checked = IniConfig.Instance.StopSendCitectAck
-            TxPinCode.Enabled = ChkSMSOnOff.Checked
-            TxPinCode.Text = Utilities.PulisciStringa(IniConfig.Instance.PINCODE)
-            txNotifyValidity.Enabled = ChkSMSOnOff.Checked And ChkAcknowledge.Checked
-            txNotifyValidity.Text = IniConfig.Instance.MinutiTimeout
-            TxDelaySmsRepeat.Enabled = ChkSMSOnOff.Checked And ChkRepeatSms.Checked
-            TxDelaySmsRepeat.Text = IniConfig.Instance.RepeatTime
-            ChkHierarchyROutine.Enabled = ChkSMSOnOff.Checked And ChkRepeatSms.Checked
-            ChkHierarchyROutine.Checked = IniConfig.Instance.UseHierarchy
-            ChkHSplit.Enabled = ChkSMSOnOff.Checked And ChkRepeatSms.Checked And ChkHierarchyROutine.Checked
-            ChkHSplit.Checked = IniConfig.Instance.HierarchyTimeSplit
+            CheckNome.Enabled = CheckSmsEnable.Checked And CheckAck.Checked
+            CheckNome.Checked = IniConfig.Instance.InsertName
+            CheckRipeti.Enabled = CheckSmsEnable.Checked
+            CheckRipeti.Checked = IniConfig.Instance.RepeatSend
+            CheckStopAckCitect.Enabled = CheckSmsEnable.Checked And CheckRipeti.Checked
+            CheckStopAckCitect.Checked = IniConfig.Instance.StopSendCitectAck
+            TextPin.Enabled = CheckSmsEnable.Checked
+            TextPin.Text = Utilities.PulisciStringa(IniConfig.Instance.PINCODE)
+            TextTimeout.Enabled = CheckSmsEnable.Checked And CheckAck.Checked
+            TextTimeout.Text = IniConfig.Instance.MinutiTimeout
+            TextTimeRepeat.Enabled = CheckSmsEnable.Checked And CheckRipeti.Checked
+            TextTimeRepeat.Text = IniConfig.Instance.RepeatTime
+            CheckHierarchy.Enabled = CheckSmsEnable.Checked And CheckRipeti.Checked
+            CheckHierarchy.Checked = IniConfig.Instance.UseHierarchy
+            CheckHierarchyTimeSplit.Enabled = CheckSmsEnable.Checked And CheckRipeti.Checked And CheckHierarchy.Checked
+            CheckHierarchyTimeSplit.Checked = IniConfig.Instance.HierarchyTimeSplit
             ' The fixed interval can be edited only when hierarchy routing is on and time
             ' splitting is off.
-            txtHRStimeinterval.Enabled = ChkSMSOnOff.Checked And ChkRepeatSms.Checked And ChkHierarchyROutine.Checked And Not ChkHSplit.Checked
-            txtHRStimeinterval.Text = IniConfig.Instance.HierarchyInterval
+            TextNextLevelTime.Enabled = CheckSmsEnable.Checked And CheckRipeti.Checked And CheckHierarchy.Checked And Not CheckHierarchyTimeSplit.Checked
+            TextNextLevelTime.Text = IniConfig.Instance.HierarchyInterval
 
-            chkEnablePrimary.Checked = IniConfig.Instance.ModemRedundancyEnabled
+            CheckModemRedundancy.Checked = IniConfig.Instance.ModemRedundancyEnabled
             ' Setting Checked in code does not raise Click, so the handler is called here to apply
             ' the dependent enable state for the loaded value.
-            chkEnablePrimary_Click(chkEnablePrimary, EventArgs.Empty)
-            txtPrimaryIP.Text = Utilities.PulisciStringa(IniConfig.Instance.ModemRedundancyIP)
-            txtPrimaryPort.Text = Utilities.PulisciStringa(IniConfig.Instance.ModemRedundancyPort)
+            CheckModemRedundancy_Click(CheckModemRedundancy, EventArgs.Empty)
+            TextModemRedundancyIP.Text = Utilities.PulisciStringa(IniConfig.Instance.ModemRedundancyIP)
+            TextModemRedundancyPort.Text = Utilities.PulisciStringa(IniConfig.Instance.ModemRedundancyPort)
 
         Catch ex As Exception
             WriteToLogFile(ex)
@@ -221,54 +223,54 @@ Partial Public Class frmParameter
             ' From API version 7 on, every cluster is listed. Older versions show only the first
             ' cluster's fields.
             If SMSServer.CtApiVersion >= 7 Then
-                lvClusters.Items.Clear()
+                ListViewClusters.Items.Clear()
                 For Each clusterItem As Cluster In ClusterCollection.Instance.Clusters
                     ' The cluster ID string is both the item key and its image key.
-                    lvClusters.Items.Add(clusterItem.ID.ToString(), clusterItem.Name, clusterItem.ID.ToString())
+                    ListViewClusters.Items.Add(clusterItem.ID.ToString(), clusterItem.Name, clusterItem.ID.ToString())
                 Next
             Else
                 ' With no cluster, the redundancy checkboxes keep their designer state, and the
                 ' visibility and enable lines after this block depend on that state.
                 firstCluster = ClusterCollection.Instance.GetFirstCluster
                 If firstCluster IsNot Nothing Then
-                    ChkAbilitaSistemaAvanzato.Checked = firstCluster.RedundancyEnabled
-                    chkSendOnlyFromActive.Checked = firstCluster.SendOnlyFromActiveServer
-                    ChkConnectActive.Checked = firstCluster.ConnectToActiveServer
-                    If ChkAbilitaSistemaAvanzato.Checked Then
-                        LblCluster.Text = "Enable Multiple Nodes"
+                    CheckEnableRedundancy.Checked = firstCluster.RedundancyEnabled
+                    CheckSendOnlyFromActive.Checked = firstCluster.SendOnlyFromActiveServer
+                    CheckEnableSwitchBack.Checked = firstCluster.ConnectToActiveServer
+                    If CheckEnableRedundancy.Checked Then
+                        CheckEnableRedundancy.Text = "Enable Multiple Nodes"
                     Else
-                        LblCluster.Text = "Enable Single Node"
+                        CheckEnableRedundancy.Text = "Enable Single Node"
                     End If
-                    SetServerAddress(firstCluster.PrimaryServer.IPAddress, 1)
-                    txtClusterPrimaryUser.Text = firstCluster.PrimaryServer.User
-                    txtClusterPrimaryPassword.Text = firstCluster.PrimaryServer.Password
+                    SplitIP(firstCluster.PrimaryServer.IPAddress, 1)
+                    txtPrimaryUsername.Text = firstCluster.PrimaryServer.User
+                    txtPrimaryPassword.Text = firstCluster.PrimaryServer.Password
                     ' This marker string means the primary is the local machine, so the four
                     ' address fields are locked.
                     If firstCluster.PrimaryServer.IPAddress = "LOCAL_ADDRESS" Then
-                        chkClusterPrimaryLocal.Checked = True
-                        txtClusterPrimaryIP1.Enabled = False
-                        txtClusterPrimaryIP2.Enabled = False
-                        txtClusterPrimaryIP3.Enabled = False
-                        txtClusterPrimaryIP4.Enabled = False
+                        CheckPrimaryLocal.Checked = True
+                        IPPrimary1.Enabled = False
+                        IPPrimary2.Enabled = False
+                        IPPrimary3.Enabled = False
+                        IPPrimary4.Enabled = False
                     End If
                     If firstCluster.StandByServer IsNot Nothing Then
-                        SetServerAddress(firstCluster.StandByServer.IPAddress, 2)
-                        txtClusterStandByUser.Text = firstCluster.StandByServer.User
-                        txtClusterStandByPassword.Text = firstCluster.StandByServer.Password
+                        SplitIP(firstCluster.StandByServer.IPAddress, 2)
+                        txtStandbyUsername.Text = firstCluster.StandByServer.User
+                        txtStandbyPassword.Text = firstCluster.StandByServer.Password
                         If firstCluster.StandByServer.IPAddress = "LOCAL_ADDRESS" Then
-                            chkClusterStandByLocal.Checked = True
-                            txtClusterStandByIP1.Enabled = False
-                            txtClusterStandByIP2.Enabled = False
-                            txtClusterStandByIP3.Enabled = False
-                            txtClusterStandByIP4.Enabled = False
+                            CheckStandbyLocal.Checked = True
+                            IPStandby1.Enabled = False
+                            IPStandby2.Enabled = False
+                            IPStandby3.Enabled = False
+                            IPStandby4.Enabled = False
                         End If
                     Else
-                        TxtNodoPassivo.Visible = False
+                        GroupBoxStandbyServer.Visible = False
                     End If
                 End If
-                ChkConnectActive.Enabled = ChkAbilitaSistemaAvanzato.Checked
+                CheckEnableSwitchBack.Enabled = CheckEnableRedundancy.Checked
             End If
-            TxtNodoPassivo.Visible = ChkAbilitaSistemaAvanzato.Checked
+            GroupBoxStandbyServer.Visible = CheckEnableRedundancy.Checked
             ShowClusterConfig()
         Catch ex As Exception
 
@@ -277,68 +279,65 @@ Partial Public Class frmParameter
         'Struttura allarmi   25 OTTOBRE 2013
         Try
             If IniConfig.Instance.NotifyAck Then
-                chkNotAckedSignals.Checked = True
+                CheckNotifyAck.Checked = True
             Else
-                chkNotAckedSignals.Checked = False
+                CheckNotifyAck.Checked = False
             End If
 
             If IniConfig.Instance.NotifyOff Then
-                chkNotAckedOFFSignals.Checked = True
+                CheckNotifyOff.Checked = True
             Else
-                chkNotAckedOFFSignals.Checked = False
+                CheckNotifyOff.Checked = False
             End If
 
             If IniConfig.Instance.NoAlarmsBeforeSMSStart Then
-                chlAlarmsBeforeStart.Checked = True
+                cbIgnoreOldAlarms.Checked = True
             Else
-                chlAlarmsBeforeStart.Checked = False
+                cbIgnoreOldAlarms.Checked = False
             End If
 
             ' Any nonzero value selects cyclic notification.
-            rbCiclic.Checked = Not (IniConfig.Instance.NotifiyAckedAlarms = 0)
+            cbCheckNotifyAckedAlarms.Checked = Not (IniConfig.Instance.NotifiyAckedAlarms = 0)
 
             ' Area filtering is offered only from API version 7 on.
             If SMSServer.CtApiVersion < 7 Then
-                chkEnableSignalFilterByArea.Visible = False
-                NUDSignalsFilterByArea.Visible = False
-                LblFilterByArea.Visible = False
-                LblAreasList.Visible = False
+                CheckArea.Visible = False
+                TextSceltaArea.Visible = False
+                LabelAllAreas.Visible = False
+                LabelOnlyAreas.Visible = False
             End If
 
-            chkEnableSignalFilterByCategory.Checked = IniConfig.Instance.AlarmCategories
-            chkEnableSignalFilterByArea.Checked = IniConfig.Instance.AlarmAreas
-            chkEnableSignalFilterByPage.Checked = IniConfig.Instance.AlarmPaging
-            chkEnableSignalFilterByTag.Checked = IniConfig.Instance.AlarmTagFilter
-            chkEnableSignalFilterByName.Checked = IniConfig.Instance.AlarmNameFilter
+            CheckCategories.Checked = IniConfig.Instance.AlarmCategories
+            CheckArea.Checked = IniConfig.Instance.AlarmAreas
+            CheckPaging.Checked = IniConfig.Instance.AlarmPaging
+            CheckTag.Checked = IniConfig.Instance.AlarmTagFilter
+            CheckName.Checked = IniConfig.Instance.AlarmNameFilter
 
-            NUDSignalsFilterByCategory.Enabled = Not chkEnableSignalFilterByCategory.Checked
-            NUDSignalsFilterByArea.Enabled = Not chkEnableSignalFilterByArea.Checked
-            NUDSignalsFilterByTag.Enabled = Not chkEnableSignalFilterByTag.Checked
-            NUDSignalsFilterByTagname.Enabled = Not chkEnableSignalFilterByName.Checked
+            TextCategories.Enabled = Not CheckCategories.Checked
+            TextSceltaArea.Enabled = Not CheckArea.Checked
+            TextSceltaTag.Enabled = Not CheckTag.Checked
+            TextSceltaName.Enabled = Not CheckName.Checked
 
-            NUDSignalsFilterByArea.Text = IniConfig.Instance.AreasList
-            NUDSignalsFilterByCategory.Text = IniConfig.Instance.CategoriesList
-            NUDSignalsFilterByTag.Text = IniConfig.Instance.AlarmTagFilterString
-            NUDSignalsFilterByTagname.Text = IniConfig.Instance.AlarmNameFilterString
+            TextSceltaArea.Text = IniConfig.Instance.AreasList
+            TextCategories.Text = IniConfig.Instance.CategoriesList
+            TextSceltaTag.Text = IniConfig.Instance.AlarmTagFilterString
+            TextSceltaName.Text = IniConfig.Instance.AlarmNameFilterString
 
-            NumNotificationTimeout.Text = IniConfig.Instance.NotifyTimeout
-            nudNotificationDelay.Text = IniConfig.Instance.NotifyDelay
+            TextNotifyTimeout.Text = IniConfig.Instance.NotifyTimeout
+            TextNotifyDelay.Text = IniConfig.Instance.NotifyDelay
 
             ' InStr is a substring test that returns 0 when nothing is found. A list that holds
             ' "10" therefore also ticks the box for "1", because "1" occurs inside "10".
-            chkDetailTime.Checked = InStr(Utilities.PulisciStringa(IniConfig.Instance.DetailsList), CStr(1)) > 0
-            chkDetailAreasList.Checked = InStr(Utilities.PulisciStringa(IniConfig.Instance.DetailsList), CStr(2)) > 0
-            chkDetailComm.Checked = InStr(Utilities.PulisciStringa(IniConfig.Instance.DetailsList), CStr(3)) > 0
-            chkDetailDescr.Checked = InStr(Utilities.PulisciStringa(IniConfig.Instance.DetailsList), CStr(4)) > 0
-            chkDetailArea.Checked = InStr(Utilities.PulisciStringa(IniConfig.Instance.DetailsList), CStr(5)) > 0
-            chkDetailNumber.Checked = InStr(Utilities.PulisciStringa(IniConfig.Instance.DetailsList), CStr(6)) > 0
-            chkDetailsEventClass.Checked = InStr(Utilities.PulisciStringa(IniConfig.Instance.DetailsList), CStr(7)) > 0
-            ChkDetailsCategory.Checked = InStr(Utilities.PulisciStringa(IniConfig.Instance.DetailsList), CStr(8)) > 0
-            ChkDetailsPriority.Checked = InStr(Utilities.PulisciStringa(IniConfig.Instance.DetailsList), CStr(9)) > 0
-            ChkAckordNoAck.Checked = InStr(Utilities.PulisciStringa(IniConfig.Instance.DetailsList), CStr(10)) > 0
-
-            ''Disabilitazione elementi della grafica
-            ChkDetailsCategory.Enabled = ChkDetailsCategoriesType.Visible And ChkAbilitaSistemaAvanzato.Checked
+            CheckBoDettagli0.Checked = InStr(Utilities.PulisciStringa(IniConfig.Instance.DetailsList), CStr(1)) > 0
+            CheckBoDettagli1.Checked = InStr(Utilities.PulisciStringa(IniConfig.Instance.DetailsList), CStr(2)) > 0
+            CheckBoDettagli2.Checked = InStr(Utilities.PulisciStringa(IniConfig.Instance.DetailsList), CStr(3)) > 0
+            CheckBoDettagli3.Checked = InStr(Utilities.PulisciStringa(IniConfig.Instance.DetailsList), CStr(4)) > 0
+            CheckBoDettagli4.Checked = InStr(Utilities.PulisciStringa(IniConfig.Instance.DetailsList), CStr(5)) > 0
+            CheckBoDettagli5.Checked = InStr(Utilities.PulisciStringa(IniConfig.Instance.DetailsList), CStr(6)) > 0
+            CheckBoDettagli6.Checked = InStr(Utilities.PulisciStringa(IniConfig.Instance.DetailsList), CStr(7)) > 0
+            CheckBoDettagli7.Checked = InStr(Utilities.PulisciStringa(IniConfig.Instance.DetailsList), CStr(8)) > 0
+            CheckBoDettagli8.Checked = InStr(Utilities.PulisciStringa(IniConfig.Instance.DetailsList), CStr(9)) > 0
+            CheckBoDettagli9.Checked = InStr(Utilities.PulisciStringa(IniConfig.Instance.DetailsList), CStr(10)) > 0
 
         Catch ex As Exception
             WriteToLogFile(ex)
@@ -348,8 +347,7 @@ Partial Public Class frmParameter
         Try
             ' These are reset on every open, whatever the configuration holds.
             ShowAttachOption(False)
-            txtSelectedSignalsTime.Enabled = False
-            txtUnselectedSignalsTime.Enabled = False
+            ModifierEnabled(Me.modifyMode)
         Catch ex As Exception
             WriteToLogFile(ex)
         End Try
@@ -364,16 +362,16 @@ Partial Public Class frmParameter
     ''' same label texts as the load step. It then reapplies the selected cluster view with the same
     ''' sender and arguments.
     ''' </summary>
-    Private Sub chkEnableRedundancy_Click(sender As System.Object, e As System.EventArgs)
-        ChkConnectActive.Enabled = Me.ChkAbilitaSistemaAvanzato.Checked
+    Private Sub chkEnableRedundancy_Click(sender As System.Object, e As System.EventArgs) Handles CheckEnableRedundancy.Click
+        CheckEnableSwitchBack.Enabled = Me.CheckEnableRedundancy.Checked
 
-        TxtNodoPassivo.Visible = Me.ChkAbilitaSistemaAvanzato.Checked
-        chkDetailNumber.Enabled = ChkAbilitaSistemaAvanzato.Checked
+        GroupBoxStandbyServer.Visible = Me.CheckEnableRedundancy.Checked
+        CheckBoDettagli5.Enabled = CheckEnableRedundancy.Checked
 
-        If ChkAbilitaSistemaAvanzato.Checked Then
-            LblCluster.Text = "Enable Multiple Nodes"
+        If CheckEnableRedundancy.Checked Then
+            CheckEnableRedundancy.Text = "Enable Multiple Nodes"
         Else
-            LblCluster.Text = "Enable Single Node"
+            CheckEnableRedundancy.Text = "Enable Single Node"
 
         End If
 
@@ -387,40 +385,123 @@ Partial Public Class frmParameter
     ''' <summary>
     ''' The tag list box can be edited only while the tag filter checkbox is clear.
     ''' </summary>
-    Private Sub chkEnableSignalFilterByTag_Click(sender As System.Object, e As System.EventArgs)
-        Dim checked As Boolean = chkEnableSignalFilterByTag.Checked
-        NUDSignalsFilterByTag.Enabled = Not checked
+    Private Sub chkEnableSignalFilterByTag_Click(sender As System.Object, e As System.EventArgs) Handles CheckTag.Click
+        Dim checked As Boolean = CheckTag.Checked
+        TextSceltaTag.Enabled = Not checked
     End Sub
 
     ''' <summary>
     ''' With SMS on, the insert box and validity box also need acknowledgement. Hierarchy routing
     ''' follows only the repeat checkbox here.
     ''' </summary>
-    Private Sub ChkSMSOnOff_Click(sender As System.Object, e As System.EventArgs)
-        If ChkSMSOnOff.Checked Then
-            TxPinCode.Enabled = True
-            ChkAcknowledge.Enabled = True
-            If ChkAcknowledge.Checked Then
-                ChkInsert.Enabled = True
-                txNotifyValidity.Enabled = True
-                txNotifyValidity.Enabled = True
+    Private Sub ChkSMSOnOff_Click(sender As System.Object, e As System.EventArgs) Handles CheckSmsEnable.Click
+        If CheckSmsEnable.Checked Then
+            TextPin.Enabled = True
+            CheckAck.Enabled = True
+            If CheckAck.Checked Then
+                CheckNome.Enabled = True
+                TextTimeout.Enabled = True
+                TextTimeout.Enabled = True
             Else
-                ChkInsert.Enabled = False
-                txNotifyValidity.Enabled = False
-                txNotifyValidity.Enabled = False
+                CheckNome.Enabled = False
+                TextTimeout.Enabled = False
+                TextTimeout.Enabled = False
             End If
             ' Unlike the load step, this does not also check the hierarchy split or the repeat
             ' delay box.
-            ChkHierarchyROutine.Enabled = ChkRepeatSms.Checked
+            CheckHierarchy.Enabled = CheckRipeti.Checked
         Else
-            txNotifyValidity.Enabled = False
-            ChkInsert.Enabled = False
-            TxPinCode.Enabled = False
-            ChkAcknowledge.Enabled = False
-            ChkHierarchyROutine.Enabled = False
-            ChkInsert.Enabled = False
-            txNotifyValidity.Enabled = False
+            TextTimeout.Enabled = False
+            CheckNome.Enabled = False
+            TextPin.Enabled = False
+            CheckAck.Enabled = False
+            CheckHierarchy.Enabled = False
+            CheckNome.Enabled = False
+            TextTimeout.Enabled = False
         End If
 
+    End Sub
+
+    ''' <summary>
+    ''' Clears the single cluster's boxes before the load fills them, so nothing of an earlier load
+    ''' stays.
+    ''' </summary>
+    Private Sub PrepareClusterControls()
+        For Each box As TextBox In New TextBox() {IPPrimary1, IPPrimary2, IPPrimary3, IPPrimary4, txtPrimaryUsername, txtPrimaryPassword, IPStandby1, IPStandby2, IPStandby3, IPStandby4, txtStandbyUsername, txtStandbyPassword}
+            box.Text = String.Empty
+            box.Enabled = True
+        Next
+        CheckPrimaryLocal.Checked = False
+        CheckStandbyLocal.Checked = False
+    End Sub
+
+    ''' <summary>
+    ''' From API version 7 on the clusters are listed; before it the one cluster's servers are
+    ''' shown.
+    ''' </summary>
+    Private Sub ShowClusterConfig()
+        Dim listed As Boolean = SMSServer.CtApiVersion >= 7
+        For Each item As Control In New Control() {LabelClusters, ListViewClusters, ButtonAdd, ButtonEdit, ButtonRemove}
+            item.Visible = listed
+        Next
+        GroupBoxRedundancy.Visible = Not listed
+    End Sub
+
+    ''' <summary>
+    ''' Edit and Remove act on the selected cluster, in modify mode only.
+    ''' </summary>
+    Private Sub ComboBoxClusterSelected_Changed(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListViewClusters.SelectedIndexChanged
+        ButtonEdit.Enabled = Me.modifyMode AndAlso ListViewClusters.SelectedItems.Count > 0
+        ButtonRemove.Enabled = ButtonEdit.Enabled
+    End Sub
+
+    ''' <summary>
+    ''' The browse button has no dialog behind it, so it is shown only when asked for.
+    ''' </summary>
+    Private Sub ShowAttachOption(ByVal show As Boolean)
+        ButtonBrowseAttach.Visible = show
+    End Sub
+
+    Private Sub CheckModemRedundancy_Click(sender As System.Object, e As System.EventArgs) Handles CheckModemRedundancy.Click
+        TextModemRedundancyIP.Enabled = CheckModemRedundancy.Checked
+        TextModemRedundancyPort.Enabled = CheckModemRedundancy.Checked
+    End Sub
+
+    ''' <summary>
+    ''' Keeps the boxes that depend on a check box as the load sets them when a box is ticked.
+    ''' </summary>
+    Private Sub DependentControls_Changed(sender As System.Object, e As System.EventArgs) Handles CheckPassword.CheckedChanged, CheckEmailEnable.CheckedChanged, Check_AuthRich.CheckedChanged, CheckSmsEnable.CheckedChanged, CheckAck.CheckedChanged, CheckRipeti.CheckedChanged, CheckHierarchy.CheckedChanged, CheckHierarchyTimeSplit.CheckedChanged, CheckCategories.CheckedChanged, CheckArea.CheckedChanged, CheckName.CheckedChanged
+        TextPassword.Enabled = CheckPassword.Checked
+        TextPassword2.Enabled = CheckPassword.Checked
+        For Each item As Control In New Control() {TextServer, TextSmtpPort, TextNomeMittente, TextMittente, TextAttach, TextObject, TextOptional1, TextOptional2, Check_EnableSSL, Check_AuthRich}
+            item.Enabled = CheckEmailEnable.Checked
+        Next
+        TextMaxDim.Enabled = CheckEmailEnable.Checked And TextAttach.Text <> String.Empty
+        Text_AuthUser.Enabled = CheckEmailEnable.Checked And Check_AuthRich.Checked
+        Text_AuthPassw.Enabled = Text_AuthUser.Enabled
+        CheckAck.Enabled = CheckSmsEnable.Checked
+        TextPin.Enabled = CheckSmsEnable.Checked
+        CheckRipeti.Enabled = CheckSmsEnable.Checked
+        CheckNome.Enabled = CheckSmsEnable.Checked And CheckAck.Checked
+        TextTimeout.Enabled = CheckNome.Enabled
+        CheckStopAckCitect.Enabled = CheckSmsEnable.Checked And CheckRipeti.Checked
+        TextTimeRepeat.Enabled = CheckStopAckCitect.Enabled
+        CheckHierarchy.Enabled = CheckStopAckCitect.Enabled
+        CheckHierarchyTimeSplit.Enabled = CheckStopAckCitect.Enabled And CheckHierarchy.Checked
+        TextNextLevelTime.Enabled = CheckHierarchyTimeSplit.Enabled And Not CheckHierarchyTimeSplit.Checked
+        TextCategories.Enabled = Not CheckCategories.Checked
+        TextSceltaArea.Enabled = Not CheckArea.Checked
+        TextSceltaName.Enabled = Not CheckName.Checked
+    End Sub
+
+    ''' <summary>
+    ''' Joins every box of a page to SetPageModified, so Apply learns which pages changed.
+    ''' </summary>
+    Private Sub WatchPage(ByVal parent As Control, ByVal page As PageModified)
+        For Each item As Control In parent.Controls
+            If TypeOf item Is TextBox Or TypeOf item Is ComboBox Then AddHandler item.TextChanged, Sub() SetPageModified(page)
+            If TypeOf item Is CheckBox Then AddHandler CType(item, CheckBox).CheckedChanged, Sub() SetPageModified(page)
+            WatchPage(item, page)
+        Next
     End Sub
 End Class
