@@ -75,11 +75,11 @@ Public Class frmEditCluster
             End If
             If Me.CheckEnableRedundancy.Checked Then
                 If Me.CheckStandbyLocal.Checked = False AndAlso (Me.IPStandby1.Text = String.Empty Or Me.IPStandby2.Text = String.Empty Or Me.IPStandby3.Text = String.Empty Or Me.IPStandby4.Text = String.Empty) Then
-                    MsgBox(ResourceManagerContainer.Instance.Resourcer.GetString("msgPrimIpCheck"), MsgBoxStyle.Critical, ResourceManagerContainer.Instance.Resourcer.GetString("CAPTION_WARNING"))
+                    MsgBox(ResourceManagerContainer.Instance.Resourcer.GetString("msgStandbyIpCheck"), MsgBoxStyle.Critical, ResourceManagerContainer.Instance.Resourcer.GetString("CAPTION_WARNING"))
                     Exit Sub
                 End If
                 If Me.txtStandbyUsername.Text = String.Empty Or Me.txtStandbyPassword.Text = String.Empty Then
-                    MsgBox(ResourceManagerContainer.Instance.Resourcer.GetString("msgPrimaryAuth"), MsgBoxStyle.Critical, ResourceManagerContainer.Instance.Resourcer.GetString("CAPTION_WARNING"))
+                    MsgBox(ResourceManagerContainer.Instance.Resourcer.GetString("msgStandbyAuth"), MsgBoxStyle.Critical, ResourceManagerContainer.Instance.Resourcer.GetString("CAPTION_WARNING"))
                     Exit Sub
                 End If
             End If
