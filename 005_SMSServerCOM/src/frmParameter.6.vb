@@ -501,6 +501,7 @@ Partial Public Class frmParameter
         For Each item As Control In parent.Controls
             If TypeOf item Is TextBox Or TypeOf item Is ComboBox Then AddHandler item.TextChanged, Sub() SetPageModified(page)
             If TypeOf item Is CheckBox Then AddHandler CType(item, CheckBox).CheckedChanged, Sub() SetPageModified(page)
+            If TypeOf item Is ComboBox Then AddHandler CType(item, ComboBox).SelectedIndexChanged, Sub() SetPageModified(page)
             WatchPage(item, page)
         Next
     End Sub
