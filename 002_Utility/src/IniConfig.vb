@@ -1057,7 +1057,7 @@ Public Class IniConfig
         ' Built from DataSource, which uses m_strDatasourcePath, so the path must already be
         ' assigned above. ReadParamPasswords reads this through Instance, so it must also be set
         ' before the password reads below.
-        m_ConnectionRubrica = "Driver={Microsoft Access Driver (*.mdb)};Dbq=" & DataSource & ";Pwd="""""
+        m_ConnectionRubrica = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & DataSource
 
         ' ---------------------------------
 
@@ -1295,7 +1295,7 @@ Public Class IniConfig
         Dim lngRetVal As Long
         Dim oIni As IniFileManager
 
-        oIni = New IniFileManager(System.Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) + "\SMSCVS.ini")
+        oIni = New IniFileManager(System.Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) + "\SMSCVS\SMSCVS.INI")
         ' Called once before the key writes, with the same first argument that every SetIniString
         ' call below passes.
         lngRetVal = oIni.SetIniStringMaxLen("Data/Ora/Camp")
