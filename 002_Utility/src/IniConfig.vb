@@ -47,6 +47,11 @@ Public Class IniConfig
     Private m_strNomeErrorTag As String
     Private m_strNomeSignalLevelTag As String
     Private m_strDetailsList As String
+    ''' <summary>
+    ''' Separates the detail numbers in DetailsList (the settings screen writes it); readers look
+    ''' for the digits, so any separator reads back.
+    ''' </summary>
+    Public Const DetailsListDelimiter As String = ","
     Private m_iNotifyAck As Integer
     Private m_iNotifyOff As Integer
     Private m_strNomeMessageTag As String

@@ -329,7 +329,7 @@ Partial Public Class frmParameter
                 End If
             Next infoFile
         Catch ex As Exception
-            Utility.Module_Log.WriteToLogFile(My.Resources.ERRORE_GENERICO & ex.ToString, New System.Diagnostics.StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Utility.Module_Log.LogType.Error)
+            Utility.Module_Log.WriteToLogFile(My.Resources.ERRORE_GENERICO & ex.ToString, New System.Diagnostics.StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Utility.Module_Log.LogType.ErrorLog)
         End Try
     End Sub
     Private Function CorrectItemName(ByVal FullFileName As String) As String
@@ -351,7 +351,7 @@ Partial Public Class frmParameter
                 ReloadFileInListBox()
             End If
         Catch ex As Exception
-            Utility.Module_Log.WriteToLogFile(My.Resources.ERRORE_GENERICO & ex.ToString, New System.Diagnostics.StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Utility.Module_Log.LogType.Error)
+            Utility.Module_Log.WriteToLogFile(My.Resources.ERRORE_GENERICO & ex.ToString, New System.Diagnostics.StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Utility.Module_Log.LogType.ErrorLog)
         End Try
     End Sub
 #End Region

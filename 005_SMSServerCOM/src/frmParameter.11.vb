@@ -58,7 +58,7 @@ Partial Public Class frmParameter
                     End If
                 Next
                 MsgBox(ResourceManagerContainer.Instance.Resourcer.GetString("configRestore"), MsgBoxStyle.OkOnly)
-                WriteToLogFile("Restore eseguito: ", New StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.Information)
+                WriteToLogFile("Restore eseguito: ", New StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.EventLog)
                 ' Reloads the settings so the values in memory match the .ini files just copied
                 ' into the log folder.
                 IniConfig.Instance.LeggiFileIni()
@@ -67,7 +67,7 @@ Partial Public Class frmParameter
 
         Catch ex As Exception
             MsgBox(ResourceManagerContainer.Instance.Resourcer.GetString("configRestoreError"), MsgBoxStyle.OkOnly)
-            WriteToLogFile("Restore Error: " & ex.ToString, New StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.Error)
+            WriteToLogFile("Restore Error: " & ex.ToString, New StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.ErrorLog)
 
         End Try
 
@@ -135,12 +135,12 @@ Partial Public Class frmParameter
                 Next
 
                 MsgBox(ResourceManagerContainer.Instance.Resourcer.GetString("configBackupOK"), MsgBoxStyle.OkOnly)
-                WriteToLogFile("Backup eseguito: " & findDlg.SelectedPath, New StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.Information)
+                WriteToLogFile("Backup eseguito: " & findDlg.SelectedPath, New StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.EventLog)
             End If
 
         Catch ex As Exception
             MsgBox(ResourceManagerContainer.Instance.Resourcer.GetString("errorBackup"), MsgBoxStyle.OkOnly)
-            WriteToLogFile("Backup error " & ex.ToString, New StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.Information)
+            WriteToLogFile("Backup error " & ex.ToString, New StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.EventLog)
 
         End Try
 
