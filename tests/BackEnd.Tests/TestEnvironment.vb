@@ -8,6 +8,7 @@ Imports System.IO
 ''' </summary>
 Public Module TestEnvironment
     Private m_strAppData As String
+    Private m_bComponentsInstalled As Boolean
 
     Public Function AppDataFolder() As String
         If m_strAppData Is Nothing Then
@@ -24,6 +25,9 @@ Public Module TestEnvironment
     ''' resources are copied there.
     ''' </summary>
     Public Sub InstallComponents()
+        ' Once a run: once loaded, the resources file stays open and can't be copied over.
+        If m_bComponentsInstalled Then Return
+        m_bComponentsInstalled = True
         Dim strTarget As String = Path.Combine(Application.StartupPath, "Components")
         Directory.CreateDirectory(strTarget)
         For Each strFile As String In Directory.GetFiles(Path.Combine(Path.GetDirectoryName(GetType(TestEnvironment).Assembly.Location), "Components"))
