@@ -30,7 +30,7 @@ Public Class FormsTests
     Public Shared ReadOnly Property Forms As TheoryData(Of Type)
         Get
             Return New TheoryData(Of Type) From {GetType(FrmError), GetType(SMSServerCOM.AboutDalviTo), GetType(SMSServerCOM.FrmCreatePerson),
-                GetType(SMSServerCOM.frmAvailability), GetType(SMSServerCOM.frmCalendar),
+                GetType(SMSServerCOM.FrmScheduler), GetType(SMSServerCOM.frmAvailability), GetType(SMSServerCOM.frmCalendar),
                 GetType(SMSServerCOM.frmCreateGroup), GetType(SMSServerCOM.frmCreateInterval), GetType(SMSServerCOM.frmMessageLog),
                 GetType(SMSServerCOM.frmRubrica), GetType(SMSServerCOM.frmSchedulerMessage), GetType(SMSServerCOM.frmStatus),
                 GetType(SMSServerCOM.frmVerbose)}
