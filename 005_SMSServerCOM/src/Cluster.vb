@@ -337,6 +337,7 @@ Public Class Cluster
                     ' then ends the pass. A version reply of 0 selects GetDateFormat(); any
                     ' other value selects GetShortDateFormat().
                     m_iCitectVersion = Integer.Parse(PulisciStringa(strCitectMessage))
+                    SMSServer.CtApiVersion = m_iCitectVersion
 
                     If m_iCitectVersion = 0 Then
                         ierrorcode = CtApi.ctCicode(m_iCtAPI_Found, "GetDateFormat()", strCitectMessage)

@@ -137,6 +137,16 @@ Public Class ClusterCollection
         End If
     End Sub
 
+    ''' <summary>
+    ''' Drops every cluster and reads them again from table Server.
+    ''' </summary>
+    Public Sub Reload()
+        For Each strID As String In New List(Of String)(Me.m_dCluster.Keys)
+            RemoveCluster(strID)
+        Next
+        Init()
+    End Sub
+
     Public Sub CheckAlarms()
         Dim objCluster As Cluster
 

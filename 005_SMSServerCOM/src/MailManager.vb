@@ -166,9 +166,10 @@ Public Class MailManager
     ''' on.
     ''' </summary>
     Public Sub New()
-        MyBase.New(Nothing, Nothing)
+        MyBase.New("MailManager", "Sends the e-mail notices")
         Runnable = (IniConfig.Instance.Email <> 0)
         Enabled = (IniConfig.Instance.Email <> 0)
+        WaitTime = 1000
         mcolMailTimedOut = New Collection()
     End Sub
 

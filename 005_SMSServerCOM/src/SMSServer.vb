@@ -1,4 +1,5 @@
 Imports Utility
+Imports SchedulerLib
 
 ''' <summary>
 ''' The program's start: one instance, made on the first call from SMSServerCOM. The licence
@@ -23,22 +24,165 @@ Public Class SMSServer
 
     Private mstrKey As String
     Private mintLicenseType As Integer
-    Private mobjSMSManager As SMSManager
+    Private WithEvents mobjSMSManager As SMSManager
+    Private WithEvents mobjTaskCycle As TaskCycle
+    Private WithEvents mobjMailManager As MailManager
+    Private WithEvents mfrmScheduler As FrmScheduler
+    Private WithEvents mobjClusters As ClusterCollection
+    Private mdtmCountDay As Date = Today
+
+    ''' <summary>
+    ''' Raised when the main window closes, for SMSServerCOM to tell its host.
+    ''' </summary>
+    Public Event ApplicationClosing(ByVal e As ApplicationClosingEventArgs)
 
     Public Shared ReadOnly Property Instance() As SMSServer
         Get
+            Dim blnStart As Boolean
             SyncLock (syncObject)
                 If mobjInstance Is Nothing Then
                     mobjInstance = New SMSServer()
+                    blnStart = True
                 End If
-                Return mobjInstance
             End SyncLock
+            ' Outside the lock: the windows and services that start-up opens ask for the instance
+            ' from their own threads.
+            If blnStart Then mobjInstance.Start()
+            Return mobjInstance
         End Get
     End Property
 
     Private Sub New()
         StartTime = Now
-        ' Start-up: settings, resources, database, phonebook, calendar, services and main window.
+    End Sub
+
+    ''' <summary>
+    ''' Start-up, once, after the instance is set (the main window and the services ask for it):
+    ''' settings, resources, database, phonebook, calendar, alarm filters and the demo licence,
+    ''' then the services and the main window.
+    ''' </summary>
+    Private Sub Start()
+        IniConfig.Instance.LeggiFileIni()
+        Module_Log.ApplicationPath = Application.StartupPath
+        frmParameter.SetLanguage()
+        Rubrica.CreateDatabase()
+        MessageLog_mdb.GenerateTables()
+        People.Instance.LoadPhoneBookTable()
+        Calendar.Instance.LoadCalendar()
+        People.Instance.AggiornaListaReperibili()
+        LoadFilters()
+        ' No key can be checked here (the check and the dongle are missing): the program runs as the demo.
+        IniConfig.Instance.SetDemoMode()
+
+        mobjClusters = ClusterCollection.Instance
+        mobjTaskCycle = New TaskCycle()
+        mobjMailManager = New MailManager()
+        If IniConfig.Instance.AbilitaSms <> 0 Then
+            mobjSMSManager = New SMSManager()
+        End If
+
+        mfrmScheduler = New FrmScheduler()
+        mfrmScheduler.Init(SchedulerOpenMode.Normal, 0, 0)
+        mfrmScheduler.Show()
+
+        For Each objService As Service In New Service() {New LogCleaner(), New MessageLog_mdb.MessageLogCleaner(), mobjTaskCycle, mobjMailManager}
+            objService.StartService()
+        Next
+        If mobjSMSManager IsNot Nothing Then mobjSMSManager.StartService()
+    End Sub
+
+    Private Sub LoadFilters() Handles mfrmScheduler.LoadFilters
+        Allarmi.RiempiListaCategorie()
+        Allarmi.RiempiListaAree()
+        Allarmi.RiempiListaTags()
+        Allarmi.RiempiListaNames()
+    End Sub
+
+    Private Sub LoadAgenda() Handles mfrmScheduler.LoadAgenda
+        Calendar.Instance.LoadCalendar()
+        People.Instance.AggiornaListaReperibili()
+    End Sub
+
+    Private Sub RestartClusters() Handles mfrmScheduler.RestartClusters
+        mobjClusters.Reload()
+    End Sub
+
+    Private Sub ChangeLanguage() Handles mfrmScheduler.OnLanguageChanged
+        frmParameter.SetLanguage()
+    End Sub
+
+    Private Sub TestAck(ByVal sender As Object, ByVal e As String) Handles mfrmScheduler.TestAck
+        mobjTaskCycle.TestAck(e)
+    End Sub
+
+    Private Sub TestMessage(ByVal sender As Object, ByVal e As TestMessageEventArgs) Handles mfrmScheduler.TestMessage
+        mobjTaskCycle.TestMessage(sender, e)
+    End Sub
+
+    Private Sub SchedulerStatusChanged(ByVal sender As Object, ByVal e As FrmScheduler.FormStatus) Handles mfrmScheduler.FormStatusChanged
+        If e = FrmScheduler.FormStatus.Closed Then RaiseEvent ApplicationClosing(New ApplicationClosingEventArgs(ApplicationAction.Close))
+    End Sub
+
+    Private Sub DoVerbose(ByVal sender As Object, ByVal strText As String) Handles mobjTaskCycle.DoVerbose, mobjMailManager.DoVerbose, mobjSMSManager.DoVerbose, mobjClusters.DoVerbose
+        mfrmScheduler.DoVerbose(strText)
+    End Sub
+
+    ''' <summary>
+    ''' Both the scheduler's button and the alarm cycle ask for this when SMS handling is down.
+    ''' </summary>
+    Private Sub RestartSMS() Handles mfrmScheduler.RestartSMS, mobjTaskCycle.RestartSMS
+        If mobjSMSManager Is Nothing Then
+            mobjSMSManager = New SMSManager()
+        End If
+        mobjSMSManager.onStartService()
+    End Sub
+
+    Private Sub SMSReceived(ByVal sender As Object, ByVal e As SMSEventArgs) Handles mobjSMSManager.MessageReceived
+        mobjTaskCycle.ParseResponse(e)
+    End Sub
+
+    Private Sub SMSMessageSent(ByVal sender As Object, ByVal e As SMSEventArgs) Handles mobjSMSManager.MessageSent
+        CountSent(SMSSent, SMSSentToday)
+        MessageLog_mdb.WriteMessageLog("SMS", e.Message, e.PhoneNumber, CStr(e.Retry), Now, MessageLog_mdb.MessageLogType.Sent)
+    End Sub
+
+    Private Sub SMSMessageNotSent(ByVal sender As Object, ByVal e As SMSEventArgs) Handles mobjSMSManager.MessageNotSent
+        MessageLog_mdb.WriteMessageLog("SMS", e.Message, e.PhoneNumber, CStr(e.Retry), Now, MessageLog_mdb.MessageLogType.NotSent)
+    End Sub
+
+    Private Sub MailMessageSent(ByVal sender As Object, ByVal e As MailEventArgs) Handles mobjMailManager.MessageSent
+        CountSent(EmailSent, EmailSentToday)
+        MessageLog_mdb.WriteMessageLog("EMAIL", e.Text, e.Receiver, CStr(e.Retry), Now, MessageLog_mdb.MessageLogType.Sent)
+    End Sub
+
+    Private Sub MailMessageNotSent(ByVal sender As Object, ByVal e As MailEventArgs) Handles mobjMailManager.MessageNotSent
+        MessageLog_mdb.WriteMessageLog("EMAIL", e.Text, e.Receiver, CStr(e.Retry), Now, MessageLog_mdb.MessageLogType.NotSent)
+    End Sub
+
+    ''' <summary>
+    ''' The today counters start again on the first message of a new day.
+    ''' </summary>
+    Private Sub CountSent(ByRef intTotal As Integer, ByRef intToday As Integer)
+        If mdtmCountDay <> Today Then
+            mdtmCountDay = Today
+            SMSSentToday = 0
+            EmailSentToday = 0
+        End If
+        intTotal += 1
+        intToday += 1
+    End Sub
+
+    Private Sub SMSConnectionDown(ByVal sender As Object) Handles mobjSMSManager.ConnectionDown
+        mobjClusters.NotifyConnectionEvent("1")
+    End Sub
+
+    Private Sub SMSConnectionUp(ByVal sender As Object) Handles mobjSMSManager.ConnectionUp
+        mobjClusters.NotifyConnectionEvent("0")
+    End Sub
+
+    Private Sub SMSVitality(ByVal sender As Object) Handles mobjSMSManager.Vitality
+        mobjClusters.NotifySMSVitality()
+        mobjClusters.NotifySignalLevel(mobjSMSManager.GetLivelloSegnale)
     End Sub
 
     ''' <summary>

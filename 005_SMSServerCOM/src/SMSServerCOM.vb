@@ -34,6 +34,13 @@ Partial Public Class SMSServerCOM
 
     Public Event ApplicationClosing As ApplicationOnClose
 
+    ''' <summary>
+    ''' The first object starts the program; each one tells its host when the program closes.
+    ''' </summary>
+    Public Sub New()
+        AddHandler SMSServer.Instance.ApplicationClosing, AddressOf OnApplicationClosing
+    End Sub
+
     Private Sub OnApplicationClosing(ByVal e As ApplicationClosingEventArgs)
         RaiseEvent ApplicationClosing(e)
     End Sub
@@ -46,6 +53,7 @@ Public Class TaskCycle
     Public Sub New()
         MyBase.New("TaskCycle", "Checks the alarms")
         Me.Runnable = True
+        Me.WaitTime = IniConfig.Instance.CitectScanTime
         mobjNotifier = New Notifier
         AddHandler ClusterCollection.Instance.NotifyAlarm, AddressOf AlarmHandler
         AddHandler ClusterCollection.Instance.NotifyMessage, AddressOf ErrorMessage

@@ -120,7 +120,7 @@ Partial Public Class frmParameter
     End Function
 
 
-    Public Sub SetLanguage()
+    Public Shared Sub SetLanguage()
         ' Any value other than de, es, en, fr or it is overwritten with "OS" in the configuration,
         ' so the language then follows the system.
         If Not (Utilities.PulisciStringa(IniConfig.Instance.Language) = "de" Or
