@@ -1469,6 +1469,10 @@ Public Class Cluster
         Dim strReturnValue As String = New String(" "c, 256)
         Dim strCommandLine As String
         Dim strTempCommandLine As String
+        ' A reply with no sender number comes from the program's own test field (TaskCycle.TestAck):
+        ' it is authorized whatever phones the alarm was sent to.
+        Dim blnTestReply As Boolean = (sNumeroMittenteRec = String.Empty)
+        Dim colValidPhones As Collection
 
         Try
             intResult = 0
@@ -1511,16 +1515,18 @@ Public Class Cluster
                             sDesc = sAlarmKey
                         End If
 
-                        intValidPhones = objAlarm.ValidPhones.Count
+                        colValidPhones = objAlarm.ValidPhones
+                        If blnTestReply Then colValidPhones = New Collection From {"+"}
+                        intValidPhones = colValidPhones.Count
 
                         If intValidPhones > 0 Then
                             blnAuthorized = False
 
-                            For i = 1 To objAlarm.ValidPhones.Count
+                            For i = 1 To colValidPhones.Count
                                 ' Once the alarm is acknowledged, no phone can match, and the
                                 ' result ends up as -2.
                                 If Not objAlarm.Acknowledged Then
-                                    If sNumeroMittenteRec = objAlarm.ValidPhones.Item(i) Then
+                                    If sNumeroMittenteRec = colValidPhones.Item(i) Then
                                         blnAuthorized = True
 
                                         ' The acknowledgement is sent only while the window
@@ -1534,6 +1540,8 @@ Public Class Cluster
                                             strCommandLine = String.Format(strTempCommandLine, objAlarm.RecordNumber, Name)
                                             intCiCodeResult = CtApi.ctCicode(m_iCtAPI_Found, strCommandLine, strReturnValue)
 
+                                            ' A reply that is not a number (the call failed) is a failure, not 0.
+                                            If Not IsNumeric(PulisciStringa(strReturnValue)) Then strReturnValue = "1"
                                             ' Riconosciuto questo allarme
                                             If CInt(PulisciStringa(strReturnValue)) = 0 Then
                                                 WriteToLogFile(ResourceManagerContainer.Instance.Resourcer.GetString("LogAlarmAcknowledged") + " Key: " + sDesc + " " + ResourceManagerContainer.Instance.Resourcer.GetString("LogOK"), New System.Diagnostics.StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.CommunicationLog)

@@ -289,7 +289,7 @@ Public Class ClusterCollection
 
             While objReader.Read
                 ' Rows arrive ordered by Nome, but the dictionary keeps them sorted by ID.
-                objCluster = New Cluster(objReader("ID"), objReader("Nome"))
+                objCluster = New Cluster(objReader("Nome"), objReader("ID"))
 
                 objCluster.ConnectToActiveServer = objReader("ConnectionType")
                 objCluster.RedundancyEnabled = objReader("RedundancyEnabled")

@@ -255,7 +255,7 @@ Public Class MailManager
             If IniConfig.Instance.DemoVersion Then
                 mintMessageCounter += 1
                 If mintMessageCounter > 5 Then
-                    MsgBox("MsgNoneAutoMail", vbInformation, System.Windows.Forms.Application.ProductName)
+                    MsgBox(ResourceManagerContainer.Instance.Resourcer.GetString("MsgNoneAutoMail"), vbInformation, System.Windows.Forms.Application.ProductName)
                     ' Leaving here does not reset the status, so the entry stays Sending and Run
                     ' neither retries nor expires it.
                     Exit Sub
@@ -264,7 +264,7 @@ Public Class MailManager
             Dim strUserDomain As String
 
             Try
-                Dim strUserAndDomain = CStr(My.Computer.Registry.GetValue("ConfRegUserDomain", "ConfRegStrUserDomain", String.Empty))
+                Dim strUserAndDomain = CStr(My.Computer.Registry.GetValue("HKEY_CURRENT_USER\ConfRegUserDomain", "ConfRegStrUserDomain", String.Empty))
                 strUserDomain = strUserAndDomain
             Catch ex As Exception
                 strUserDomain = String.Empty
@@ -312,7 +312,7 @@ Public Class MailManager
             Messagex.Headers.Add("Content-Type", charSet)
 
             If (objMailInfo.Subject = String.Empty) Then
-                Messagex.Subject = "MsgNoneMail"
+                Messagex.Subject = ResourceManagerContainer.Instance.Resourcer.GetString("MsgNoneMail")
             Else
                 Messagex.Subject = objMailInfo.Subject
             End If
