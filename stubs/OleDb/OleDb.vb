@@ -1,6 +1,7 @@
 ' Stand-in for System.Data.OleDb with the Jet (Access) provider, which Mono lacks: only the classes and
 ' members that the code calls. The data sit in an SQLite file (Mono.Data.Sqlite); the Jet SQL that the code
-' writes is turned into SQLite's where the two differ, and ? or @name marks take the parameters by position.
+' writes is turned into SQLite's where the two differ, and ? or @name marks take the parameters by position
+' (a @name used again takes the same one, as in Jet).
 Imports System.Text.RegularExpressions
 Imports Mono.Data.Sqlite
 
@@ -76,14 +77,21 @@ Namespace System.Data.OleDb
         End Function
 
         ' Jet SQL to SQLite's; [names] stay as they are. The ? and @name marks outside quotes become ? and take
-        ' the parameters in order, as OLE DB binds them; too few raise Jet's error, more are left unused.
+        ' the parameters in order, as OLE DB binds them, a repeated @name the one of its first use; too few
+        ' raise Jet's error, more are left unused.
         Friend Function ToSqlite() As SqliteCommand
             Const W As String = "(?<![\[\w.])({0})(?![\]\w])"
             Dim intMarks As Integer = 0
+            Dim lstMarks As New List(Of Integer)
+            Dim dicNames As New Dictionary(Of String, Integer)(StringComparer.OrdinalIgnoreCase)
             Dim objMark As MatchEvaluator = Function(m As Match)
                                                 If m.Value.StartsWith("'") OrElse m.Value.StartsWith("[") Then Return m.Value
                                                 If m.Value.StartsWith("@@") Then Return "last_insert_rowid()"
-                                                intMarks += 1
+                                                If m.Value = "?" OrElse Not dicNames.ContainsKey(m.Value) Then
+                                                    If m.Value <> "?" Then dicNames(m.Value) = intMarks
+                                                    intMarks += 1
+                                                End If
+                                                lstMarks.Add(If(m.Value = "?", intMarks - 1, dicNames(m.Value)))
                                                 Return "?"
                                             End Function
             Dim strSql As String = Regex.Replace(CommandText, "'[^']*'|\[[^\]]*\]|@@IDENTITY|@\w+|\?", objMark, RegexOptions.IgnoreCase)
@@ -99,7 +107,7 @@ Namespace System.Data.OleDb
             If Regex.IsMatch(strSql, "^\s*(INSERT|UPDATE)\b", RegexOptions.IgnoreCase) Then strSql = Regex.Replace(strSql, "(\[\w+\]|(?<![\w\]])[A-Za-z_]\w*)\.(?=[\[A-Za-z_])", "")
             If intMarks > Parameters.Count Then Throw New InvalidOperationException("No value given for one or more required parameters.")
             Dim objCommand As New SqliteCommand(strSql, If(Connection Is Nothing, Nothing, Connection.Sqlite))
-            For intIndex As Integer = 0 To intMarks - 1
+            For Each intIndex As Integer In lstMarks
                 objCommand.Parameters.Add(New SqliteParameter() With {.Value = Parameters(intIndex).Value})
             Next
             Return objCommand
