@@ -77,6 +77,7 @@ Public Class Calendar
                     DuplicatedIntervals = New DataTable()
                     Adapter.SelectCommand = Connection.CreateCommand()
                     Adapter.SelectCommand.CommandText = "SELECT * FROM Interval WHERE startDate < @stopDate AND stopDate > @startDate AND ID <> @ID"
+                    Adapter.SelectCommand.Parameters.AddWithValue("@stopDate", StopDate)
                     Adapter.SelectCommand.Parameters.AddWithValue("@startDate", StartDate)
                     Adapter.SelectCommand.Parameters.AddWithValue("@id", ID)
                     Adapter.Fill(StraddlingIntervals)
@@ -147,6 +148,8 @@ Public Class Calendar
                             Next row
                             ' STRADDLING INTERVALS
                             For Each row In StraddlingIntervals.Rows
+                                ' The row the first pass merged this period into is the kept one.
+                                If Not GoLoadData AndAlso CLng(Trim(row("id"))) = ID Then Continue For
                                 ' Second pass over the same rows, without the contact check of the
                                 ' first pass. An identical period would be left as nothing or as
                                 ' two zero-length pieces, so it is deleted.
@@ -227,11 +230,15 @@ Public Class Calendar
                                     End If
                                     ID = ConflictingIntervalsId
                                     GoLoadData = False
+                                    Continue For
                                 End If
                                 ' A row ending before StopDate lies inside this period and is
                                 ' deleted. Otherwise, a row with a different start keeps only the
                                 ' part after StopDate. Example: existing 13:00-18:00 and new
                                 ' 12:00-14:00 leave 14:00-18:00.
+                                ' A row that starts before this period only touches it or was cut
+                                ' back by the second pass: it stays.
+                                If row("startDate") < StartDate Then Continue For
                                 If row("StopDate") < StopDate Then
                                     ConflictingFounds = 1
                                     Command = Connection.CreateCommand()
@@ -261,10 +268,11 @@ Public Class Calendar
                     ' the kept row.
                     Adapter.SelectCommand = Connection.CreateCommand()
                     Command.Parameters.Clear()
-                    Adapter.SelectCommand.CommandText = "SELECT * FROM Interval WHERE stopDate = @stopDate AND contactId = @contactId AND contactType = @contactType"
+                    Adapter.SelectCommand.CommandText = "SELECT * FROM Interval WHERE stopDate = @stopDate AND contactId = @contactId AND contactType = @contactType AND id <> @id"
                     Adapter.SelectCommand.Parameters.AddWithValue("@StopDate", StopDate)
                     Adapter.SelectCommand.Parameters.AddWithValue("@contactId", ContactId)
                     Adapter.SelectCommand.Parameters.AddWithValue("@contactType", ContactType)
+                    Adapter.SelectCommand.Parameters.AddWithValue("@id", ID)
                     Adapter.Fill(DuplicatedIntervals)
                     If DuplicatedIntervals.Rows.Count > 0 Then
                         For Each row In DuplicatedIntervals.Rows
@@ -289,10 +297,11 @@ Public Class Calendar
                     ' checks can match, and the last matching row sets ID.
                     Adapter.SelectCommand = Connection.CreateCommand()
                     Command.Parameters.Clear()
-                    Adapter.SelectCommand.CommandText = "SELECT * FROM Interval WHERE startDate = @startDate AND contactId = @contactId AND contactType = @contactType"
+                    Adapter.SelectCommand.CommandText = "SELECT * FROM Interval WHERE startDate = @startDate AND contactId = @contactId AND contactType = @contactType AND id <> @id"
                     Adapter.SelectCommand.Parameters.AddWithValue("@startDate", StartDate)
                     Adapter.SelectCommand.Parameters.AddWithValue("@contactId", ContactId)
                     Adapter.SelectCommand.Parameters.AddWithValue("@contactType", ContactType)
+                    Adapter.SelectCommand.Parameters.AddWithValue("@id", ID)
                     Adapter.Fill(IntervalsToDelete)
                     If IntervalsToDelete.Rows.Count > 0 Then
                         For Each row In IntervalsToDelete.Rows
@@ -336,7 +345,7 @@ Public Class Calendar
                             Command.Parameters.Add(Parameter)
                             Parameter = New OleDbParameter()
                             Parameter.Direction = ParameterDirection.Input
-                            Parameter.DbType = DbType.Int16
+                            Parameter.DbType = DbType.Int32
                             Parameter.ParameterName = "@contactId"
                             Parameter.Value = ContactId
                             Command.Parameters.Add(Parameter)
@@ -360,7 +369,7 @@ Public Class Calendar
                             Command.Parameters.Add(Parameter)
                             Parameter = New OleDbParameter()
                             Parameter.Direction = ParameterDirection.Input
-                            Parameter.DbType = DbType.Int16
+                            Parameter.DbType = DbType.Int32
                             Parameter.ParameterName = "@id"
                             Parameter.Value = ID
                             Command.Parameters.Add(Parameter)
@@ -385,7 +394,7 @@ Public Class Calendar
                             Command.Parameters.Add(Parameter)
                             Parameter = New OleDbParameter()
                             Parameter.Direction = ParameterDirection.Input
-                            Parameter.DbType = DbType.Int16
+                            Parameter.DbType = DbType.Int32
                             Parameter.ParameterName = "@contactId"
                             Parameter.Value = ContactId
                             Command.Parameters.Add(Parameter)
@@ -527,8 +536,8 @@ Public Class Calendar
                 Interval.EnableEmail = rowConfig("enableEmail")
                 ' Only month, day, hour and minute go into these strings, so the year and seconds
                 ' of the stored dates are not carried over.
-                Dim p1 As String = "#" & FromDate.Month & "/" & FromDate.Day & " " & FromDate.Hour & ":" & FromDate.Minute & "#"
-                Dim p2 As String = "#" & ToDate.Month & "/" & ToDate.Day & " " & ToDate.Hour & ":" & ToDate.Minute & "#"
+                Dim p1 As String = "#" & FromDate.Month & "/" & FromDate.Day & "/" & Now.Year & " " & FromDate.Hour & ":" & FromDate.Minute & "#"
+                Dim p2 As String = "#" & ToDate.Month & "/" & ToDate.Day & "/" & Now.Year & " " & ToDate.Hour & ":" & ToDate.Minute & "#"
                 ' When neither string parses, the period is skipped. When only one parses, the
                 ' other end becomes January 1 of the current year.
                 If IsDate(p1) And IsDate(p2) Then
