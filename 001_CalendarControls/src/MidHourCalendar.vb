@@ -40,6 +40,10 @@ Public Class MidHourCalendar
     Private _bBoxMoving As Boolean
 
     Private _dtmLastDayClicked As Date
+    ''' <summary>
+    ''' The day of the row last copied; Date.MinValue until a copy.
+    ''' </summary>
+    Private _dtmCopiedDay As Date
 
 #End Region
 
@@ -88,14 +92,14 @@ Public Class MidHourCalendar
 
     Public Sub Initialize(ByVal calendar As SchedulerLib.Calendar, ByVal people As SchedulerLib.People)
 
-        ' Year 2000 is a leap year, so the date stays valid on 29 February.
-        Initialize(calendar, people, New Date(2000, Now.Date.Month, Now.Date.Day))
+        Initialize(calendar, people, Now.Date)
 
     End Sub
 
     ''' <summary>
     ''' Shows the window of twenty days whose tenth row is dtmMiddle and paints the intervals of
-    ''' calendar in it.
+    ''' calendar in it. Only the month and day of dtmMiddle count: the window is put in the current
+    ''' year, the year Calendar.LoadCalendar gives the intervals (29 February becomes the 28th).
     ''' </summary>
     Public Sub Initialize(ByVal calendar As SchedulerLib.Calendar, ByVal people As SchedulerLib.People, ByVal dtmMiddle As Date)
 
@@ -104,9 +108,11 @@ Public Class MidHourCalendar
 
         _mCalendar = calendar
         _mPeople = people
-        _Middle = dtmMiddle
+        _Middle = dtmMiddle.AddYears(Now.Year - dtmMiddle.Year)
         _IterStartDate = _Middle.Date.AddDays(-9)
         _IterEndDate = _IterStartDate.AddDays(20)
+        ' The scroll bar runs over the days of the year (10 to 366), its value the middle day's.
+        VScrollBar1.Value = Math.Max(VScrollBar1.Minimum, _Middle.DayOfYear)
 
         For i = 1 To 20
             rec = DirectCast(Me.Controls.Find("MidHourCalendarRecord" & CType(i, String), True)(0), MidHourCalendarRecord)
@@ -243,7 +249,7 @@ Public Class MidHourCalendar
                                             mr.SelectCell(CalendarCell.SelectPosition.First, iCell)
                                             bFirstSelected = True
 
-                                        ElseIf iCell = myInterval.StopDate.Hour * 2 + myInterval.StopDate.Minute / 30 And _dtmEndTime = myInterval.StartDate Then
+                                        ElseIf iCell = myInterval.StopDate.Hour * 2 + myInterval.StopDate.Minute / 30 And _dtmEndTime = myInterval.StopDate Then
                                             mr.SelectCell(CalendarCell.SelectPosition.Last, iCell)
 
                                         Else
@@ -522,6 +528,8 @@ Public Class MidHourCalendar
         Try
             ' A move from value 20 to 23 gives iDelta -3, so _Middle moves 3 days later.
             iDelta = e.OldValue - e.NewValue
+            ' Mono leaves OldValue at -1; while Scroll runs the bar still holds the old value.
+            If e.OldValue < 0 Then iDelta = VScrollBar1.Value - e.NewValue
             If iDelta Then
 
                 ' While a rebuild is running, a nested Scroll event is ignored, so Initialize and
@@ -653,7 +661,7 @@ Public Class MidHourCalendar
 
                         r.SetColor(i, Color.White)
                         r.SetContactName(i, String.Empty)
-                        r.SetContactId(i, Calendar.ContactTypeEnum.None)
+                        r.SetContactId(i, 0)
                         r.SetContactType(i, Calendar.ContactTypeEnum.None)
 
                     Next
@@ -699,9 +707,47 @@ Public Class MidHourCalendar
 
     End Function
 
+    ''' <summary>
+    ''' Copy keeps the day of the row sender. Paste stores on sender's day the part of each interval
+    ''' that lies on the copied day, reloads the calendar and raises RecordModified; a store that
+    ''' did not happen (conflicts declined, an error) raises RecordFailure.
+    ''' </summary>
     Public Sub RecordCopyFeedbackHandler(ByVal sender As Object, ByVal direction As MidHourCalendarRecord.CopyDirection)
 
-        RaiseEvent RecordCopy(sender)
+        Dim interval As Calendar.Interval
+        Dim pasted As New List(Of Calendar.Interval)
+        Dim tsShift As TimeSpan = sender.RecordDate.Date.Subtract(_dtmCopiedDay)
+
+        If direction = MidHourCalendarRecord.CopyDirection.Copy Then
+            _dtmCopiedDay = sender.RecordDate.Date
+            RaiseEvent RecordCopy(sender)
+            Exit Sub
+        End If
+        If _dtmCopiedDay = Date.MinValue Or tsShift.Days = 0 Then Exit Sub
+
+        For Each interval In _mCalendar.Intervals
+            If interval.StartDate < _dtmCopiedDay.AddDays(1) And interval.StopDate > _dtmCopiedDay Then
+                If interval.StartDate < _dtmCopiedDay Then interval.StartDate = _dtmCopiedDay
+                If interval.StopDate > _dtmCopiedDay.AddDays(1) Then interval.StopDate = _dtmCopiedDay.AddDays(1)
+                interval.StartDate = interval.StartDate.Add(tsShift)
+                interval.StopDate = interval.StopDate.Add(tsShift)
+                interval.ID = 0
+                pasted.Add(interval)
+            End If
+        Next
+
+        Dim OleConnection As New OleDbConnection(IniConfig.Instance.ConnectionRubrica)
+        OleConnection.Open()
+        Try
+            For Each interval In pasted
+                If interval.Store(OleConnection) <> Calendar.StoreResult.Success Then RaiseEvent RecordFailure()
+            Next
+        Finally
+            OleConnection.Close()
+        End Try
+
+        _mCalendar.LoadCalendar()
+        RaiseEvent RecordModified()
 
     End Sub
 
