@@ -44,10 +44,10 @@ Public Class frmAvailability
         If IdChk = 1 Then
             Try
                 Dim PG As People.Person
-                ' The lookup only checks that the typed name is known; an ArgumentException stops
+                ' The lookup only checks that the typed name is known; a KeyNotFoundException stops
                 ' the save before anything is written.
                 PG = People.Instance.Persone(ComboBoxPerson.Text)
-            Catch ex As ArgumentException
+            Catch ex As KeyNotFoundException
                 MsgBox(Utility.ResourceManagerContainer.Instance.Resourcer.GetString("Availability-PersonUnavailable"), MsgBoxStyle.Critical, Utility.ResourceManagerContainer.Instance.Resourcer.GetString("RemindersDialog-FieldEmpty"))
                 IdChk = 0
                 Exit Sub
@@ -61,7 +61,7 @@ Public Class frmAvailability
         If IdChk = 2 Then
             Try
                 Dim GP As People.Group = People.Instance.Gruppi(ComboBoxGroup.Text)
-            Catch ex As ArgumentException
+            Catch ex As KeyNotFoundException
                 MsgBox(Utility.ResourceManagerContainer.Instance.Resourcer.GetString("Availability-GroupUnavailable"), MsgBoxStyle.Critical, Utility.ResourceManagerContainer.Instance.Resourcer.GetString("RemindersDialog-FieldEmpty"))
                 IdChk = 0
                 Exit Sub

@@ -351,6 +351,7 @@ Public Class frmCalendar
         Catch ex As Exception
             Module_Log.WriteToLogFile(ex)
         Finally
+            If conn IsNot Nothing Then conn.Close()
             conn = Nothing
         End Try
 
@@ -431,13 +432,7 @@ Public Class frmCalendar
                 ' Disabilitazione dei comandi del controllo scheduler: importante quando 
                 ' quando si cambia il pulsante alle opzioni availability o disponibilità a scadenza
                 DisableCalendarFunctions()
-                ' The person radio button selects mode 1; anything else selects mode 2.
-                If frm.RadioButtonPerson.Checked = True Then
-                    IniConfig.Instance.SempreRep = 1
-                Else
-                    IniConfig.Instance.SempreRep = 2
-                End If
-
+                ' frmAvailability has set SempreRep (1 person, 2 group) and NomePG.
                 IniConfig.Instance.ScriviFileIni()
                 ClearContolPanelDetails()
 
@@ -625,6 +620,7 @@ Public Class frmCalendar
                     Catch ex As Exception
                         Module_Log.WriteToLogFile(ex)
                     Finally
+                        If conn IsNot Nothing Then conn.Close()
                         conn = Nothing
                     End Try
 

@@ -96,22 +96,27 @@ Partial Public Class frmCreateInterval
     End Sub
     ''' <summary>
     ''' Saves the shift on the form through the calendar, then reloads the calendar so that the
-    ''' caller can repaint it, and closes with OK. The year is the current one; a stop in an earlier
-    ''' month goes into the next year. A stop not after the start, or a store that did not happen
-    ''' (conflicts declined or an error, which Store logs), keeps the form open.
+    ''' caller can repaint it, and closes with OK. The year is the current one (29 February becomes
+    ''' the 28th, as in MidHourCalendar), as LoadCalendar gives it; a stop in an earlier month goes
+    ''' into the next year, so that Store compares real dates. A contact not in the list or a stop
+    ''' not after the start is refused with a message; a store that did not happen (conflicts
+    ''' declined or an error, which Store logs) keeps the form open.
     ''' </summary>
     Private Sub ButtonOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Dim objInterval As Interval
         Dim objConnection As System.Data.OleDb.OleDbConnection
-        If ComboBoxContacts.Text = String.Empty Then Exit Sub
+        If Not ComboBoxContacts.Items.Contains(ComboBoxContacts.Text) Then
+            MsgBox(ResourceManagerContainer.Instance.Resourcer.GetString("Availability-FieldEmpty"))
+            Exit Sub
+        End If
         If EditMode Then objInterval = currentInterval
-        Dim dtmStart As Date = New Date(Now.Year, SelectionCalendarStartDate.SelectedDate.Month, SelectionCalendarStartDate.SelectedDate.Day)
-        Dim dtmStop As Date = New Date(Now.Year, SelectionCalendarStopDate.SelectedDate.Month, SelectionCalendarStopDate.SelectedDate.Day)
+        Dim dtmStart As Date = New Date(2000, SelectionCalendarStartDate.SelectedDate.Month, SelectionCalendarStartDate.SelectedDate.Day).AddYears(Now.Year - 2000)
+        Dim dtmStop As Date = New Date(2000, SelectionCalendarStopDate.SelectedDate.Month, SelectionCalendarStopDate.SelectedDate.Day).AddYears(Now.Year - 2000)
         If dtmStop.Month < dtmStart.Month Then dtmStop = dtmStop.AddYears(1)
         objInterval.StartDate = dtmStart.Add(DateTimePickerStartTime.Value.TimeOfDay)
         objInterval.StopDate = dtmStop.Add(DateTimePickerStopTime.Value.TimeOfDay)
         If objInterval.StopDate <= objInterval.StartDate Then
-            MsgBox(ResourceManagerContainer.Instance.Resourcer.GetString("GenericError"))
+            MsgBox(ResourceManagerContainer.Instance.Resourcer.GetString("IntervalStopBeforeStart"))
             Exit Sub
         End If
         If RadioButtonGroup.Checked Then
