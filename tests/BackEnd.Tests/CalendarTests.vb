@@ -46,9 +46,9 @@ Public Class CalendarTests
         Dim objCalendar As New Calendar()
         Dim colIntervals As New Collection()
         colIntervals.Add(New Calendar.Interval With {.ID = 1, .ContactId = "1", .ContactType = Calendar.ContactTypeEnum.Person,
-                         .StartDate = #3/5/2000 8:00:00 AM#, .StopDate = #3/5/2000 10:00:00 AM#}, "1")
+                         .StartDate = New Date(Now.Year, 3, 5, 8, 0, 0), .StopDate = New Date(Now.Year, 3, 5, 10, 0, 0)}, "1")
         colIntervals.Add(New Calendar.Interval With {.ID = 2, .ContactId = "2", .ContactType = Calendar.ContactTypeEnum.Group,
-                         .StartDate = #3/6/2000 2:30:00 PM#, .StopDate = #3/6/2000 4:00:00 PM#}, "2")
+                         .StartDate = New Date(Now.Year, 3, 6, 14, 30, 0), .StopDate = New Date(Now.Year, 3, 6, 16, 0, 0)}, "2")
         SetField(objCalendar, "m_Intervals", colIntervals)
 
         Using objForm As New HostForm(), objDay As New MidHourCalendar()
