@@ -41,7 +41,7 @@ Public Class ParameterTests
         Dim objTimer As New Timer With {.Interval = 200}
         AddHandler objTimer.Tick, Sub()
                                       For Each objForm As Form In Application.OpenForms
-                                          If Not TypeOf objForm Is frmParameter Then objTimer.Stop() : act(objForm) : Exit For
+                                          If objForm.Modal AndAlso Not TypeOf objForm Is frmParameter Then objTimer.Stop() : act(objForm) : Exit For
                                       Next
                                   End Sub
         objTimer.Start()
