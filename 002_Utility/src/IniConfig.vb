@@ -1162,7 +1162,7 @@ Public Class IniConfig
         '// sezione redundancy
         m_iModemRedundancyEnabled = oIni.GetIniString("General", "ModemRedundancyEnabled", 0)
         m_strModemRedundancyIP = oIni.GetIniString("General", "ModemRedundancyIP", String.Empty)
-        m_strModemRedundancyPort = oIni.GetIniString("General", "ModemRedundancyPort", 5556)
+        m_strModemRedundancyPort = oIni.GetIniString("General", "ModemRedundancyPort", 5002)
 
         '//sezione gestione file di appoggio
         m_iEnaFileMgmt = oIni.GetIniString("General", "EnableFilesManagement", 0)

@@ -4,6 +4,9 @@ Imports System.Reflection
 Imports System.Runtime.InteropServices
 #End Region ' Imports
 
+' The tests reach Module_GSM, which is Friend.
+<Assembly: System.Runtime.CompilerServices.InternalsVisibleTo("BackEnd.Tests")>
+
 Public Module AssemblyInfo
 #Region "Properties"
 #Region "Assembly"

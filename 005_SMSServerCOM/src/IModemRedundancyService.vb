@@ -1,6 +1,8 @@
 ''' <summary>
 ''' What a server offers its standby peer over remoting when modem redundancy is on. Remoting
-''' implements it; the peer reaches it at tcp://address:5002/ModemRedundancyService.
+''' implements it; the peer reaches it at tcp://address:port/ModemRedundancyService, address and port
+''' from the settings (ModemRedundancyIP, ModemRedundancyPort: 5002 unless set, as the shipped
+''' Remoting configuration serves).
 ''' </summary>
 Public Interface IModemRedundancyService
 

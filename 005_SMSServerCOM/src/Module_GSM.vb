@@ -36,7 +36,7 @@ Friend Module Module_GSM
         Dim strTargetBuffer As String
         Dim strTargetBuffer1 As String
 
-        dtmCurrentTime = Nothing
+        dtmCurrentTime = Now
 
         Try
 
@@ -425,7 +425,7 @@ Friend Module Module_GSM
             ' Index 0 holds the most significant bit. IsPDUDeliver tests indices 6 and 7, the two
             ' lowest bits.
             PopulateBoolInfos(DecToBin(HexToInteger(strMessageType), 8), objMTI)
-            ' When both low bits are set, one more octet is skipped before the address length.
+            ' For an SMS-SUBMIT (low bits 01), its message reference octet is skipped before the address length.
             If IsPDUDeliver(strMessageType, objMTI) Then
                 Dim intSenderAddressLength As Integer = HexToInteger((strPDU_F.Substring(intOffset, 2)))
                 intOffset += 2
@@ -742,7 +742,7 @@ Friend Module Module_GSM
 
     Private Function IsPDUDeliver(ByVal subs As String, ByVal MTI() As Boolean) As Boolean
         Dim val As Boolean
-        val = MTI(6) And MTI(7)
+        val = Not MTI(6) And MTI(7)
         Return val
     End Function
 

@@ -76,7 +76,7 @@ Public Class Remoting
         configureRemoting()
 
         Try
-            strUrl = String.Format("tcp://{0}:5002/ModemRedundancyService", Utility.IniConfig.Instance.ModemRedundancyIP)
+            strUrl = String.Format("tcp://{0}:{1}/ModemRedundancyService", Utility.IniConfig.Instance.ModemRedundancyIP, Utility.IniConfig.Instance.ModemRedundancyPort)
             objRemoteStandbySrvSMSDisp = CType(Activator.GetObject(GetType(IModemRedundancyService), strUrl), IModemRedundancyService)
             objRemoteStandbySrvSMSDisp.Ping()
             blnAlive = True
@@ -95,7 +95,7 @@ Public Class Remoting
         configureRemoting()
 
         Try
-            strUrl = String.Format("tcp://{0}:5002/ModemRedundancyService", Utility.IniConfig.Instance.ModemRedundancyIP)
+            strUrl = String.Format("tcp://{0}:{1}/ModemRedundancyService", Utility.IniConfig.Instance.ModemRedundancyIP, Utility.IniConfig.Instance.ModemRedundancyPort)
             objRemoteStandbySrvSMSDisp = CType(Activator.GetObject(GetType(IModemRedundancyService), strUrl), IModemRedundancyService)
             WriteToLogFile(String.Format("RemoteDoAcknowledge - Ack on standby server @ {0}", Utility.IniConfig.Instance.ModemRedundancyIP), New StackTrace().GetFrame(0).GetMethod().Name, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.EventLog)
             iRet = objRemoteStandbySrvSMSDisp.DoAcknowledge(objSMS)

@@ -55,6 +55,8 @@ Imports Utility
             ' Enabled and Runnable follow AbilitaSms; any non-zero value turns SMS handling on.
             Me.Enabled = (Utility.IniConfig.Instance.AbilitaSms <> 0)
             Me.Runnable = (Utility.IniConfig.Instance.AbilitaSms <> 0)
+            ' One second between queue passes, as the mail service; the modem itself is tried every 60 s (Run).
+            Me.WaitTime = 1000
             mcolSMSTimedOut = New Collection
             ' Remoting settings are read from a file in the assembly's folder.
             System.Runtime.Remoting.RemotingConfiguration.Configure(System.IO.Path.Combine(AssemblyDirectory, v.fr(1478940989)), False)
@@ -132,9 +134,9 @@ Imports Utility
         mobjMutex.WaitOne()
 
         ' Status is a bit set. Only when neither Paused nor Started is set does this start the
-        ' base service; otherwise it reloads the port and resumes.
+        ' service with its port set-up; otherwise it reloads the port and resumes.
         If (Status And Utility.ServiceStatus.Paused) = 0 And (Status And Utility.ServiceStatus.Started) = 0 Then
-            MyBase.StartService()
+            StartService()
         Else
             mCOMPort = Utility.IniConfig.Instance.GetGsmSerialPort
             Me.mblnFirstRun = True
@@ -1029,10 +1031,10 @@ Imports Utility
                         Loop Until InStr(aa0, ss1) > 0 Or InStr(aa0, ss2) > 0 Or x > cintMaxRetry Or InStr(strSend, v.fr(1478941103)) > 0
                         If Utility.IniConfig.Instance.m_bDebugComm Then RaiseEvent DoVerbose(Me, aa0)
                         strResp = aa0
-                        If (x > cintMaxRetry Or InStr(strResp, v.fr(1478941103)) > 0) AndAlso bIgnoreMessage Then
+                        If (x > cintMaxRetry Or InStr(strResp, v.fr(1478941103)) > 0) AndAlso Not bIgnoreMessage Then
                             WriteToLogFile(v.fr(1478939805) & Utility.ResourceManagerContainer.Instance.Resourcer.GetString(v.fr(1478939271)) & CStr(n) & v.fr(1478939282), New StackTrace().GetFrame(0).GetMethod.Name, MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.ErrorLog)
                             RaiseEvent BadResponse(Me, New SMSEventArgs(String.Empty, SMSMessageType.Generic, v.fr(1478939321), 0, String.Empty, String.Empty))
-                        ElseIf InStr(aa0, ss2) <> 0 AndAlso bIgnoreMessage Then
+                        ElseIf InStr(aa0, ss2) <> 0 AndAlso Not bIgnoreMessage Then
                             If n = 5 Then
                                 bIgnoreMessage = True
                             End If
