@@ -81,7 +81,7 @@ Public Class AnalogicBar
         End Select
     End Sub
 
-    Private Sub Control_Resize(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Control_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
         lblValue.Left = Width - lblValue.Width - 4
         ' Keeps 55 pixels for the label: 355 wide gives 300.
         pnlBack.Width = Width - 55

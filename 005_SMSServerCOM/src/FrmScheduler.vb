@@ -216,6 +216,7 @@ Partial Public Class FrmScheduler
             frmStatus1 = New frmStatus()
             frmStatus1.TopLevel = False
             frmStatus1.Parent = Me.Panel1
+            frmStatus1.Init()
         End If
         mVisibleControl = VisibleControl.status
         HideControl()

@@ -11,8 +11,8 @@ Public Class frmStatus
     End Sub
     'Aggiorna lo stato del trasmettitore
     Public Sub Init()
-        ' The timer callback writes to the controls directly from a thread-pool thread; without
-        ' this line those writes would trip the cross-thread check in the debugger.
+        ' The timer fires on a thread-pool thread and Timer_ChangeUpdate hands each refresh to the
+        ' window's thread. This shared setting stays as the program's other windows expect it.
         Control.CheckForIllegalCrossThreadCalls = False
         ' Due time 0 fires the first refresh at once, then every 2500 ms.
         Me.m_TimerState = New Threading.Timer(New Threading.TimerCallback(AddressOf Timer_ChangeUpdate), Nothing, 0, 2500)
@@ -52,7 +52,13 @@ Public Class frmStatus
         UpdateStatus()
     End Sub
     Private Sub Timer_ChangeUpdate(ByVal State As Object)
-        Me.UpdateStatus()
+        ' The refresh runs on the window's own thread, since X11 under Mono takes no calls from two
+        ' threads at once; until the window has its handle, Load makes the refresh.
+        Try
+            If Me.IsHandleCreated Then Me.BeginInvoke(New MethodInvoker(AddressOf Me.UpdateStatus))
+        Catch ex As Exception
+            Module_Log.WriteToLogFile(ex)
+        End Try
     End Sub
     Private Sub Update_Level(ByVal level As String)
 

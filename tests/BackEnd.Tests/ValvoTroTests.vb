@@ -25,4 +25,14 @@ Public Class ValvoTroTests
             Assert.Equal(objBar.Controls.Find("pnlBack", True)(0).Width \ 5, pnlLevel.Width)
         End Using
     End Sub
+
+    <Fact>
+    Public Sub AnalogicBar_Resized_WidensItsBarAndKeepsItsLabelAtTheRight()
+        Using objBar As New AnalogicBar()
+            objBar.Width = 455
+            Assert.Equal(400, objBar.Controls.Find("pnlBack", True)(0).Width)
+            Dim lblValue As Control = objBar.Controls.Find("lblValue", True)(0)
+            Assert.Equal(455 - lblValue.Width - 4, lblValue.Left)
+        End Using
+    End Sub
 End Class
