@@ -153,6 +153,8 @@ Public Module MessageLog_mdb
                     Case MessageLogType.Received
                         DataSet1Adapter.SelectCommand.CommandText = "SELECT * FROM MessageLogReceived"
                 End Select
+                ' The order is a column name that the code gives, never a user's text.
+                If strOrder <> String.Empty Then DataSet1Adapter.SelectCommand.CommandText &= " ORDER BY [" & strOrder & "]"
                 ' On failure the exception is logged and an empty or partly filled table is
                 ' returned.
                 DataSet1Adapter.Fill(dgvTable)

@@ -22,6 +22,9 @@ Public Class frmMessageLog
         If doSync = True Then
             RefreshLogInternal(strColumnOrder)
         Else
+            ' Until the window has its handle no thread can be handed the refresh (InvokeRequired is
+            ' False on every thread), and the lists would be filled twice at once: its Load refreshes.
+            If Not Me.IsHandleCreated Then Exit Sub
             bgw = New BackgroundWorker()
             AddHandler bgw.DoWork, _
                 Sub(sender As System.Object, e As System.ComponentModel.DoWorkEventArgs)
@@ -198,15 +201,15 @@ Public Class frmMessageLog
 
         Select Case e.Column
             Case 0
-                strColumnOrder = "TipoMsg"
+                strColumnOrder = "MessageType"
             Case 1
-                strColumnOrder = "DataStato"
+                strColumnOrder = "Body"
             Case 2
-                strColumnOrder = "Testo"
+                strColumnOrder = "Receiver"
             Case 3
-                strColumnOrder = "Numero"
+                strColumnOrder = "Retry"
             Case 4
-                strColumnOrder = "Stato"
+                strColumnOrder = "Date"
             Case Else
         End Select
 
