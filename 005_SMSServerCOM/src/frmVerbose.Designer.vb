@@ -35,6 +35,8 @@ Partial Class frmVerbose
         Me.lvVerbose = New System.Windows.Forms.ListView
         Me.DateTime = New System.Windows.Forms.ColumnHeader
         Me.Message = New System.Windows.Forms.ColumnHeader
+        Me.lblTest = New System.Windows.Forms.Label
+        Me.txtTest = New System.Windows.Forms.TextBox
         Me.Panel1.SuspendLayout()
         Me.ToolStrip1.SuspendLayout()
         Me.SuspendLayout()
@@ -108,7 +110,6 @@ Partial Class frmVerbose
         resources.ApplyResources(Me.lvVerbose, "lvVerbose")
         Me.lvVerbose.MultiSelect = False
         Me.lvVerbose.Name = "lvVerbose"
-        Me.lvVerbose.Sorting = System.Windows.Forms.SortOrder.Descending
         Me.lvVerbose.UseCompatibleStateImageBehavior = False
         Me.lvVerbose.View = System.Windows.Forms.View.Details
         '
@@ -120,6 +121,16 @@ Partial Class frmVerbose
         '
         resources.ApplyResources(Me.Message, "Message")
         '
+        'lblTest
+        '
+        resources.ApplyResources(Me.lblTest, "lblTest")
+        Me.lblTest.Name = "lblTest"
+        '
+        'txtTest
+        '
+        resources.ApplyResources(Me.txtTest, "txtTest")
+        Me.txtTest.Name = "txtTest"
+        '
         'frmVerbose
         '
         resources.ApplyResources(Me, "$this")
@@ -128,6 +139,8 @@ Partial Class frmVerbose
         Me.Controls.Add(Me.lvVerbose)
         Me.Controls.Add(Me.Panel1)
         Me.Controls.Add(Me.Label8)
+        Me.Controls.Add(Me.lblTest)
+        Me.Controls.Add(Me.txtTest)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.None
         Me.MaximizeBox = False
         Me.MinimizeBox = False
@@ -149,6 +162,8 @@ Partial Class frmVerbose
     Friend WithEvents tsbClear As System.Windows.Forms.ToolStripButton
     Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents tsbHelp As System.Windows.Forms.ToolStripButton
+    Friend WithEvents lblTest As System.Windows.Forms.Label
+    Friend WithEvents txtTest As System.Windows.Forms.TextBox
     Friend WithEvents lvVerbose As System.Windows.Forms.ListView
     Friend WithEvents DateTime As System.Windows.Forms.ColumnHeader
     Friend WithEvents Message As System.Windows.Forms.ColumnHeader

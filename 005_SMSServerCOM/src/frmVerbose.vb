@@ -115,6 +115,9 @@ Public Class frmVerbose
     ''' <param name="strText">String (Entspricht Format)</param>
     ''' <remarks>Evtl. besteht auch die Möglichkeit das Format im Vorfeld bereits wunschgemäss und normgemäss einzurichten.</remarks>
     Public Sub AppendText(ByVal now As String, ByVal strText As String)
+        ' Lines come from worker threads; the list is written on the window's own thread, since X11
+        ' under Mono takes no calls from two threads at once.
+        If Me.InvokeRequired Then Me.BeginInvoke(New Action(Of String, String)(AddressOf Me.AppendText), now, strText) : Exit Sub
         If Not Me.lvVerbose Is Nothing Then
             ' SyncLock Statement
             SyncLock Me.objLock
@@ -123,13 +126,12 @@ Public Class frmVerbose
                     Me.lvVerbose.SuspendLayout() ' Lock ListView controle
                     ' Nothing is added while paused, when verbose output is off in the
                     ' configuration, or when the message is empty.
-                    If Not blnFlag And Utility.IniConfig.Instance.Verbose = True And strText <> String.Empty Then
+                    If Not blnFlag And Utility.IniConfig.Instance.Verbose > 0 And strText <> String.Empty Then
                         ' Check maximum text size and truncate text if necessary.
                         If (m_intMaxMessage > 0) And (Me.lvVerbose.Items.Count >= m_intMaxMessage) Then
 
                             ' Removing from the highest index down keeps the remaining indexes
-                            ' valid. Under the Descending sort, the tail holds the lowest-sorting
-                            ' time texts.
+                            ' valid. New lines go in at the top, so the tail holds the oldest.
                             For n As Integer = CInt(Me.lvVerbose.Items.Count - 1) To m_intMaxCutMessage Step -1
 
                                 Me.lvVerbose.Items.RemoveAt(n)
@@ -142,7 +144,7 @@ Public Class frmVerbose
                         lvItem.Text = now
                         Dim SubItems() As ListViewItem.ListViewSubItem = New ListViewItem.ListViewSubItem() {New ListViewItem.ListViewSubItem(lvItem, strText)}
                         lvItem.SubItems.AddRange(SubItems)
-                        Me.lvVerbose.Items.Add(lvItem)
+                        Me.lvVerbose.Items.Insert(0, lvItem)
 
                         ' Column widths are refitted to the content on every append.
                         Me.lvVerbose.AutoResizeColumns(ColumnHeaderAutoResizeStyle.ColumnContent)
@@ -193,7 +195,11 @@ Public Class frmVerbose
         ' The export finishes before Notepad starts, so Notepad opens the complete file.
         ExportListview(Me.lvVerbose, fname)
         ' Anzeige
-        System.Diagnostics.Process.Start("Notepad", fname)
+        Try
+            System.Diagnostics.Process.Start("Notepad", fname)
+        Catch ex As Exception
+            Utility.Module_Log.WriteToLogFile(ex)
+        End Try
 
     End Sub
 
@@ -228,6 +234,13 @@ Public Class frmVerbose
         SyncLock objLock
             Me.lvVerbose.Items.Clear()
         End SyncLock
+    End Sub
+
+    ''' <summary>
+    ''' Enter sends the test field's text as a reply, as if it had come in by SMS.
+    ''' </summary>
+    Private Sub txtTest_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtTest.KeyDown
+        If e.KeyCode = Keys.Enter And txtTest.Text <> String.Empty Then RaiseEvent TestMessage(Me, txtTest.Text)
     End Sub
 
     Private Sub Parent_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.VisibleChanged
