@@ -59,29 +59,32 @@ Partial Class FrmError
         '
         'tsbStopLog
         '
-        Me.tsbStopLog.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.tsbStopLog.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
         Me.tsbStopLog.Image = CType(resources.GetObject("tsbStopLog.Image"), System.Drawing.Image)
         Me.tsbStopLog.ImageTransparentColor = System.Drawing.Color.Fuchsia
         Me.tsbStopLog.Name = "tsbStopLog"
         Me.tsbStopLog.Size = New System.Drawing.Size(23, 22)
+        Me.tsbStopLog.Text = "Stop"
         Me.tsbStopLog.ToolTipText = "Stop Logging"
         '
         'tsbStartLog
         '
-        Me.tsbStartLog.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.tsbStartLog.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
         Me.tsbStartLog.Image = CType(resources.GetObject("tsbStartLog.Image"), System.Drawing.Image)
         Me.tsbStartLog.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.tsbStartLog.Name = "tsbStartLog"
         Me.tsbStartLog.Size = New System.Drawing.Size(23, 22)
+        Me.tsbStartLog.Text = "Start"
         Me.tsbStartLog.ToolTipText = "Start Logging"
         '
         'tsbClear
         '
-        Me.tsbClear.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.tsbClear.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
         Me.tsbClear.Image = CType(resources.GetObject("tsbClear.Image"), System.Drawing.Image)
         Me.tsbClear.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.tsbClear.Name = "tsbClear"
         Me.tsbClear.Size = New System.Drawing.Size(23, 22)
+        Me.tsbClear.Text = "Clear"
         Me.tsbClear.ToolTipText = "Clear Logging Panel"
         '
         'ToolStripSeparator2

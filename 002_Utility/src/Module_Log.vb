@@ -109,6 +109,9 @@ Public Module Module_Log
   ''' whether or not the window is visible. With EnaFileMgmt off, any existing window is closed.
   ''' </summary>
   Private Sub ShowMessage(ByVal strMessage As String)
+    ' Lines come from any thread; the window is shown and written on its own, since X11 under Mono
+    ' takes no calls from two threads at once.
+    If m_frmError IsNot Nothing AndAlso m_frmError.InvokeRequired Then m_frmError.BeginInvoke(New Action(Of String)(AddressOf ShowMessage), strMessage) : Return
     If IniConfig.Instance.EnaFileMgmt Then
       If m_frmError Is Nothing Then
         m_frmError = New FrmError
