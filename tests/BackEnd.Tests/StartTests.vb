@@ -9,8 +9,8 @@ Public Class StartTests
     <Fact>
     Public Sub CreateObject_StartsTheServicesAndTheMainWindow_AsTheDemoWhateverTheKey_AndClosingTellsTheHost()
         TestEnvironment.InstallComponents()
-        ' A new user's settings, but no closing message to answer.
-        IO.File.WriteAllText(IO.Path.Combine(TestEnvironment.SettingsFolder(), "SMSCVS.INI"), "[General]" & vbCrLf & "HideMessage=1" & vbCrLf)
+        ' A new user's settings (another test may have started the program already).
+        IO.File.WriteAllText(IO.Path.Combine(TestEnvironment.SettingsFolder(), "SMSCVS.INI"), "")
         Dim objType As Type = GetType(SMSServerCOM.SMSServerCOM)
         Dim objServer As Object = CreateObject("SMSServerCOM.SMSServerCOM")
         objServer.LicenseType = 1
@@ -24,6 +24,7 @@ Public Class StartTests
             Assert.True(Application.OpenForms.OfType(Of SMSServerCOM.FrmScheduler)().Any())
             Dim blnClosing As Boolean
             AddHandler CType(objServer, SMSServerCOM.SMSServerCOM).ApplicationClosing, Sub(e) blnClosing = True
+            IniConfig.Instance.HideMessage = 1
             Application.OpenForms.OfType(Of SMSServerCOM.FrmScheduler)().First().Close()
             Assert.True(blnClosing)
             objServer.LicenseExpired()
