@@ -8,8 +8,9 @@ Public Class StartTests
     ''' </summary>
     <Fact>
     Public Sub CreateObject_StartsTheServicesAndTheMainWindow_AsTheDemoWhateverTheKey_AndClosingTellsTheHost()
-        TestEnvironment.AppDataFolder()
         TestEnvironment.InstallComponents()
+        ' A new user's settings (another test may have started the program already).
+        IO.File.WriteAllText(IO.Path.Combine(TestEnvironment.SettingsFolder(), "SMSCVS.INI"), "")
         Dim objType As Type = GetType(SMSServerCOM.SMSServerCOM)
         Dim objServer As Object = CreateObject("SMSServerCOM.SMSServerCOM")
         objServer.LicenseType = 1
