@@ -774,14 +774,6 @@ Public Class MidHourCalendar
 
                     DeleteInterval(interval, OleConnection)
 
-                    If Not _bDeleting Then
-                        _bDeleting = True
-
-                    Else
-                        _bDeleting = False
-
-                    End If
-
                     Exit Sub
 
                 End If
@@ -791,6 +783,8 @@ Public Class MidHourCalendar
         Catch ex As Exception
             WriteToLogFile(ex)
 
+        Finally
+            OleConnection.Close()
         End Try
 
     End Sub
