@@ -763,7 +763,7 @@ Public Class People
                 ' Priority 0, or hierarchy turned off in the config, returns every member;
                 ' otherwise only members at exactly that level are returned. Keys are member
                 ' names, so Add throws if one person appears twice in the group.
-                If (Not IniConfig.Instance.UseHierarchy Or Priority = 0 Or objMember.GetPriority = Priority) Then
+                If (IniConfig.Instance.UseHierarchy = 0 Or Priority = 0 Or objMember.GetPriority = Priority) Then
                     objMembers.Add(objMember.GetMember().Name, objMember.GetMember())
                 End If
             Next
@@ -1151,7 +1151,7 @@ Public Class People
             ' with no matching row returns False.
             Dim strIDPerson As String = 0
 
-            Dim intIdPersona As Integer = 0
+            Dim intIdGruppo As Integer = 0
             Dim intPriorita As Integer = 0
 
             Try
@@ -1181,6 +1181,30 @@ Public Class People
                     ' deleted before the Persone row itself.
                     If strIDPerson > 0 Then
 
+                        objCommand = Connection.CreateCommand()
+                        objDataAdapter = New OleDb.OleDbDataAdapter
+                        objDataTable = New DataTable
+
+                        objDataAdapter.SelectCommand = Connection.CreateCommand()
+                        objDataAdapter.SelectCommand.CommandText = "SELECT * FROM GruppoPersona WHERE GruppoPersona.IDPersona=@IDPersona"
+                        objDataAdapter.SelectCommand.Parameters.AddWithValue("@IDPersona", strIDPerson)
+                        objDataAdapter.Fill(objDataTable)
+
+                        ' Read before the person's rows go: in each of its groups the members below it move
+                        ' up one when it was alone at its level, as Group.MemberRemove does in memory.
+                        For Each objDataRow In objDataTable.Rows
+                            'Risistema i gruppi
+                            intIdGruppo = CType(Trim(CStr(objDataRow(GRUPPOPERSONA_GRUPPO))), Integer)
+                            intPriorita = CType(Trim(CStr(objDataRow(GRUPPOPERSONA_PRIORITA))), Integer)
+                            objCommand.CommandText = "UPDATE GruppoPersona SET Priorita = (Priorita - 1) Where IDGruppo=@IDGruppo AND Priorita>@Priorita"
+                            objCommand.Parameters.AddWithValue("@IDGruppo", intIdGruppo)
+                            objCommand.Parameters.AddWithValue("@Priorita", intPriorita)
+                            If People.Instance.FindGroupById(intIdGruppo).iCountMembers(intPriorita) = 1 Then
+                                objResult = objCommand.ExecuteScalar()
+                            End If
+                            objCommand.Parameters.Clear()
+                        Next objDataRow
+
                         '--------------- AREE---------------------------------------------
                         objCommand.CommandText = "DELETE FROM Area WHERE Area.IDPersona=@IDPersona"
                         objCommand.Parameters.AddWithValue("@IDPersona", strIDPerson)
@@ -1203,27 +1227,6 @@ Public Class People
                         objCommand.CommandText = "DELETE FROM Persone WHERE Persone.ID=@ID"
                         objCommand.Parameters.AddWithValue("@ID", strIDPerson)
                         objResult = objCommand.ExecuteScalar()
-
-                        objCommand = Connection.CreateCommand()
-                        objDataAdapter = New OleDb.OleDbDataAdapter
-                        objDataTable = New DataTable
-
-                        objDataAdapter.SelectCommand = Connection.CreateCommand()
-                        objDataAdapter.SelectCommand.CommandText = "SELECT * FROM GruppoPersona WHERE GruppoPersona.IDPersona=@IDPersona"
-                        objDataAdapter.SelectCommand.Parameters.AddWithValue("@IDPersona", strIDPerson)
-                        objDataAdapter.Fill(objDataTable)
-
-                        For Each objDataRow In objDataTable.Rows
-                            'Risistema i gruppi
-                            intIdPersona = CType(Trim(CStr(objDataRow(GRUPPOPERSONA_GRUPPO))), Integer)
-                            intPriorita = CType(Trim(CStr(objDataRow(GRUPPOPERSONA_PRIORITA))), Integer)
-                            objCommand.Parameters.Clear()
-                            objCommand.CommandText = "UPDATE GruppoPersona SET Priorita = (Priorita - 1) Where IDGruppo=@IDGruppo AND Priorita>@Priorita"
-                            objCommand.Parameters.AddWithValue("@IDGruppo", strIDPerson)
-                            objCommand.Parameters.AddWithValue("@Priorita", intIdPersona)
-                            objResult = objCommand.ExecuteScalar()
-
-                        Next objDataRow
 
                         RemovePerson = True
 
@@ -1387,6 +1390,8 @@ Public Class People
             CategoryToString = String.Empty
 
             If Me.Categories IsNot Nothing Then
+                ' "*", every category as FrmCreatePerson stores it, reads "ALL" as Notifier tests it.
+                If Me.Categories.Count = 1 AndAlso CStr(Me.Categories(1)) = "*" Then Return "ALL"
                 For Each indexCategory In Me.Categories
 
                     If indexCategory <> -1 Then
@@ -1416,6 +1421,7 @@ Public Class People
             AreasToString = String.Empty
 
             If Me.Areas IsNot Nothing Then
+                If Me.Areas.Count = 1 AndAlso CStr(Me.Areas(1)) = "*" Then Return "ALL"
                 For Each indexArea In Me.Areas
 
                     If indexArea <> -1 Then

@@ -83,13 +83,13 @@ Public Class FrmCreatePerson
             p.AreasFilterLogic = Me.rbAreasFilterLogicPos.Checked
             ' Edit mode looks up the stored contact by the name in the box, so the saved record
             ' keeps that contact's existing ID.
-            If Me.Tag.Modifica = True Then 'sono in modifica. Salvo l'id
+            If Me.Tag.UpdatePerson = True Then 'sono in modifica. Salvo l'id
                 np = SchedulerLib.People.Instance.Persone(Me.TBName.Text)
                 p.ID = np.ID
             End If
             ' In create mode, a name already in Persone is refused. Edit mode skips this check
             ' because its own name is always present.
-            If ((SchedulerLib.People.Instance.Persone.ContainsKey(p.Name)) And (Me.Tag.Modifica = False)) Then
+            If ((SchedulerLib.People.Instance.Persone.ContainsKey(p.Name)) And (Me.Tag.UpdatePerson = False)) Then
                 MsgBox(ResourceManagerContainer.Instance.Resourcer.GetString("msgNameAlreadyInUse"), MsgBoxStyle.Critical, ResourceManagerContainer.Instance.Resourcer.GetString("msgError"))
                 Exit Sub
             End If
@@ -155,7 +155,7 @@ Public Class FrmCreatePerson
                 End If
             End If
 
-            p.Store(oConn, Me.Tag.Modifica)
+            p.Store(oConn, Me.Tag.UpdatePerson)
             ' Group links are synced only after Store. An unselected group that still lists the
             ' contact loses it, with the group ID passed first. A newly selected group gains it,
             ' with the group ID passed second, at one above the group's highest priority: a top
@@ -227,17 +227,17 @@ Public Class FrmCreatePerson
             b.SelectCommand.CommandText = "SELECT * FROM Gruppi"
             b.Fill(oDs, "Gruppi")
             For Each oDr In oDs.Tables("Gruppi").Rows
-                ListBoxGroups.Items.Add(oDr("Gruppi"))
+                ListBoxGroups.Items.Add(oDr("Nome"))
             Next
 
             'se sono in update, aggiusto la view dei valori
-            If Me.Tag.Modifica = True Then
+            If Me.Tag.UpdatePerson = True Then
                 Dim np As SchedulerLib.People.Person
                 Dim sGruppo As String
 
-                ' Tag must carry Modifica, Nome and Gruppo before the form loads, because they are
-                ' read late-bound here and in the save handler.
-                np = SchedulerLib.People.Instance.Persone(Me.Tag.Nome)
+                ' Tag is frmRubrica, whose UpdatePerson, SelectedPerson and SelectedGroup are read
+                ' late-bound here and in the save handler.
+                np = SchedulerLib.People.Instance.Persone(Me.Tag.SelectedPerson)
                 p = np
                 ' The list box allows several selections, so setting SelectedItem for each group
                 ' marks every group the contact belongs to.
@@ -249,7 +249,7 @@ Public Class FrmCreatePerson
                 Me.rbCategoriesFilterLogicPos.Checked = p.CategoriesFilterLogic
 
                 'SMS-168 Create person window updates needed to add fields for category at creation
-                If p.CategoryToString = String.Empty Then
+                If p.CategoryToString = "ALL" Then
                     Me.CheckBoxNotifyAllCategories.Checked = True
                 Else
                     Me.TBNotifyCategories.Text = p.CategoryToString
@@ -260,7 +260,7 @@ Public Class FrmCreatePerson
 
                 g = String.Empty
                 'SMS-575 Create user forms updated with area values
-                If p.AreasToString = String.Empty Then
+                If p.AreasToString = "ALL" Then
                     Me.CheckBoxNotifyAllAreas.Checked = True
                 Else
                     Me.TBNotifyAreas.Text = p.AreasToString
@@ -272,8 +272,8 @@ Public Class FrmCreatePerson
                 'SMS-178 aggiunto wildcard per nuova pers.
                 Me.CheckBoxNotifyAllAreas.Checked = True
 
-                If Me.Tag.Gruppo <> String.Empty Then
-                    Me.ListBoxGroups.SelectedItem = Me.Tag.Gruppo
+                If Me.Tag.SelectedGroup <> String.Empty Then
+                    Me.ListBoxGroups.SelectedItem = Me.Tag.SelectedGroup
                 End If
             End If
 
@@ -283,7 +283,7 @@ Public Class FrmCreatePerson
                 m_Color = Color.Gray
             End If
 
-            If Me.Tag.Modifica = True Then
+            If Me.Tag.UpdatePerson = True Then
                 'Stato dialogo per la modifica
                 Me.Text = ResourceManagerContainer.Instance.Resourcer.GetString("formEditContact")
             End If

@@ -37,9 +37,9 @@ Public Class frmCreateGroup
             newGroup.Name = newGName
             newGroup.Description = newGDesc
             newGroup.Color = newGColor
-            ' Tag must carry Modifica before the dialog is shown. The name is the key: editing
+            ' Tag is frmRubrica, whose UpdateGroup tells an edit. The name is the key: editing
             ' works only for a name already present, and creating only for a new one.
-            If Me.Tag.Modifica And SchedulerLib.People.Instance.Gruppi.ContainsKey(newGroup.Name) Then
+            If Me.Tag.UpdateGroup And SchedulerLib.People.Instance.Gruppi.ContainsKey(newGroup.Name) Then
                 'aggiornamento
                 Dim gg As SchedulerLib.People.Group = SchedulerLib.People.Instance.Gruppi.Item(Me.TBName.Text)
                 newGroup.ID = gg.ID
@@ -48,7 +48,7 @@ Public Class frmCreateGroup
                 ' Removed here and added back after Store, because Add throws on a key that
                 ' already exists.
                 SchedulerLib.People.Instance.Gruppi.Remove(newGroup.Name)
-            ElseIf Not Me.Tag.Modifica And Not SchedulerLib.People.Instance.Gruppi.ContainsKey(newGroup.Name) Then
+            ElseIf Not Me.Tag.UpdateGroup And Not SchedulerLib.People.Instance.Gruppi.ContainsKey(newGroup.Name) Then
                 'inserimento
                 newGroup.Members = New List(Of SchedulerLib.People.MemberOfGroup)
             Else
@@ -57,7 +57,7 @@ Public Class frmCreateGroup
             End If
 
             'INSERIMENTO
-            newGroup.Store(cn, Me.Tag.Modifica)
+            newGroup.Store(cn, Me.Tag.UpdateGroup)
             SchedulerLib.People.Instance.Gruppi.Add(newGroup.Name, newGroup)
             Me.DialogResult = Windows.Forms.DialogResult.OK
             Me.Close()
@@ -79,7 +79,7 @@ Public Class frmCreateGroup
             Me.PanelG.BackColor = Global.System.Drawing.Color.Gray
             m_Color = Global.System.Drawing.Color.Gray
         End If
-        If Me.Tag.Modifica = True Then
+        If Me.Tag.UpdateGroup = True Then
             Me.Text = Utility.ResourceManagerContainer.Instance.Resourcer.GetString("ModificaGruppo")
         End If
     End Sub

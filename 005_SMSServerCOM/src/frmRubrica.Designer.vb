@@ -377,9 +377,9 @@ Partial Class frmRubrica
         '
         'tsbAddGroup
         '
-        resources.ApplyResources(Me.tsbAddGroup, "tsbAddGroup")
         Me.tsbAddGroup.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
         Me.tsbAddGroup.Image = Global.SMSServerCOM.My.Resources.Resources.add
+        resources.ApplyResources(Me.tsbAddGroup, "tsbAddGroup")
         Me.tsbAddGroup.Name = "tsbAddGroup"
         '
         'tsbEditGroup

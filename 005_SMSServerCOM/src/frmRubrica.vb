@@ -743,6 +743,7 @@ Public Class frmRubrica
                     ' Update data structures
                     SchedulerLib.People.Instance.Gruppi.Remove(tmp)
                     Me.TreeView1.Nodes.Clear()
+                    Me.TreeView1.SelectedNode = Nothing
                     PopulateTreeView()
                     mSelectedGroup = ResourceManagerContainer.Instance.Resourcer.GetString("kAllGroups")
                     Call TvRefresh(TreeView1, New TreeViewEventArgs(Me.TreeView1.SelectedNode))
