@@ -15,8 +15,9 @@
  *   tag <name>=<value>        a tag for ctTagRead/ctTagWrite (name as the code sends it, any case)
  *   alarm <FIELD>=<value>|<FIELD>=<value>|...   one alarm record; the fields are the properties
  *       that ctGetProperty reads: RECORDNUMBER (default: the record's place among the alarm
- *       lines, from 1), TAG, CONTROLLERTAG, NAME, DESC, CATEGORY, AREA, CLUSTER, COMMENT, PAGING,
- *       STATE, ALARMDATE, ALARMTIME (HH:mm:ss), OFFDATE, OFFTIME, ACKDATE, ACKTIME, and EVENTCAT.
+ *       lines, from 1), CONTROLLERTAG (the alarm's tag), NAME, DESC, CATEGORY, AREA, CLUSTER,
+ *       COMMENT, PAGING, STATE, ALARMDATE, ALARMTIME (HH:mm:ss), OFFDATE, OFFTIME, ACKDATE, ACKTIME,
+ *       and EVENTCAT.
  *       A field that is missing reads as empty and ctGetProperty returns 0. An alarm is off
  *       when OFFDATE or OFFTIME holds something other than 0, and acknowledged when both
  *       ACKDATE and ACKTIME do.

@@ -54,21 +54,24 @@ Public Class AlarmTests
         Start(If(ServiceCollection.Instance.ItemByKey("MailManager"), New MailManager()))
     End Sub
 
-    ' Services this test started are stopped, and waited for, at its end.
+    ' A service that is not running (or still ending) is started, and stopped again at the test's end.
     Private Sub Start(ByVal objService As Service)
-        If (objService.Status And ServiceStatus.Started) <> 0 Then Return
+        If objService.Enabled AndAlso (objService.Status And (ServiceStatus.Started Or ServiceStatus.Starting)) <> 0 Then Return
+        [Stop](objService)
         objService.Enabled = True
         objService.StartService()
         m_colStarted.Add(objService)
     End Sub
 
+    Private Shared Sub [Stop](ByVal objService As Service)
+        objService.Enabled = False
+        Do While (objService.Status And (ServiceStatus.Started Or ServiceStatus.Starting)) <> 0
+            Threading.Thread.Sleep(100)
+        Loop
+    End Sub
+
     Public Sub Dispose() Implements IDisposable.Dispose
-        For Each objService As Service In m_colStarted
-            objService.Enabled = False
-            Do While (objService.Status And (ServiceStatus.Started Or ServiceStatus.Starting)) <> 0
-                Threading.Thread.Sleep(100)
-            Loop
-        Next
+        m_colStarted.ForEach(AddressOf [Stop])
         ClusterCollection.Instance.RemoveCluster(m_objCluster.ID)
         m_objSmtp.Dispose()
     End Sub
