@@ -399,10 +399,12 @@ Partial Public Class frmParameter
     End Sub
 
     ''' <summary>
-    ''' The new language's resources reset the texts of the form, so the settings are shown again.
+    ''' The new language's resources reset the texts of the form's labels and check boxes. The
+    ''' boxes keep what was typed, which Apply has still to store (the alarm servers), and the
+    ''' redundancy check box takes back the text the load gives it.
     ''' </summary>
     Private Sub SetTextBoxLanguage()
-        Me.frmParameter_Load(Me, EventArgs.Empty)
+        Me.CheckEnableRedundancy.Text = If(Me.CheckEnableRedundancy.Checked, "Enable Multiple Nodes", "Enable Single Node")
     End Sub
 
     ''' <summary>

@@ -99,6 +99,31 @@ Public Class ParameterTests
     End Sub
 
     <Fact>
+    Public Sub Apply_WithANewLanguageStoresTheServerTypedIn()
+        ' Before API version 7 the page shows the one cluster's servers.
+        SMSServer.CtApiVersion = 0
+        Using objScreen As frmParameter = OpenScreen()
+            Find(objScreen, "tsbModify").PerformClick()
+            Find(objScreen, "ComboLanguage").Text = "English"
+            For i As Integer = 1 To 4
+                Find(objScreen, "IPPrimary" & i).Text = {"127", "0", "0", "1"}(i - 1)
+            Next
+            Find(objScreen, "txtPrimaryUsername").Text = "operator17"
+            Find(objScreen, "txtPrimaryPassword").Text = "secret"
+            Find(objScreen, "tsbApply").PerformClick()
+            Assert.Equal("en", IniConfig.Instance.Language)
+            Assert.Equal("operator17", Find(objScreen, "txtPrimaryUsername").Text)
+            Using objConnection As New OleDbConnection(IniConfig.Instance.ConnectionRubrica)
+                objConnection.Open()
+                Dim objCommand As OleDbCommand = objConnection.CreateCommand()
+                objCommand.CommandText = "SELECT PS_Nome FROM Server WHERE PS_HostName = ?"
+                objCommand.Parameters.AddWithValue("PS_HostName", "operator17")
+                Assert.Equal("127.0.0.1", objCommand.ExecuteScalar())
+            End Using
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Add_StoresTheClusterInTableServer()
         ' From API version 7 on the page lists the clusters with Add, Edit and Remove.
         SMSServer.CtApiVersion = 7
