@@ -249,10 +249,12 @@ Public Class FrmCreatePerson
                 Me.rbCategoriesFilterLogicPos.Checked = p.CategoriesFilterLogic
 
                 'SMS-168 Create person window updates needed to add fields for category at creation
-                If p.CategoryToString = "ALL" Then
+                ' The box takes the list as the check above and the save read it, with commas; a
+                ' contact with no list receives every category, as Notifier reads it.
+                If p.CategoryToString = "ALL" Or p.Categories.Count = 0 Then
                     Me.CheckBoxNotifyAllCategories.Checked = True
                 Else
-                    Me.TBNotifyCategories.Text = p.CategoryToString
+                    Me.TBNotifyCategories.Text = Replace(p.CategoryToString, ";", ",")
                 End If
 
                 Me.rbAreasFilterLogicNeg.Checked = Not p.AreasFilterLogic
@@ -260,10 +262,10 @@ Public Class FrmCreatePerson
 
                 g = String.Empty
                 'SMS-575 Create user forms updated with area values
-                If p.AreasToString = "ALL" Then
+                If p.AreasToString = "ALL" Or p.Areas.Count = 0 Then
                     Me.CheckBoxNotifyAllAreas.Checked = True
                 Else
-                    Me.TBNotifyAreas.Text = p.AreasToString
+                    Me.TBNotifyAreas.Text = Replace(p.AreasToString, ";", ",")
                 End If
 
             Else

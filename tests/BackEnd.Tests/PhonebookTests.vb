@@ -118,6 +118,52 @@ Public Class PhonebookTests
         Assert.False(People.Instance.Persone.ContainsKey("Carla"))
     End Sub
 
+    ' The dialog fills its boxes from the stored lists; OK with only the phone changed keeps them.
+    <Fact>
+    Public Sub EditContact_WithCategoryAndAreaLists_StoresTheNewPhoneAndKeepsTheLists()
+        SMSServerCOM.SMSServer.CtApiVersion = 7
+        Dim objAlice As People.Person = People.Instance.Persone("Alice")
+        objAlice.Categories.Add("1", "1")
+        objAlice.Categories.Add("3", "3")
+        objAlice.Areas.Add("2", "2")
+        Using objConnection As New OleDbConnection(IniConfig.Instance.ConnectionRubrica)
+            objConnection.Open()
+            People.Instance.UpdateCategory(objConnection, "Alice")
+            People.Instance.UpdateAreas(objConnection, "Alice")
+        End Using
+        People.Instance.LoadPhoneBookTable()
+        Using objRubrica As New SMSServerCOM.frmRubrica()
+            objRubrica.Show()
+            Dim objList As ListView = Find(objRubrica, "ListViewContatti")
+            objList.FocusedItem = objList.Items("Alice")
+            ' The dialog gets the new phone and OK; a refusal's box, and then the dialog, are closed.
+            Dim bTyped As Boolean = False
+            Dim bDone As Boolean = False
+            Dim Poll As Action = Nothing
+            Poll = Sub()
+                       Dim objTimer As New Timer With {.Interval = 200}
+                       AddHandler objTimer.Tick, Sub()
+                                                     objTimer.Dispose()
+                                                     If bDone Then Return
+                                                     Poll()
+                                                     Dim objTop As Form = Application.OpenForms(Application.OpenForms.Count - 1)
+                                                     If TypeOf objTop Is SMSServerCOM.frmRubrica Then Return
+                                                     If bTyped Then objTop.Close() : Return
+                                                     bTyped = True
+                                                     Find(objTop, "TBPhone").Text = "+39555"
+                                                     Find(objTop, "BtnCreatePerson").PerformClick()
+                                                 End Sub
+                       objTimer.Start()
+                   End Sub
+            Poll()
+            Find(objRubrica, "tsbEditContact").PerformClick()
+            bDone = True
+        End Using
+        People.Instance.LoadPhoneBookTable()
+        Dim objStored As People.Person = People.Instance.Persone("Alice")
+        Assert.Equal({"+39555", "1;3", "2"}, {objStored.Phone, objStored.CategoryToString(), objStored.AreasToString()})
+    End Sub
+
     <Fact>
     Public Sub AddContact_WithANameInUse_IsRefusedAndNothingIsStored()
         Dim strCaption As String = Nothing
