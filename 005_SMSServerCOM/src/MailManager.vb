@@ -255,7 +255,7 @@ Public Class MailManager
             If IniConfig.Instance.DemoVersion Then
                 mintMessageCounter += 1
                 If mintMessageCounter > 5 Then
-                    MsgBox(ResourceManagerContainer.Instance.Resourcer.GetString("MsgNoneAutoMail"), vbInformation, System.Windows.Forms.Application.ProductName)
+                    SMSServer.ShowMessage(ResourceManagerContainer.Instance.Resourcer.GetString("MsgNoneAutoMail"), vbInformation, System.Windows.Forms.Application.ProductName)
                     ' Leaving here does not reset the status, so the entry stays Sending and Run
                     ' neither retries nor expires it.
                     Exit Sub

@@ -594,7 +594,7 @@ Imports Utility
             If Utility.IniConfig.Instance.DemoVersion Then
                 mintMessageCounter += 1
                 If mintMessageCounter > 5 Then
-                    MsgBox(v.fr(1478934697), vbInformation, Application.ProductName)
+                    SMSServer.ShowMessage(v.fr(1478934697), vbInformation, Application.ProductName)
                     Exit Sub
                 End If
             End If

@@ -128,6 +128,20 @@ Public Class SMSServer
     End Sub
 
     ''' <summary>
+    ''' A message box of the mail, SMS or alarm thread, shown on the main window's thread; the
+    ''' calling thread waits until it is closed. Under Mono boxes shown on several threads disable
+    ''' each other and none can be closed.
+    ''' </summary>
+    Public Shared Sub ShowMessage(ByVal strPrompt As String, ByVal intStyle As MsgBoxStyle, ByVal strTitle As String)
+        Dim objWindow As Form = If(mobjInstance Is Nothing, Nothing, mobjInstance.mfrmScheduler)
+        If objWindow IsNot Nothing AndAlso objWindow.InvokeRequired Then
+            objWindow.Invoke(New Action(Sub() MsgBox(strPrompt, intStyle, strTitle)))
+        Else
+            MsgBox(strPrompt, intStyle, strTitle)
+        End If
+    End Sub
+
+    ''' <summary>
     ''' Both the scheduler's button and the alarm cycle ask for this when SMS handling is down.
     ''' </summary>
     Private Sub RestartSMS() Handles mfrmScheduler.RestartSMS, mobjTaskCycle.RestartSMS

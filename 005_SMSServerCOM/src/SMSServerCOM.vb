@@ -280,7 +280,7 @@ Public Class TaskCycle
                 ' In demo mode the process is killed once 60 minutes have passed since
                 ' SMSServer.StartTime. The message box blocks this pass until it is closed.
                 If DateDiff(DateInterval.Second, DateAdd(DateInterval.Minute, CDbl("60"), SMSServer.StartTime), Now) > 0 Then
-                    MsgBox(v.fr(1478945554), MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, v.fr(1478945591))
+                    SMSServer.ShowMessage(v.fr(1478945554), MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, v.fr(1478945591))
                     Dim currentProcess As Process = Process.GetCurrentProcess()
                     currentProcess.Kill()
                 End If
