@@ -10,8 +10,10 @@
  *   version=7                 answer of Version() (default 7; 0 makes the code ask GetDateFormat())
  *   dateformat=dd/MM/yyyy     answer of GetShortDateFormat() and GetDateFormat() (.NET pattern,
  *                             default dd/MM/yyyy); ALARMDATE, OFFDATE, ACKDATE are written in it
- *   server=<name> status=<n>  answer of AlarmServerStatus("<name>"); AlarmServerStatus() takes the
- *                             first server line; a server with no line answers 1 (active)
+ *   server=<name> status=<n>  answer of AlarmServerStatus("<name>"), <name> being the cluster's name
+ *                             (Settings -> Alarm servers; a new install's is "default"), not its
+ *                             address; AlarmServerStatus() takes the first server line; a cluster
+ *                             with no line answers 1 (active)
  *   tag <name>=<value>        a tag for ctTagRead/ctTagWrite (name as the code sends it, any case)
  *   alarm <FIELD>=<value>|<FIELD>=<value>|...   one alarm record; the fields are the properties
  *       that ctGetProperty reads: RECORDNUMBER (default: the record's place among the alarm
