@@ -35,6 +35,19 @@ Public Class ParameterTests
     End Function
 
     ''' <summary>
+    ''' The primary server's address in the row of table Server whose column holds the value.
+    ''' </summary>
+    Private Shared Function StoredAddress(ByVal strColumn As String, ByVal strValue As String) As Object
+        Using objConnection As New OleDbConnection(IniConfig.Instance.ConnectionRubrica)
+            objConnection.Open()
+            Dim objCommand As OleDbCommand = objConnection.CreateCommand()
+            objCommand.CommandText = "SELECT PS_Nome FROM Server WHERE " & strColumn & " = ?"
+            objCommand.Parameters.AddWithValue(strColumn, strValue)
+            Return objCommand.ExecuteScalar()
+        End Using
+    End Function
+
+    ''' <summary>
     ''' Runs act on the next dialog the screen opens, inside that dialog's modal loop.
     ''' </summary>
     Private Shared Sub OnNextDialog(ByVal act As Action(Of Form))
@@ -113,13 +126,7 @@ Public Class ParameterTests
             Find(objScreen, "tsbApply").PerformClick()
             Assert.Equal("en", IniConfig.Instance.Language)
             Assert.Equal("operator17", Find(objScreen, "txtPrimaryUsername").Text)
-            Using objConnection As New OleDbConnection(IniConfig.Instance.ConnectionRubrica)
-                objConnection.Open()
-                Dim objCommand As OleDbCommand = objConnection.CreateCommand()
-                objCommand.CommandText = "SELECT PS_Nome FROM Server WHERE PS_HostName = ?"
-                objCommand.Parameters.AddWithValue("PS_HostName", "operator17")
-                Assert.Equal("127.0.0.1", objCommand.ExecuteScalar())
-            End Using
+            Assert.Equal("127.0.0.1", StoredAddress("PS_HostName", "operator17"))
         End Using
     End Sub
 
@@ -142,13 +149,7 @@ Public Class ParameterTests
             Find(objScreen, "ButtonAdd").PerformClick()
             Find(objScreen, "tsbApply").PerformClick()
             Assert.Equal(frmParameter.PageModified.AlarmServer, CType(m_iApplied, frmParameter.PageModified))
-            Using objConnection As New OleDbConnection(IniConfig.Instance.ConnectionRubrica)
-                objConnection.Open()
-                Dim objCommand As OleDbCommand = objConnection.CreateCommand()
-                objCommand.CommandText = "SELECT PS_Nome FROM Server WHERE Nome = ?"
-                objCommand.Parameters.AddWithValue("Nome", "Plant7")
-                Assert.Equal("1.2.3.4", objCommand.ExecuteScalar())
-            End Using
+            Assert.Equal("1.2.3.4", StoredAddress("Nome", "Plant7"))
         End Using
     End Sub
 End Class
