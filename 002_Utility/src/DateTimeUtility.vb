@@ -53,8 +53,8 @@
 
             Case 2
 
-                ' Any year divisible by 4 gets the 29th.
-                If (intYear Mod 4) = 0 Then
+                ' Any leap year gets the 29th.
+                If Date.IsLeapYear(intYear) Then
 
                     datReturn = Format(datDate, "yyyy/MM/29")
 
