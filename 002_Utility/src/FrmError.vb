@@ -77,7 +77,7 @@ Public Class FrmError
     Private Sub FrmError_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Puts the form in the bottom-right corner of the primary screen's working area. This
         ' takes effect only because StartPosition is Manual.
-        Me.Location = New Drawing.Point(System.Windows.Forms.Screen.PrimaryScreen.WorkingArea.Width - Me.Width, System.Windows.Forms.Screen.PrimaryScreen.WorkingArea.Height - Me.Height)
+        Me.Location = New Drawing.Point(System.Windows.Forms.Screen.PrimaryScreen.WorkingArea.Right - Me.Width, System.Windows.Forms.Screen.PrimaryScreen.WorkingArea.Bottom - Me.Height)
     End Sub
 
 End Class
