@@ -13,7 +13,7 @@ Public Module Module_Log
     RemoteAssistanceLog
   End Enum
 
-  Private m_objModuleMutex As Threading.Mutex
+  Private m_objModuleMutex As New Threading.Mutex
   Private m_frmError As FrmError
   Public mstrStartUpPath As String
 
@@ -23,8 +23,7 @@ Public Module Module_Log
   ''' <param name="objException">Exception to log.</param>
   Public Sub WriteToLogFile(ByVal objException As System.Exception)
     Try
-      ' The mutex is created on first use. WaitOne blocks until this thread owns it, and the
-      ' Finally block releases it.
+      ' WaitOne blocks until this thread owns the mutex, and the Finally block releases it.
       If m_objModuleMutex Is Nothing Then m_objModuleMutex = New Threading.Mutex
       m_objModuleMutex.WaitOne()
 
@@ -39,10 +38,10 @@ Public Module Module_Log
 
       Dim objFile As New System.IO.FileInfo(IniConfig.Instance.PathLog & "\" & strLogName)
       ' AppendText creates the file if it does not exist and otherwise appends to its end.
-      Dim objSW As System.IO.StreamWriter = objFile.AppendText
-
-      objSW.WriteLine(String.Format(" - {0} : {1}", DateTime.Now, objException.ToString))
-      objSW.Close()
+      Using objSW As System.IO.StreamWriter = objFile.AppendText
+        objSW.WriteLine(String.Format(" - {0} : {1}", DateTime.Now, objException.ToString))
+        objSW.Close()
+      End Using
 
       ' The same text is also passed to the error window, which only does anything when
       ' EnaFileMgmt is set.
@@ -80,15 +79,14 @@ Public Module Module_Log
       strLogName = CStr(Format(dtsLogDate.Month, "00")) + "-" + CStr(Now.Year) + "evt" + ".txt"
 
       Dim objFile As New System.IO.FileInfo(IniConfig.Instance.PathLog & "\" & strLogName)
-      Dim objSW As System.IO.StreamWriter = objFile.AppendText
+      Using objSW As System.IO.StreamWriter = objFile.AppendText
 
       ' ErrorLog entries use the tagged layout. Every other type pads "module in function" to 100
       ' characters with LSet, so the message starts in the same column.
       If enmLogType = LogType.ErrorLog Then
         strLogMessage = FormatMessage(strMessage, strFunction, strModule)
       Else
-        ' "hh" is the 12-hour clock, and the format writes no AM/PM marker.
-        strLogMessage = Format(Now, "dd.MM.yyyy hh.mm.ss") & " - " & _
+        strLogMessage = Format(Now, "dd.MM.yyyy HH.mm.ss") & " - " & _
                         LSet(strModule + " in " + strFunction, 100) & _
                         " - " & strMessage
       End If
@@ -96,6 +94,7 @@ Public Module Module_Log
       objSW.Write(strLogMessage)
       objSW.WriteLine()
       objSW.Close()
+      End Using
       ShowMessage(strLogMessage)
 
     Catch objException As System.Exception
@@ -146,7 +145,7 @@ Public Module Module_Log
   Private Function FormatMessage(ByVal strMessage As String, ByVal strFunction As String, ByVal strModule As String) As String
 
     Dim strErrorString As String = String.Empty
-    strErrorString &= " - " & Format(Now, "dd.MM.yyyy hh.mm.ss") & " - "
+    strErrorString &= " - " & Format(Now, "dd.MM.yyyy HH.mm.ss") & " - "
     strErrorString &= "- <TargetModule>  " & strModule & " - "
     strErrorString &= "- <TargetFunction>" & strFunction & " - "
     strErrorString &= "- <Message>       " & strMessage & " - "
