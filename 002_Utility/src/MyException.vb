@@ -71,7 +71,7 @@ Public Class MyException
   ReadOnly Property FormattedMessage() As String
     Get
       Dim strErrorString As String = String.Empty
-      strErrorString &= " - " & Format(m_dtmDate, "dd.MM.yyyy hh.mm.ss") & " - "
+      strErrorString &= " - " & Format(m_dtmDate, "dd.MM.yyyy HH.mm.ss") & " - "
       strErrorString &= "- <Application>   " & m_strApplication & " - "
       strErrorString &= "- <TargetModule>  " & m_strModule & " - "
       strErrorString &= "- <TargetFunction>" & m_strFunction & " - "
@@ -86,7 +86,7 @@ Public Class MyException
   ReadOnly Property FormattedHTML() As String
     Get
       Dim strHTMLString As String = ""
-      strHTMLString &= "" & Format(m_dtmDate, "dd.MM.yyyy hh.mm.ss") & ""
+      strHTMLString &= "" & Format(m_dtmDate, "dd.MM.yyyy HH.mm.ss") & ""
       strHTMLString &= "" & m_strApplication & ""
       strHTMLString &= "" & m_strModule & ""
       strHTMLString &= "" & m_strFunction & ""
@@ -156,7 +156,7 @@ Public Class MyException
           intBeginPos = intEndPos
           ' CInt throws on text that is not numeric, and that ends in the Catch that returns
           ' Nothing.
-          .m_intLine = CInt(Mid(Mid(strMessage, 8), intBeginPos + 6))
+          .m_intLine = CInt(Mid(Mid(strMessage, 8), intBeginPos + 9))
           .m_strMessage = objException.Message
           .m_strTrace = objException.StackTrace
           ' A Nothing TargetSite also ends in the Catch.
