@@ -170,6 +170,7 @@ Public Class ReadOnlySharedList(Of Tkey, TKeyIdentifiable As IKeyIdentifiable(Of
 
       'Acquiring lock status (Blocking code) until the object is unbloked.
       Me.m_mutex.WaitOne()
+      Me.m_blnLocked = True
 
     Else
       If Not Me.m_blnLocked Then
