@@ -55,9 +55,9 @@ Public Class ResourceManagerContainer
             objResources.ApplyResources(objControl, objControl.Name, New CultureInfo(_languageCode))
 
             'Traduce tutte le risorse del controllo corrente
-            If objControl.GetType() Is GetType(ToolStrip) Then
-                ' The type check is exact, so classes derived from ToolStrip do not enter this
-                ' loop.
+            If TypeOf objControl Is ToolStrip Then
+                ' Classes derived from ToolStrip, such as MenuStrip and StatusStrip, also enter
+                ' this loop.
                 For Each menuitem As ToolStripItem In DirectCast(objControl, ToolStrip).Items
                     If menuitem.GetType() Is GetType(ToolStripSeparator) Then Continue For
                     RefreshControlsLanguage(menuitem, GetType(ToolStripItem), objResources)
