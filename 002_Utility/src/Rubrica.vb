@@ -93,18 +93,19 @@ Public Module Rubrica
                 objConnection.Open()
                 Dim objCommand = objConnection.CreateCommand()
                 Dim objResult
+                Try
                 ' Each probe relies on a SELECT of a missing column throwing, which sends control
                 ' to the Catch that changes the schema.
                 Try
                     objCommand.CommandText = "SELECT [zipCode] FROM [tblRubrica]"
                     objResult = objCommand.ExecuteScalar()
                 Catch ex As Exception
-                    objCommand.CommandText = "ALTER TABLE [tblRubrica] ALTER COLUMN [zipCode] TEXT(10)"
+                    objCommand.CommandText = "ALTER TABLE [tblRubrica] ADD COLUMN [zipCode] TEXT(10)"
                     objCommand.ExecuteNonQuery()
                 End Try
 
                 Try
-                    objCommand.CommandText = "SELECT TOP 1 * FROM [tblRubrica]"
+                    objCommand.CommandText = "SELECT [administration] FROM [tblRubrica]"
                     objResult = objCommand.ExecuteScalar()
 
                 Catch ex As Exception
@@ -131,8 +132,7 @@ Public Module Rubrica
                     objCommand = objConnection.CreateCommand()
                     objCommand.CommandText = "SELECT [workerAddress] FROM [tblRubrica]"
                     Dim n = objCommand.ExecuteNonQuery()
-
-
+                Catch ex As Exception
                     objCommand = objConnection.CreateCommand()
                     objCommand.CommandText = "ALTER TABLE [tblRubrica] ALTER COLUMN [city] TEXT(255)"
                     objCommand.ExecuteNonQuery()
@@ -141,13 +141,12 @@ Public Module Rubrica
                     objCommand = objConnection.CreateCommand()
                     objCommand.CommandText = "ALTER TABLE tblRubrica ADD COLUMN [workeraddress] TEXT(255)"
                     objCommand.ExecuteNonQuery()
-
-                Catch ex As Exception
-
                 End Try
 
 
-                objConnection.Close()
+                Finally
+                    objConnection.Close()
+                End Try
             End If
         Catch ex As Exception
             WriteToLogFile(ex)
