@@ -50,7 +50,9 @@ Imports System.Runtime.InteropServices
     ''' recursion copies the rest of the array.
     ''' </summary>
     Shared Function GetString(ByVal Array() As Byte) As String
-        If Array.Length = 1 Then
+        If Array.Length = 0 Then
+            GetString = ""
+        ElseIf Array.Length = 1 Then
             GetString = Array(0)
         Else
             Dim ArrayCopy(Array.Length - 2) As Byte
