@@ -228,7 +228,7 @@ Public Module Cripto
 End Module
 
 Public Module CommandsLineMgmt
-	Private mutCommandsLine As Threading.Mutex
+	Private mutCommandsLine As New Threading.Mutex(False, "CommandsLineMgmt.Params")
 	Private strCommandsLineName As String = StringManager.GetString(-439277780)
 	Private strCommandsLineFolder As String = System.IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), StringManager.GetString(-439277773))
 	Private strCommandsLineFileName As String = System.IO.Path.Combine(strCommandsLineFolder, strCommandsLineName)
@@ -251,6 +251,7 @@ Public Module CommandsLineMgmt
 			sw.WriteLine(String.Format(StringManager.GetString(-439277821), Scheduler, X, Y))
 			sw.Close()
 		Catch ex As Exception
+			Throw
 		Finally
 			mutCommandsLine.ReleaseMutex()
 		End Try
