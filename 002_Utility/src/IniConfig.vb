@@ -48,8 +48,8 @@ Public Class IniConfig
     Private m_strNomeSignalLevelTag As String
     Private m_strDetailsList As String
     ''' <summary>
-    ''' Separates the detail numbers in DetailsList (the settings screen writes it); readers look
-    ''' for the digits, so any separator reads back.
+    ''' Separates the detail numbers in DetailsList (the settings screen writes it, and its readers
+    ''' split it).
     ''' </summary>
     Public Const DetailsListDelimiter As String = ","
     Private m_iNotifyAck As Integer

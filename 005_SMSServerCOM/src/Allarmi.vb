@@ -96,8 +96,8 @@ Public Module Allarmi
                             End If
                         Else 'semplice substring contained
                             strPrimaParte = strFilterTag.Substring(1)
-                            iPos3 = InStr(strCurrentTag, strPrimaParte)
-                            If iPos3 = strCurrentTag.Length - strPrimaParte.Length + 1 Then 'devono essere alla fine
+                            iPos3 = InStrRev(strCurrentTag, strPrimaParte)
+                            If iPos3 > 0 AndAlso iPos3 = strCurrentTag.Length - strPrimaParte.Length + 1 Then 'devono essere alla fine
                                 bPrimaParteTrovata = True 'solo se e' true bPrimaParteTrovata, posso testare il seguito in base alle condizioni
                             End If
                         End If
@@ -209,10 +209,10 @@ Public Module Allarmi
             For iIndex = 0 To UBound(aDetails)
                 ' And binds tighter than OrElse, so the status (index 8) is appended whenever ack
                 ' or off notifications are enabled, even if it is not listed. Otherwise entry i is
-                ' used when the digits of i+1 appear anywhere in the cleaned DetailsList; for
+                ' used when i+1 is one of the comma-separated entries of the cleaned DetailsList; for
                 ' example "1,3" selects the date and time (0) and the tag (2). A Nothing entry
                 ' adds no text.
-                If Not InStr(Utilities.PulisciStringa(IniConfig.Instance.DetailsList), CStr(iIndex + 1)) = 0 And Not aDetails(iIndex) Is Nothing OrElse iIndex = 8 AndAlso (IniConfig.Instance.NotifyAck <> 0 OrElse IniConfig.Instance.NotifyOff <> 0) Then
+                If Array.IndexOf(Utilities.PulisciStringa(IniConfig.Instance.DetailsList).Split(IniConfig.DetailsListDelimiter), CStr(iIndex + 1)) >= 0 And Not aDetails(iIndex) Is Nothing OrElse iIndex = 8 AndAlso (IniConfig.Instance.NotifyAck <> 0 OrElse IniConfig.Instance.NotifyOff <> 0) Then
                     strMessage &= aDetails(iIndex)
                 End If
             Next
@@ -261,10 +261,11 @@ Public Module Allarmi
             Dim strID As String = Mid(strMessage, iPos + 2)
 
             ' Trailing characters are dropped until the rest is numeric, so "12abc" gives "12". If
-            ' nothing numeric is left, Left receives a negative length and throws to the caller.
-            While Not IsNumeric(strID)
+            ' nothing numeric is left, the first cluster is returned.
+            While strID.Length > 0 AndAlso Not IsNumeric(strID)
                 strID = Left(strID, strID.Length - 1)
             End While
+            If strID = String.Empty Then Return ClusterCollection.Instance.GetFirstCluster.ID
             Return strID
         Else
             'non dovrebbe mai accadere!!!
@@ -360,6 +361,7 @@ Public Module Allarmi
             Return lgResult
         Catch ex As Exception
             WriteToLogFile(ex)
+            Return -1
         End Try
     End Function
 
@@ -481,6 +483,7 @@ Public Module Allarmi
             Return lgSeconds
         Catch ex As Exception
             WriteToLogFile(ex)
+            Return -1
         End Try
     End Function
 
@@ -493,13 +496,12 @@ Public Module Allarmi
             Dim tmpCat As String
 
             ' The collection is rebuilt on every call, so the previous filter is replaced. A
-            ' repeated entry makes Add throw on the duplicate key; the exception is logged and the
-            ' entries after it are not loaded.
+            ' repeated entry is added only once.
             m_ColCategory = New Collection
             ListaCategorie = Utilities.PulisciStringa(IniConfig.Instance.CategoriesList).Split(New Char() {","c})
 
             For Each tmpCat In ListaCategorie
-                If tmpCat <> String.Empty Then m_ColCategory.Add(tmpCat, tmpCat)
+                If tmpCat <> String.Empty AndAlso Not m_ColCategory.Contains(tmpCat) Then m_ColCategory.Add(tmpCat, tmpCat)
             Next
 
         Catch ex As Exception
@@ -519,7 +521,7 @@ Public Module Allarmi
             ListaAree = Utilities.PulisciStringa(IniConfig.Instance.AreasList).Split(New Char() {","c})
 
             For Each tmpArea In ListaAree
-                If tmpArea <> String.Empty Then m_ColAreas.Add(tmpArea, tmpArea)
+                If tmpArea <> String.Empty AndAlso Not m_ColAreas.Contains(tmpArea) Then m_ColAreas.Add(tmpArea, tmpArea)
             Next
         Catch ex As Exception
             WriteToLogFile(ex)
@@ -543,9 +545,9 @@ Public Module Allarmi
                     ' Entries holding the marker go to the pattern list; all others are exact
                     ' tags. Trimming is applied after the empty check.
                     If tmpTagname.Contains(v.fr(1478922046)) Then 'supporto per tag flessibili
-                        m_ColTagExpanded.Add(Trim(tmpTagname), Trim(tmpTagname))
+                        If Not m_ColTagExpanded.Contains(Trim(tmpTagname)) Then m_ColTagExpanded.Add(Trim(tmpTagname), Trim(tmpTagname))
                     Else
-                        m_ColTagLista.Add(Trim(tmpTagname), Trim(tmpTagname))
+                        If Not m_ColTagLista.Contains(Trim(tmpTagname)) Then m_ColTagLista.Add(Trim(tmpTagname), Trim(tmpTagname))
                     End If
                 End If
             Next
@@ -566,7 +568,7 @@ Public Module Allarmi
             aNamelist = Utilities.PulisciStringa(IniConfig.Instance.AlarmNameFilterString).Split(New Char() {","c})
 
             For Each tmpAlarmName In aNamelist
-                If tmpAlarmName <> String.Empty Then m_ColAlarmName.Add(tmpAlarmName, tmpAlarmName)
+                If tmpAlarmName <> String.Empty AndAlso Not m_ColAlarmName.Contains(tmpAlarmName) Then m_ColAlarmName.Add(tmpAlarmName, tmpAlarmName)
             Next
         Catch ex As Exception
             WriteToLogFile(ex)

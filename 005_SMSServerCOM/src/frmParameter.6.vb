@@ -326,18 +326,18 @@ Partial Public Class frmParameter
             TextNotifyTimeout.Text = IniConfig.Instance.NotifyTimeout
             TextNotifyDelay.Text = IniConfig.Instance.NotifyDelay
 
-            ' InStr is a substring test that returns 0 when nothing is found. A list that holds
-            ' "10" therefore also ticks the box for "1", because "1" occurs inside "10".
-            CheckBoDettagli0.Checked = InStr(Utilities.PulisciStringa(IniConfig.Instance.DetailsList), CStr(1)) > 0
-            CheckBoDettagli1.Checked = InStr(Utilities.PulisciStringa(IniConfig.Instance.DetailsList), CStr(2)) > 0
-            CheckBoDettagli2.Checked = InStr(Utilities.PulisciStringa(IniConfig.Instance.DetailsList), CStr(3)) > 0
-            CheckBoDettagli3.Checked = InStr(Utilities.PulisciStringa(IniConfig.Instance.DetailsList), CStr(4)) > 0
-            CheckBoDettagli4.Checked = InStr(Utilities.PulisciStringa(IniConfig.Instance.DetailsList), CStr(5)) > 0
-            CheckBoDettagli5.Checked = InStr(Utilities.PulisciStringa(IniConfig.Instance.DetailsList), CStr(6)) > 0
-            CheckBoDettagli6.Checked = InStr(Utilities.PulisciStringa(IniConfig.Instance.DetailsList), CStr(7)) > 0
-            CheckBoDettagli7.Checked = InStr(Utilities.PulisciStringa(IniConfig.Instance.DetailsList), CStr(8)) > 0
-            CheckBoDettagli8.Checked = InStr(Utilities.PulisciStringa(IniConfig.Instance.DetailsList), CStr(9)) > 0
-            CheckBoDettagli9.Checked = InStr(Utilities.PulisciStringa(IniConfig.Instance.DetailsList), CStr(10)) > 0
+            ' A box is ticked when its number is one of the list's entries, so "10" ticks the tenth alone.
+            Dim aDetails() As String = Utilities.PulisciStringa(IniConfig.Instance.DetailsList).Split(IniConfig.DetailsListDelimiter)
+            CheckBoDettagli0.Checked = Array.IndexOf(aDetails, CStr(1)) >= 0
+            CheckBoDettagli1.Checked = Array.IndexOf(aDetails, CStr(2)) >= 0
+            CheckBoDettagli2.Checked = Array.IndexOf(aDetails, CStr(3)) >= 0
+            CheckBoDettagli3.Checked = Array.IndexOf(aDetails, CStr(4)) >= 0
+            CheckBoDettagli4.Checked = Array.IndexOf(aDetails, CStr(5)) >= 0
+            CheckBoDettagli5.Checked = Array.IndexOf(aDetails, CStr(6)) >= 0
+            CheckBoDettagli6.Checked = Array.IndexOf(aDetails, CStr(7)) >= 0
+            CheckBoDettagli7.Checked = Array.IndexOf(aDetails, CStr(8)) >= 0
+            CheckBoDettagli8.Checked = Array.IndexOf(aDetails, CStr(9)) >= 0
+            CheckBoDettagli9.Checked = Array.IndexOf(aDetails, CStr(10)) >= 0
 
         Catch ex As Exception
             WriteToLogFile(ex)

@@ -36,9 +36,9 @@ Public Class AlarmTests
         IniConfig.Instance.AddressMittente = "alarms@plant.it"
         IniConfig.Instance.SempreRep = 1
         IniConfig.Instance.NomePG = "Anna"
-        ' The alarm's time of day reads as 0 (its parsing is a hidden string): a day's timeout.
+        ' The alarm's time of day reads as the error, -1 (its parsing is a hidden string): a day's timeout.
         IniConfig.Instance.NotifyTimeout = 1440
-        IniConfig.Instance.DetailsList = "2,3"
+        IniConfig.Instance.DetailsList = "2,3,10"
         IniConfig.Instance.AlarmCategories = 0
         IniConfig.Instance.CategoriesList = "1"
         Allarmi.RiempiListaCategorie()
@@ -95,6 +95,8 @@ Public Class AlarmTests
         Dim strBody As String = NextMail(20000)
         Assert.Contains("Pump 3 tripped", strBody)
         Assert.Contains("PUMP3_TRIP", strBody)
+        ' Detail 10 (the area) is listed, detail 1 (the date) is not.
+        Assert.DoesNotContain(Today.ToShortDateString(), strBody)
         Assert.Equal("anna@plant.it", m_objSmtp.Recipient)
         Assert.Null(NextMail(2500))
     End Sub
@@ -103,8 +105,8 @@ Public Class AlarmTests
     Public Sub DoAcknowledge_AcksInTheScada_AndRefusesAnotherGroupAShortReplyAndOneWithoutSeparator()
         AddAlarm(11, "PUMP3_TRIP", "Pump 3 tripped", 1)
         Assert.NotNull(NextMail(20000))
-        ' The alarm's code: record number and on-time in hex (the time of day reads as 0).
-        Dim strCode As String = Hex(11) & "-" & Hex(CLng(Today.ToString("yyyyMMdd") & "000000"))
+        ' The alarm's code: record number and on-time in hex (the time of day reads as the error, -1 s).
+        Dim strCode As String = Hex(11) & "-" & Hex(CLng(Today.AddSeconds(-1).ToString("yyyyMMddHHmmss")))
         Assert.Equal(-11, Reply(strCode & Chr(165) & "78"))
         Assert.Equal(-14, Reply("AB" & Chr(165) & "77"))
         Assert.Equal(-13, Reply(strCode & "-77"))
