@@ -21,8 +21,9 @@ Public Class ClusterCollection
                 ' Init runs inside the lock, so only one thread loads the clusters from the
                 ' database.
                 If s_oSingleton Is Nothing Then
-                    s_oSingleton = New ClusterCollection()
-                    s_oSingleton.Init()
+                    Dim oNew As New ClusterCollection()
+                    oNew.Init()
+                    s_oSingleton = oNew
                 End If
             End SyncLock
 
@@ -150,9 +151,14 @@ Public Class ClusterCollection
     Public Sub CheckAlarms()
         Dim objCluster As Cluster
 
-        For Each objCluster In Me.m_dCluster.Values
-            objCluster.CheckAlarms()
-        Next
+        Me.m_mtxSynchronize.WaitOne()
+        Try
+            For Each objCluster In Me.m_dCluster.Values
+                objCluster.CheckAlarms()
+            Next
+        Finally
+            Me.m_mtxSynchronize.ReleaseMutex()
+        End Try
     End Sub
 
 
@@ -164,22 +170,27 @@ Public Class ClusterCollection
 
         strTag = String.Empty
         strTagRSSI = String.Empty
-        For Each pObjCluster In Me.m_dCluster.Values()
-            ' From API version 7 on, tags are qualified by the cluster name, for example "Plant1"
-            ' & "." & the error tag. Older versions write the same unqualified tag for every
-            ' cluster.
-            If SMSServer.CtApiVersion >= 7 Then
-                strTag = pObjCluster.Name & "." & Utility.IniConfig.Instance.NomeErrorTag
-                strTagRSSI = pObjCluster.Name & "." & Utility.IniConfig.Instance.NomeSignalLevelTag
-            Else
-                strTag = Utility.IniConfig.Instance.NomeErrorTag
-                strTagRSSI = Utility.IniConfig.Instance.NomeSignalLevelTag
-            End If
+        Me.m_mtxSynchronize.WaitOne()
+        Try
+            For Each pObjCluster In Me.m_dCluster.Values()
+                ' From API version 7 on, tags are qualified by the cluster name, for example "Plant1"
+                ' & "." & the error tag. Older versions write the same unqualified tag for every
+                ' cluster.
+                If SMSServer.CtApiVersion >= 7 Then
+                    strTag = pObjCluster.Name & "." & Utility.IniConfig.Instance.NomeErrorTag
+                    strTagRSSI = pObjCluster.Name & "." & Utility.IniConfig.Instance.NomeSignalLevelTag
+                Else
+                    strTag = Utility.IniConfig.Instance.NomeErrorTag
+                    strTagRSSI = Utility.IniConfig.Instance.NomeSignalLevelTag
+                End If
 
-            pObjCluster.TagWrite(strTag, strStatus)
-            ' A connection event also resets the signal level to 0 on every cluster.
-            pObjCluster.TagWrite(strTagRSSI, 0)
-        Next
+                pObjCluster.TagWrite(strTag, strStatus)
+                ' A connection event also resets the signal level to 0 on every cluster.
+                pObjCluster.TagWrite(strTagRSSI, 0)
+            Next
+        Finally
+            Me.m_mtxSynchronize.ReleaseMutex()
+        End Try
     End Sub
 
     Public Sub UpdateCluster(ByVal strID As String, ByVal strName As String, ByVal boolRedundancy As Boolean, _
@@ -193,6 +204,10 @@ Public Class ClusterCollection
             ' Only clusters that are already loaded are updated. An unknown ID is ignored and no
             ' cluster is added.
             If Me.m_dCluster.ContainsKey(strID) Then
+                Me.m_dCluster(strID).RedundancyEnabled = boolRedundancy
+                Me.m_dCluster(strID).ConnectToActiveServer = boolConnectActive
+                Me.m_dCluster(strID).SendOnlyFromActiveServer = boolSendFromActive
+
                 If Me.m_dCluster(strID).Name <> strName Then
                     Me.m_dCluster(strID).SetName(strName)
                     boolServerChanged = True
@@ -228,26 +243,36 @@ Public Class ClusterCollection
     Public Sub NotifySignalLevel(ByVal strLevel As String)
         Dim pObjCluster As Cluster
 
-        For Each pObjCluster In Me.m_dCluster.Values()
-            If SMSServer.CtApiVersion >= 7 Then
-                pObjCluster.TagWrite(pObjCluster.Name & "." & Utility.IniConfig.Instance.NomeSignalLevelTag, strLevel)
-            Else
-                pObjCluster.TagWrite(Utility.IniConfig.Instance.NomeSignalLevelTag, strLevel)
-            End If
+        Me.m_mtxSynchronize.WaitOne()
+        Try
+            For Each pObjCluster In Me.m_dCluster.Values()
+                If SMSServer.CtApiVersion >= 7 Then
+                    pObjCluster.TagWrite(pObjCluster.Name & "." & Utility.IniConfig.Instance.NomeSignalLevelTag, strLevel)
+                Else
+                    pObjCluster.TagWrite(Utility.IniConfig.Instance.NomeSignalLevelTag, strLevel)
+                End If
 
-        Next
+            Next
+        Finally
+            Me.m_mtxSynchronize.ReleaseMutex()
+        End Try
     End Sub
 
     Public Sub NotifySMSVitality()
         Dim pObjCluster As Cluster
 
-        For Each pObjCluster In Me.m_dCluster.Values()
-            If SMSServer.CtApiVersion >= 7 Then
-                pObjCluster.TagWrite(pObjCluster.Name & "." & Utility.IniConfig.Instance.NomeSMSWatchDogTag, "WatchDog:Ok")
-            Else
-                pObjCluster.TagWrite(Utility.IniConfig.Instance.NomeSMSWatchDogTag, "WatchDog:Ok")
-            End If
-        Next
+        Me.m_mtxSynchronize.WaitOne()
+        Try
+            For Each pObjCluster In Me.m_dCluster.Values()
+                If SMSServer.CtApiVersion >= 7 Then
+                    pObjCluster.TagWrite(pObjCluster.Name & "." & Utility.IniConfig.Instance.NomeSMSWatchDogTag, "WatchDog:Ok")
+                Else
+                    pObjCluster.TagWrite(Utility.IniConfig.Instance.NomeSMSWatchDogTag, "WatchDog:Ok")
+                End If
+            Next
+        Finally
+            Me.m_mtxSynchronize.ReleaseMutex()
+        End Try
     End Sub
 
     Private Sub OnNotifyAlarm(ByVal sender As Object, ByVal e As AlarmEventArgs)
@@ -269,11 +294,11 @@ Public Class ClusterCollection
         ' Init holds this mutex while each AddCluster call below takes it again on the same
         ' thread. A Mutex allows this because its owner can acquire it again, and every WaitOne is
         ' matched by one ReleaseMutex.
+        Dim objConnection As New OleDbConnection()
+        Dim objReader As OleDbDataReader = Nothing
         Me.m_mtxSynchronize.WaitOne()
         Try
-            Dim objConnection As New OleDbConnection()
             Dim objCommand As OleDbCommand
-            Dim objReader As OleDbDataReader
             Dim objPrimaryServer As Server
             Dim objStandByServer As Server
             Dim byteData() As Byte
@@ -331,6 +356,8 @@ Public Class ClusterCollection
             Throw ex
         Finally
             Me.m_mtxSynchronize.ReleaseMutex()
+            If objReader IsNot Nothing Then objReader.Close()
+            objConnection.Close()
         End Try
     End Sub
 #End Region
