@@ -125,7 +125,7 @@ Public Class CtApi
 
     'int DLLEXPORT WINAPI ctListDelete(HCTTAG hTag);
 
-    Declare Function ctListDelete Lib "CtApi.dll" (ByVal hTag As Object) As Integer
+    Declare Function ctListDelete Lib "CtApi.dll" (ByVal hTag As Integer) As Integer
 
     'int DLLEXPORT WINAPI ctListRead(HCTLIST hList, LPOVERLAPPED pctOverlapped);
 
@@ -250,7 +250,7 @@ Public Class CtApi
         ' fillDictionary is reached only for names not yet cached, so its AlarmDictionary.Add
         ' cannot hit an existing key from this path.
         If Not AlarmDictionary.ContainsKey(alarmName) Then
-            Dim hAlarmList As Integer = ctFindFirst(citectHnd, "Alarm", "Name = '" & alarmName, hAlarm, 0)
+            Dim hAlarmList As Integer = ctFindFirst(citectHnd, "Alarm", "Name = '" & alarmName & "'", hAlarm, 0)
             fillDictionary(alarmName, hAlarm)
             ' The search is closed only after fillDictionary, because the fill reads
             ' properties through hAlarm, which comes from this search.
