@@ -19,6 +19,8 @@ Public Class FrmCreatePerson
     End Property
 
     Private Sub BtnCreatePerson_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnCreatePerson.Click
+        Dim oConn As OleDbConnection = Nothing
+        Dim oRemoved As SchedulerLib.People.Person = Nothing
         Try
             If TBName.Text = String.Empty Then
                 MsgBox(ResourceManagerContainer.Instance.Resourcer.GetString("msgNameNotNull"), MsgBoxStyle.Critical, ResourceManagerContainer.Instance.Resourcer.GetString("msgError"))
@@ -63,7 +65,6 @@ Public Class FrmCreatePerson
                 End If
             End If
 
-            Dim oConn As OleDbConnection
             oConn = New OleDbConnection
             oConn.ConnectionString = IniConfig.Instance.ConnectionRubrica
             oConn.Open()
@@ -100,6 +101,7 @@ Public Class FrmCreatePerson
             ' saving. Without this removal, the Add below would meet a name that is already there
             ' during an edit.
             If SchedulerLib.People.Instance.Persone.ContainsKey(p.Name) Then
+                oRemoved = SchedulerLib.People.Instance.Persone(TBName.Text)
                 SchedulerLib.People.Instance.Persone.Remove(TBName.Text)
             End If
             If g.Name <> Nothing Then
@@ -192,7 +194,14 @@ Public Class FrmCreatePerson
         Catch ex As Exception
             ' Any failure, including one from the database, is only logged. The dialog stays open
             ' and DialogResult is not set to OK.
+            If oRemoved.Name IsNot Nothing AndAlso Not SchedulerLib.People.Instance.Persone.ContainsKey(TBName.Text) Then
+                SchedulerLib.People.Instance.Persone.Add(TBName.Text, oRemoved)
+            End If
             WriteToLogFile(ex)
+        Finally
+            If oConn IsNot Nothing Then
+                oConn.Close()
+            End If
         End Try
     End Sub
 
@@ -292,6 +301,10 @@ Public Class FrmCreatePerson
 
         Catch ex As Exception
             WriteToLogFile(ex)
+        Finally
+            If c IsNot Nothing Then
+                c.Close()
+            End If
         End Try
     End Sub
 

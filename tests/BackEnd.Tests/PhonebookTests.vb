@@ -164,6 +164,25 @@ Public Class PhonebookTests
         Assert.Equal({"+39555", "1;3", "2"}, {objStored.Phone, objStored.CategoryToString(), objStored.AreasToString()})
     End Sub
 
+    ' A repeated category makes the save fail: the dialog stays open, and the contact stays listed.
+    <Fact>
+    Public Sub EditContact_WithARepeatedCategory_FailsAndKeepsTheContact()
+        Using objRubrica As New SMSServerCOM.frmRubrica()
+            objRubrica.Show()
+            Dim objList As ListView = Find(objRubrica, "ListViewContatti")
+            objList.FocusedItem = objList.Items("Alice")
+            OnDialogs(New Queue(Of Action(Of Form))({
+                Sub(objDialog)
+                    Find(objDialog, "CheckBoxNotifyAllCategories").Checked = False
+                    Find(objDialog, "TBNotifyCategories").Text = "1,1"
+                    Find(objDialog, "BtnCreatePerson").PerformClick()
+                End Sub,
+                Sub(objDialog) Find(objDialog, "Button2").PerformClick()}))
+            Find(objRubrica, "tsbEditContact").PerformClick()
+        End Using
+        Assert.True(People.Instance.Persone.ContainsKey("Alice"))
+    End Sub
+
     <Fact>
     Public Sub AddContact_WithANameInUse_IsRefusedAndNothingIsStored()
         Dim strCaption As String = Nothing
