@@ -231,21 +231,20 @@ Partial Public Class FrmScheduler
 
     ''' <summary>
     ''' The timestamp is taken on the calling thread, so it records the call time rather than when
-    ''' the worker runs. It uses a 24-hour clock, day first.
+    ''' the text is appended. It uses a 24-hour clock, day first.
     ''' </summary>
     Public Sub DoVerbose(ByVal strText As String)
         Dim dtNow As Date = Now
-        Dim bw As New BackgroundWorker()
-        AddHandler bw.DoWork, AddressOf bw_DoVerbose
         Dim l As New List(Of String)
         l.Add(dtNow.ToString("dd/MM/yyyy HH:mm:ss"))
         l.Add(strText)
-        bw.RunWorkerAsync(l)
+        If Not Me.IsHandleCreated Then Return
+        Me.BeginInvoke(New DoWorkEventHandler(AddressOf bw_DoVerbose), Me, New DoWorkEventArgs(l))
     End Sub
 
     ''' <summary>
-    ''' The list holds the timestamp at index 0 and the text at index 1. Errors are written to the
-    ''' log file instead of being thrown from the worker.
+    ''' The list holds the timestamp at index 0 and the text at index 1. It runs on the UI thread.
+    ''' Errors are written to the log file instead of being thrown.
     ''' </summary>
     Private Sub bw_DoVerbose(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs)
         Dim d As List(Of String) = CType(e.Argument, List(Of String))
