@@ -124,12 +124,11 @@ Public Class Notifier
 
     Public Shared Sub AcknowledgedAlarm(ByVal Alarm As PastAlarm, ByVal Notify As Boolean, ByVal Remove As Boolean)
         Dim sKey As String = String.Empty
-        ' A VB array bound is the last index, so this holds Count + 1 slots: room for every
-        ' queued SMS plus one.
-        Dim sKeysToBeRemove(s_sSMSMessages.Count) As String
-
         Dim iIndex As Integer = 0
         SyncLock ObjLock
+            ' A VB array bound is the last index, so this holds Count + 1 slots: room for every
+            ' queued SMS plus one.
+            Dim sKeysToBeRemove(s_sSMSMessages.Count) As String
             For Each smsMSG As SMSAlarmInfo In s_sSMSMessages.Values
                 If (smsMSG.AlarmID = Alarm.ID) Then
                     sKey = smsMSG.Key
@@ -160,10 +159,10 @@ Public Class Notifier
 
     Public Shared Sub DeactivatedAlarm(ByVal Alarm As PastAlarm, ByVal Notify As Boolean, ByVal Remove As Boolean)
         Dim sKey As String = String.Empty
-        Dim sKeysToBeRemove(s_sSMSMessages.Count) As String
 
         Dim iIndex As Integer = 0
         SyncLock ObjLock
+            Dim sKeysToBeRemove(s_sSMSMessages.Count) As String
             For Each smsMSG As SMSAlarmInfo In s_sSMSMessages.Values
                 If (smsMSG.AlarmID = Alarm.ID) Then
                     sKey = smsMSG.Key
