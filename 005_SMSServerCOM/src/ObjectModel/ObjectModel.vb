@@ -110,6 +110,8 @@ Partial Public Class COMDevice
                                             Return getLocalizedString("Statuses.Connected")
                                         Case SMSLib.clsCommon.STATES.MODEM_DISPLAY_NAMES
                                             Return getLocalizedString("Statuses.Connecting") '"Connecting"
+                                        Case Else
+                                            Return "Unrecognized"
                                     End Select
                             End Select
                         Case SMSLib.SMSComPort.ComPortState.Closing
