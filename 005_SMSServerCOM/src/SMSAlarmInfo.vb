@@ -66,7 +66,9 @@ Option Explicit On
             Else
                 Dim p As Object = mstrText.IndexOf(" -Retry:")
                 If p > 0 Then
-                    Return Left(mstrText, CInt(p)) & vbTab & " -Retry:" & mintRetry.ToString & vbTab & Right(mstrText, CInt(mstrText.Length - p))
+                    Dim q As Integer = mstrText.IndexOf(vbTab, CInt(p) + " -Retry:".Length)
+                    If q < 0 Then q = mstrText.Length
+                    Return Left(mstrText, CInt(p)) & vbTab & " -Retry:" & mintRetry.ToString & Mid(mstrText, q + 1)
                 Else
                     Return mstrText & vbTab & " -Retry:" & mintRetry.ToString
                 End If
