@@ -644,7 +644,9 @@ Imports Utility
                                            v.fr(1478939836) & sms.Message &
                                            v.fr(1478939826) & sms.Number, New StackTrace().GetFrame(0).GetMethod.Name, MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.ErrorLog)
 
+                            mblnPortInitialized = False
                             Notifier.SMSRetryIncrement(sms.Key)
+                            RestoreMesssage(sms)
                             RaiseEvent PromptInvalid(Me)
 
                             Exit Sub
@@ -707,6 +709,7 @@ Imports Utility
                                                           v.fr(1478918762) & sms.Message &
                                                           v.fr(1478939924) & Utility.ResourceManagerContainer.Instance.Resourcer.GetString(v.fr(1478939947)) & sms.Name, New StackTrace().GetFrame(0).GetMethod.Name, MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.ErrorLog)
                         Notifier.SMSRetryIncrement(sms.Key)
+                        RestoreMesssage(sms)
                         RaiseEvent PromptInvalid(Me)
                         Exit Sub
                     Else
@@ -891,9 +894,13 @@ Imports Utility
 
                 x = InStr(asd, v.fr(1478939257)) 'If signal present show it
                 ' Takes three characters starting four after the v.fr(1478939257) match. A match
-                ' at position 10 gives characters 14 to 16, trimmed. With no match InStr gives 0,
-                ' and characters 4 to 6 of the reply are taken.
-                mstrLivelloSegnale = Trim(Mid(asd, x + 4, 3))
+                ' at position 10 gives characters 14 to 16, trimmed. With no match the level
+                ' becomes empty.
+                If x > 0 Then
+                    mstrLivelloSegnale = Trim(Mid(asd, x + 4, 3))
+                Else
+                    mstrLivelloSegnale = String.Empty
+                End If
             Else
                 mstrLivelloSegnale = String.Empty
             End If
@@ -961,8 +968,8 @@ Imports Utility
                 Else
                     WriteToLogFile(v.fr(1478940557) & Utility.ResourceManagerContainer.Instance.Resourcer.GetString(v.fr(1478939341)), New StackTrace().GetFrame(0).GetMethod.Name, MethodBase.GetCurrentMethod().DeclaringType.Name, LogType.ErrorLog)
                     strBuffer = UCase(strBuffer)
-                    mstrMarcaCell = UCase(strGSN)
                     If strGSN = String.Empty Then strGSN = v.fr(1478939193)
+                    mstrMarcaCell = UCase(strGSN)
                     x = 0
                 End If
 
@@ -1087,7 +1094,7 @@ Imports Utility
                                     System.Threading.Thread.Sleep(150)
                                     aa0 = aa0 + mCOMPort.ReadLine()
                                     x = x + 1
-                                Loop Until InStr(aa0, ksearch) > 0 Or x > cintMaxRetry Or InStr(strResp, v.fr(1478941103)) > 0
+                                Loop Until InStr(aa0, ksearch) > 0 Or x > cintMaxRetry Or InStr(aa0, v.fr(1478941103)) > 0
                                 If Utility.IniConfig.Instance.m_bDebugComm Then RaiseEvent DoVerbose(Me, v.fr(1478939396) & CStr(n))
                                 aa0 = String.Empty
                                 WriteToLogFile(v.fr(1478940557) & Utility.ResourceManagerContainer.Instance.Resourcer.GetString(v.fr(1478939413)) &
