@@ -146,7 +146,7 @@ Public Class TaskCycle
                 strMsg = strMsg.Replace("?", String.Empty)
                 strMsg = strMsg.Replace("°", String.Empty)
             End If
-            strCode = Trim(Left(strMsg, strMsg.LastIndexOf(Chr(165))))
+            strCode = Trim(Left(strMsg, If(strMsg.Contains(Chr(165)), strMsg.LastIndexOf(Chr(165)), strMsg.Length)))
             If strCode.Contains(Chr(165)) Then
                 strCode = Trim(Right(strCode, strCode.Length - strCode.LastIndexOf(Chr(165)) - 1))
             End If
