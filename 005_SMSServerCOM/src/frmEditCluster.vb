@@ -35,22 +35,20 @@ Public Class frmEditCluster
     Private Sub VerifyDataBeforeAddOrUpdate(ByVal editMode As Boolean)
         Dim CurCluster As Cluster
         Try
-            ' The duplicate-name check runs only when adding. EditMode skips it, so an edited
-            ' cluster can keep its own name.
-            If Not editMode Then
-                For Each CurCluster In ClusterCollection.Instance.Clusters
-                    If CurCluster.Name = Me.TextBoxClusterName.Text Then
-                        ' Tag is declared as Object, so this call is late bound and resolved at
-                        ' run time. A matching name is rejected only when AddClusterNames returns
-                        ' False.
-                        If Me.Tag.AddClusterNames(Me.TextBoxClusterName.Text) = False Then
-                            MsgBox(ResourceManagerContainer.Instance.Resourcer.GetString("msgClusterNameExists"), MsgBoxStyle.Critical, ResourceManagerContainer.Instance.Resourcer.GetString("CAPTION_WARNING"))
-                            Me.FormResult = StoreResult.NoSuccess
-                            Exit Sub
-                        End If
+            ' The duplicate-name check runs in both modes. In EditMode the cluster being edited
+            ' (the one with its ID) is skipped, so an edited cluster can keep its own name.
+            For Each CurCluster In ClusterCollection.Instance.Clusters
+                If CurCluster.Name = Me.TextBoxClusterName.Text AndAlso Not (editMode AndAlso CurCluster.ID = objCurrentCluster.ID) Then
+                    ' Tag is declared as Object, so this call is late bound and resolved at
+                    ' run time. A matching name is rejected only when AddClusterNames returns
+                    ' False.
+                    If Me.Tag.AddClusterNames(Me.TextBoxClusterName.Text) = False Then
+                        MsgBox(ResourceManagerContainer.Instance.Resourcer.GetString("msgClusterNameExists"), MsgBoxStyle.Critical, ResourceManagerContainer.Instance.Resourcer.GetString("CAPTION_WARNING"))
+                        Me.FormResult = StoreResult.NoSuccess
+                        Exit Sub
                     End If
-                Next
-            End If
+                End If
+            Next
 
             If Me.CheckEnableRedundancy.Checked Then
                 If Me.CheckPrimaryLocal.Checked And Me.CheckStandbyLocal.Checked Then

@@ -152,4 +152,38 @@ Public Class ParameterTests
             Assert.Equal("1.2.3.4", StoredAddress("Nome", "Plant7"))
         End Using
     End Sub
+
+    ' The cluster dialog's edit may keep the cluster's own name, not take another cluster's.
+    <Fact>
+    Public Sub EditCluster_ToTheNameOfAnotherCluster_IsRefused()
+        Using objScreen As frmParameter = OpenScreen(), objEdit As New frmEditCluster()
+            ClusterCollection.Instance.AddCluster(New Cluster("Plant8", "8"))
+            Try
+                objEdit.Tag = objScreen
+                objEdit.EditMode = True
+                objEdit.objCurrentCluster = New Cluster("Plant9", "9")
+                Find(objEdit, "TextBoxClusterName").Text = "Plant8"
+                For i As Integer = 1 To 4
+                    Find(objEdit, "IPPrimary" & i).Text = CStr(i)
+                Next
+                Find(objEdit, "txtPrimaryUsername").Text = "user"
+                Find(objEdit, "txtPrimaryPassword").Text = "secret"
+                objEdit.Show()
+                Dim strMessage As String = Nothing
+                OnNextDialog(Sub(objBox)
+                                 strMessage = objBox.Text
+                                 objBox.Close()
+                             End Sub)
+                Find(objEdit, "ButtonOK").PerformClick()
+                Assert.Equal(ResourceManagerContainer.Instance.Resourcer.GetString("CAPTION_WARNING"), strMessage)
+                Assert.Equal(frmEditCluster.StoreResult.NoSuccess, objEdit.FormResult)
+                ' Its own name passes, also on a copy of it (an edit not yet applied).
+                objEdit.objCurrentCluster = New Cluster("Plant8", "8")
+                Find(objEdit, "ButtonOK").PerformClick()
+                Assert.Equal(frmEditCluster.StoreResult.Success, objEdit.FormResult)
+            Finally
+                ClusterCollection.Instance.RemoveCluster("8")
+            End Try
+        End Using
+    End Sub
 End Class
