@@ -265,7 +265,7 @@ Public Class frmMessageLog
         ' Opens the Aggiornamento.html topic of the help file with hh.exe and returns without
         ' waiting for it.
         Shell( _
-            Environment.GetEnvironmentVariable("windir") + "\hh.exe" + " " + Application.StartupPath + "\Help\" + SMSServer.HelpFileName + "::/Aggiornamento.html", AppWinStyle.NormalFocus, False, -1)
+            Environment.GetEnvironmentVariable("windir") + "\hh.exe" + " """ + Application.StartupPath + "\Help\" + SMSServer.HelpFileName + "::/Aggiornamento.html""", AppWinStyle.NormalFocus, False, -1)
     End Sub
 
     ''' <summary>
