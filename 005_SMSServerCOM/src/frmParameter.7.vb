@@ -187,6 +187,7 @@ Partial Public Class frmParameter
                     Me.btnStore_Click(Nothing, Nothing)
                 Else
                     Me.modifyMode = False
+                    Me.ChangePropertyOfTextBoxController(False)
                     Me.btnInsertModify.Enabled = False
                     Me.btnStore.Enabled = False
                     Me.btnGroupList.Enabled = True
@@ -244,6 +245,8 @@ Partial Public Class frmParameter
             ' Errors are logged only. No message is shown, and the list is left as it was before
             ' the failing step.
             Utility.Module_Log.WriteToLogFile(ex)
+        Finally
+            tempFrmEdit.Dispose()
         End Try
     End Sub
 
@@ -324,6 +327,8 @@ Partial Public Class frmParameter
                             serverArr = New String() {tempFrmEdit.txtStandByServerIP4.Text, ".", tempFrmEdit.txtStandByServerIP3.Text, ".", tempFrmEdit.txtStandByServerIP2.Text, ".", tempFrmEdit.txtStandByServerIP1.Text}
                             serverAdd = New Server(String.Concat(serverArr), tempFrmEdit.txtStandByServerUsername.Text, tempFrmEdit.txtStandByServerPassword.Text)
                             currentCluster.SetServer(serverAdd, False)
+                        Else
+                            currentCluster.SetServer(Nothing, False)
                         End If
                     Else
                         currentCluster.SetName(tempFrmEdit.txtClusterName.Text)
@@ -355,6 +360,8 @@ Partial Public Class frmParameter
             End If
         Catch ex As Exception
             Utility.Module_Log.WriteToLogFile(ex)
+        Finally
+            tempFrmEdit.Dispose()
         End Try
     End Sub
     Private Sub lstClusters_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
