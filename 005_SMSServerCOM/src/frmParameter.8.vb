@@ -304,9 +304,9 @@ Partial Public Class frmParameter
     ''' <param name="e">EventArgs'</param>
     Private Sub cbBroadcastTollFree_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
 
-        ' The textbox is enabled while the checkbox is unchecked, the opposite of the status pair
+        ' The textbox is enabled while the checkbox is checked, like the status pair
         ' below.
-        Me.txtTollFreeBroadcast.Enabled = Not Me.cbBroadcastTollFree.Checked
+        Me.txtTollFreeBroadcast.Enabled = Me.cbBroadcastTollFree.Checked
         Me.ShowPage(PageModified.Messages)
 
     End Sub
