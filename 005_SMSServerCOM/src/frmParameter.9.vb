@@ -65,6 +65,7 @@ Partial Public Class frmParameter
 
                     If Not checkValidChars(txtMailServer1.Text) Or Not checkValidChars(txtPort1.Text) Or Not checkValidChars(txtSMTPUser.Text) Or Not checkValidChars(txtSMTPPwd.Text) Or Not checkValidChars(txtMailServer2.Text) Or Not checkValidChars(txtPort2.Text) Or Not checkValidChars(txtMailUser.Text) Or Not checkValidChars(txtMailPwd.Text) Then
                         MsgBox(ResourceManagerContainer.Instance.Resourcer.GetString("str107"), MsgBoxStyle.Critical, ResourceManagerContainer.Instance.Resourcer.GetString("str35"))
+                        ValidazioneMailReplayTo = False
                     End If
                 End If
 
@@ -150,9 +151,9 @@ Partial Public Class frmParameter
 
             ' The port is checked only when IniConfig.Instance.Email is above zero.
             If IniConfig.Instance.Email > 0 Then
-                ' The pattern matches a single digit anywhere, so "25" and "a5" pass while an
-                ' empty box or "abc" fail.
-                If Not Regex.IsMatch(txtSmtpPort.Text, "\d") Then
+                ' The pattern requires digits only, so "25" passes while an empty box, "a5" or
+                ' "abc" fail.
+                If Not Regex.IsMatch(txtSmtpPort.Text, "^\d+$") Then
                     MsgBox(ResourceManagerContainer.Instance.Resourcer.GetString("str238") + vbLf + ResourceManagerContainer.Instance.Resourcer.GetString("str34") + " " + ResourceManagerContainer.Instance.Resourcer.GetString("str210") + vbLf + ResourceManagerContainer.Instance.Resourcer.GetString("str37") + " ", MsgBoxStyle.Critical, ResourceManagerContainer.Instance.Resourcer.GetString("str35"))
                     ValidazioneAttachments = False
                 End If
@@ -279,7 +280,7 @@ Partial Public Class frmParameter
                 ' This runs on the same open connection as the INSERT. If it returns no value,
                 ' CInt throws, the error is only logged, and the clusters after this one are not
                 ' inserted.
-                myCommand.CommandText = "SELECT SCOPE_IDENTITY() AS LastID"
+                myCommand.CommandText = "SELECT @@IDENTITY AS LastID"
                 res = CInt(myCommand.ExecuteScalar())
                 For Each itemClusterList As ListViewItem In lstCluster.Items
                     ' Items are matched by display text, so every item with this name gets the new
