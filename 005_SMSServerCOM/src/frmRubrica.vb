@@ -80,6 +80,7 @@ Public Class frmRubrica
 
 
     Private Sub DragImage(sender As Object, e As System.Windows.Forms.DragEventArgs) Handles TreeView1.DragDrop
+        Dim conn As New OleDbConnection
         Try
             Dim objNode As TreeNode
             If (e.Data.GetDataPresent("System.Windows.Forms.ListViewItem", False)) Then
@@ -94,7 +95,6 @@ Public Class frmRubrica
                 ' A drop on empty tree space does nothing.
                 If objNode Is Nothing Then Exit Try
 
-                Dim conn As New OleDbConnection
                 conn.ConnectionString = IniConfig.Instance.ConnectionRubrica
                 conn.Open()
                 Dim objPerson As Person
@@ -156,6 +156,8 @@ Public Class frmRubrica
             End If
         Catch ex As Exception
             Call WriteToLogFile(ex)
+        Finally
+            conn.Close()
         End Try
 
     End Sub
@@ -718,16 +720,18 @@ Public Class frmRubrica
             End If
         Catch ex As Exception
             Call WriteToLogFile(ex)
+        Finally
+            conn.Close()
         End Try
     End Sub
 
 
     Private Sub Remove_Group_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsbDeleteGroup.Click
         Dim objGroup As Group
+        Dim conn As New OleDbConnection
 
         Try
             Dim objPerson As Person = Nothing
-            Dim conn As New OleDbConnection
             Dim tmp As String
 
             conn.ConnectionString = IniConfig.Instance.ConnectionRubrica
@@ -754,6 +758,8 @@ Public Class frmRubrica
 
         Catch ex As Exception
             Call WriteToLogFile(ex)
+        Finally
+            conn.Close()
         End Try
 
 
