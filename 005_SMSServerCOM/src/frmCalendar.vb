@@ -244,7 +244,7 @@ Public Class frmCalendar
         End If
     End Sub
     Private Sub StripButtonHelp_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles StripButtonHelp.Click
-        Shell(Environment.GetEnvironmentVariable("windir") + "\hh.exe " + SMSServer.StartUpPath + "\" + SMSServer.HelpFileName + "", AppWinStyle.NormalFocus, False)
+        Shell(Environment.GetEnvironmentVariable("windir") + "\hh.exe """ + SMSServer.StartUpPath + "\" + SMSServer.HelpFileName + """", AppWinStyle.NormalFocus, False)
     End Sub
 
     Private Sub DisableCommands()

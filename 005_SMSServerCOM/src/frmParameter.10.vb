@@ -176,7 +176,7 @@ Partial Public Class frmParameter
     Private Sub CmdApriHelp_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsbHelp.Click
         ' The topic resource is appended straight to the help file name, so it must carry its own
         ' separator.
-        Shell(System.Environment.GetEnvironmentVariable("windir") & "\hh.exe " & Application.StartupPath & "\" & SMSServer.HelpFileName & My.Resources.HELP_PARAMETER_TOPIC, AppWinStyle.NormalFocus)
+        Shell(System.Environment.GetEnvironmentVariable("windir") & "\hh.exe """ & Application.StartupPath & "\" & SMSServer.HelpFileName & My.Resources.HELP_PARAMETER_TOPIC & """", AppWinStyle.NormalFocus)
     End Sub
     Private Sub cmbPathCodici_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
         SetPageModified(PageModified.Messages)

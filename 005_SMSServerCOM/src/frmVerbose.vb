@@ -98,11 +98,14 @@ Public Class frmVerbose
 
         ' In File streamen.
         Dim strwExport As New System.IO.StreamWriter(fname)
-        ' The StreamWriter replaces any existing file, and WriteLine adds one more line break
-        ' after the last row.
-        strwExport.WriteLine(strbExport.ToString())
-        strwExport.Flush()
-        strwExport.Dispose()
+        Try
+            ' The StreamWriter replaces any existing file, and WriteLine adds one more line break
+            ' after the last row.
+            strwExport.WriteLine(strbExport.ToString())
+            strwExport.Flush()
+        Finally
+            strwExport.Dispose()
+        End Try
 
     End Function
 
@@ -227,7 +230,7 @@ Public Class frmVerbose
     Private Sub tsbHelp_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsbHelp.Click
         ' Opens the help file in the Windows HTML Help viewer from the Windows folder.
         Shell(System.Environment.GetEnvironmentVariable("windir") & _
-        "\hh.exe " & System.Windows.Forms.Application.StartupPath & "\" & SMSServer.HelpFileName & "", AppWinStyle.NormalFocus)
+        "\hh.exe """ & System.Windows.Forms.Application.StartupPath & "\" & SMSServer.HelpFileName & """", AppWinStyle.NormalFocus)
     End Sub
 
     Private Sub tsbClear_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsbClear.Click
