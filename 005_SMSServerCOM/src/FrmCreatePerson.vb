@@ -257,7 +257,6 @@ Public Class FrmCreatePerson
                 Me.rbCategoriesFilterLogicNeg.Checked = Not p.CategoriesFilterLogic
                 Me.rbCategoriesFilterLogicPos.Checked = p.CategoriesFilterLogic
 
-                'SMS-168 Create person window updates needed to add fields for category at creation
                 ' The box takes the list as the check above and the save read it, with commas; a
                 ' contact with no list receives every category, as Notifier reads it.
                 If p.CategoryToString = "ALL" Or p.Categories.Count = 0 Then
@@ -270,7 +269,6 @@ Public Class FrmCreatePerson
                 Me.rbAreasFilterLogicPos.Checked = p.AreasFilterLogic
 
                 g = String.Empty
-                'SMS-575 Create user forms updated with area values
                 If p.AreasToString = "ALL" Or p.Areas.Count = 0 Then
                     Me.CheckBoxNotifyAllAreas.Checked = True
                 Else
@@ -278,9 +276,7 @@ Public Class FrmCreatePerson
                 End If
 
             Else
-                'SMS-168 Create person window updates needed to add fields for category at creation
                 Me.CheckBoxNotifyAllCategories.Checked = True
-                'SMS-178 aggiunto wildcard per nuova pers.
                 Me.CheckBoxNotifyAllAreas.Checked = True
 
                 If Me.Tag.SelectedGroup <> String.Empty Then
