@@ -440,7 +440,7 @@ Public Class Notifier
 
 #Region " AREA FILTER "
         ' in SMSCFG.INI Oldname Category is the Area 
-        If (SMSServer.CtApiVersion >= 7) Then
+        If (SMSServer.CtApiVersion >= APIVersion.AreaVersion) Then
             If (IniConfig.Instance.AlarmAreas = 1) Then
                 bRet = True
             Else
@@ -517,7 +517,7 @@ Public Class Notifier
 
 #Region " AREA FILTER "
         ' in Protocollo-SMSCFG.INI Oldname Category is the Area 
-        If (SMSServer.CtApiVersion >= 7) Then
+        If (SMSServer.CtApiVersion >= APIVersion.AreaVersion) Then
             If (IniConfig.Instance.AlarmAreas = 1) Then
                 bRet = True
             Else
@@ -760,7 +760,7 @@ Public Class Notifier
 
 #Region " AREA FILTER "
                 ' in SMSCFG.INI Oldname Category is the Area 
-                If SMSServer.CtApiVersion >= 7 Then
+                If SMSServer.CtApiVersion >= APIVersion.AreaVersion Then
                     If objPerson.Areas.Count > 0 Then
                         If IniConfig.Instance.m_bDebugCP Then WriteToLogFile(objPerson.Name & "PersonHasAreas" & objPerson.AreasToString(), New StackTrace().GetFrame(0).GetMethod().Name, Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Module_Log.LogType.EventLog)
                         ' The area list follows the same rule with AreasFilterLogic. Because
@@ -846,7 +846,7 @@ Public Class Notifier
 
 #Region " AREA FILTER "
                 ' in p-SMSCFG.INI Oldname Category is the Area 
-                If SMSServer.CtApiVersion >= 7 And bIsInCategory Then
+                If SMSServer.CtApiVersion >= APIVersion.AreaVersion And bIsInCategory Then
                     If objPerson.Areas.Count > 0 Then
                         If IniConfig.Instance.m_bDebugCP Then WriteToLogFile(objPerson.Name & "PersonHasAreas" & objPerson.AreasToString(), New StackTrace().GetFrame(0).GetMethod().Name, Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Module_Log.LogType.EventLog)
                         If objPerson.Areas.Contains(objAlarmToNotify.Area) = objPerson.AreasFilterLogic Or objPerson.AreasToString() = "ALL" Then
@@ -940,7 +940,7 @@ Public Class Notifier
 
 #Region " AREA FILTER "
 
-                If SMSServer.CtApiVersion >= 7 Then
+                If SMSServer.CtApiVersion >= APIVersion.AreaVersion Then
                     If objPerson.Areas.Count > 0 Then
                         If IniConfig.Instance.m_bDebugCP Then WriteToLogFile(objPerson.Name & "PersonHasAreas" & objPerson.AreasToString(), New StackTrace().GetFrame(0).GetMethod().Name, Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Module_Log.LogType.EventLog)
                         If objPerson.Areas.Contains(objAlarmToNotify.Area) = objPerson.AreasFilterLogic Or objPerson.AreasToString() = "ALL" Then
@@ -1016,7 +1016,7 @@ Public Class Notifier
 
 #Region " AREA FILTER "
 
-                If SMSServer.CtApiVersion >= 7 Then
+                If SMSServer.CtApiVersion >= APIVersion.AreaVersion Then
                     If objPerson.Areas.Count > 0 Then
                         If IniConfig.Instance.m_bDebugCP Then WriteToLogFile(objPerson.Name & "PersonHasAreas" & objPerson.AreasToString(), New StackTrace().GetFrame(0).GetMethod().Name, Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name, Module_Log.LogType.EventLog)
                         If objPerson.Areas.Contains(objAlarm.Area) = objPerson.AreasFilterLogic Or objPerson.AreasToString() = "ALL" Then
