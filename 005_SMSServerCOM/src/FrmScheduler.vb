@@ -239,14 +239,14 @@ Partial Public Class FrmScheduler
         l.Add(dtNow.ToString("dd/MM/yyyy HH:mm:ss"))
         l.Add(strText)
         If Not Me.IsHandleCreated Then Return
-        Me.BeginInvoke(New DoWorkEventHandler(AddressOf bw_DoVerbose), Me, New DoWorkEventArgs(l))
+        Me.BeginInvoke(New DoWorkEventHandler(AddressOf AppendVerbose), Me, New DoWorkEventArgs(l))
     End Sub
 
     ''' <summary>
     ''' The list holds the timestamp at index 0 and the text at index 1. It runs on the UI thread.
     ''' Errors are written to the log file instead of being thrown.
     ''' </summary>
-    Private Sub bw_DoVerbose(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs)
+    Private Sub AppendVerbose(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs)
         Dim d As List(Of String) = CType(e.Argument, List(Of String))
         Try
             If Not (Me.mfrmVerbose Is Nothing) Then
