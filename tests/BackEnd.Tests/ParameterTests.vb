@@ -113,21 +113,33 @@ Public Class ParameterTests
 
     <Fact>
     Public Sub Apply_WithANewLanguageStoresTheServerTypedIn()
-        ' Before API version 7 the page shows the one cluster's servers.
-        SMSServer.CtApiVersion = 0
-        Using objScreen As frmParameter = OpenScreen()
-            Find(objScreen, "tsbModify").PerformClick()
-            Find(objScreen, "ComboLanguage").Text = "English"
-            For i As Integer = 1 To 4
-                Find(objScreen, "IPPrimary" & i).Text = {"127", "0", "0", "1"}(i - 1)
-            Next
-            Find(objScreen, "txtPrimaryUsername").Text = "operator17"
-            Find(objScreen, "txtPrimaryPassword").Text = "secret"
-            Find(objScreen, "tsbApply").PerformClick()
-            Assert.Equal("en", IniConfig.Instance.Language)
-            Assert.Equal("operator17", Find(objScreen, "txtPrimaryUsername").Text)
-            Assert.Equal("127.0.0.1", StoredAddress("PS_HostName", "operator17"))
-        End Using
+        ' An alarm cycle that an earlier test started sets the API version as it connects a
+        ' cluster: it pauses until the end.
+        Dim objCycle As Service = ServiceCollection.Instance.ItemByKey("TaskCycle")
+        If objCycle IsNot Nothing AndAlso (objCycle.Status And (ServiceStatus.Started Or ServiceStatus.Starting)) = 0 Then objCycle = Nothing
+        If objCycle IsNot Nothing Then objCycle.Enabled = False
+        Do While objCycle IsNot Nothing AndAlso (objCycle.Status And (ServiceStatus.Started Or ServiceStatus.Starting)) <> 0
+            Threading.Thread.Sleep(100)
+        Loop
+        Try
+            ' Before API version 7 the page shows the one cluster's servers.
+            SMSServer.CtApiVersion = 0
+            Using objScreen As frmParameter = OpenScreen()
+                Find(objScreen, "tsbModify").PerformClick()
+                Find(objScreen, "ComboLanguage").Text = "English"
+                For i As Integer = 1 To 4
+                    Find(objScreen, "IPPrimary" & i).Text = {"127", "0", "0", "1"}(i - 1)
+                Next
+                Find(objScreen, "txtPrimaryUsername").Text = "operator17"
+                Find(objScreen, "txtPrimaryPassword").Text = "secret"
+                Find(objScreen, "tsbApply").PerformClick()
+                Assert.Equal("en", IniConfig.Instance.Language)
+                Assert.Equal("operator17", Find(objScreen, "txtPrimaryUsername").Text)
+                Assert.Equal("127.0.0.1", StoredAddress("PS_HostName", "operator17"))
+            End Using
+        Finally
+            If objCycle IsNot Nothing Then objCycle.Enabled = True : objCycle.StartService()
+        End Try
     End Sub
 
     <Fact>
