@@ -24,7 +24,6 @@ Public Module Module_Log
   Public Sub WriteToLogFile(ByVal objException As System.Exception)
     Try
       ' WaitOne blocks until this thread owns the mutex, and the Finally block releases it.
-      If m_objModuleMutex Is Nothing Then m_objModuleMutex = New Threading.Mutex
       m_objModuleMutex.WaitOne()
 
       Dim dtsLogDate As DateTime
@@ -66,8 +65,6 @@ Public Module Module_Log
     Dim strLogMessage As String = String.Empty
 
     Try
-
-      If m_objModuleMutex Is Nothing Then m_objModuleMutex = New Threading.Mutex
 
       m_objModuleMutex.WaitOne()
 

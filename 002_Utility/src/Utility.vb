@@ -241,10 +241,6 @@ Public Module CommandsLineMgmt
 	'
 	Public Sub SetParams(ByVal Scheduler As Integer, ByVal X As Integer, ByVal Y As Integer)
 		Try
-			If mutCommandsLine Is Nothing Then
-				Dim mut As New Threading.Mutex
-				mutCommandsLine = mut
-			End If
 			mutCommandsLine.WaitOne()
 			Dim fi As System.IO.FileInfo = New System.IO.FileInfo(strCommandsLineFileName)
 			Dim sw As System.IO.StreamWriter = fi.AppendText
@@ -270,10 +266,6 @@ Public Module CommandsLineMgmt
 		Dim vsParam(3) As String
 
 		Try
-			If mutCommandsLine Is Nothing Then
-				Dim mut As New Threading.Mutex
-				mutCommandsLine = mut
-			End If
 			mutCommandsLine.WaitOne()
 			If System.IO.File.Exists(strCommandsLineFileName) Then
 				Using sr As New System.IO.StreamReader(strCommandsLineFileName)
