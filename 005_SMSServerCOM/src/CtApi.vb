@@ -247,18 +247,22 @@ Public Class CtApi
 
         Dim alarmProperties As Dictionary(Of String, String)
         Dim hAlarm As Integer
-        ' fillDictionary is reached only for names not yet cached, so its AlarmDictionary.Add
-        ' cannot hit an existing key from this path.
-        If Not AlarmDictionary.ContainsKey(alarmName) Then
-            Dim hAlarmList As Integer = ctFindFirst(citectHnd, "Alarm", "Name = '" & alarmName & "'", hAlarm, 0)
-            fillDictionary(alarmName, hAlarm)
-            ' The search is closed only after fillDictionary, because the fill reads
-            ' properties through hAlarm, which comes from this search.
-            ctFindClose(hAlarmList)
-        Else
-            propertyValue = String.Empty
-        End If
-        alarmProperties = AlarmDictionary(alarmName)
+        ' Each cluster's pass runs on its own thread: the shared cache is read and filled by one at a
+        ' time.
+        SyncLock AlarmDictionary
+            ' fillDictionary is reached only for names not yet cached, so its AlarmDictionary.Add
+            ' cannot hit an existing key from this path.
+            If Not AlarmDictionary.ContainsKey(alarmName) Then
+                Dim hAlarmList As Integer = ctFindFirst(citectHnd, "Alarm", "Name = '" & alarmName & "'", hAlarm, 0)
+                fillDictionary(alarmName, hAlarm)
+                ' The search is closed only after fillDictionary, because the fill reads
+                ' properties through hAlarm, which comes from this search.
+                ctFindClose(hAlarmList)
+            Else
+                propertyValue = String.Empty
+            End If
+            alarmProperties = AlarmDictionary(alarmName)
+        End SyncLock
         If alarmProperties.ContainsKey(propertyName) Then
             propertyValue = alarmProperties(propertyName)
         Else
