@@ -243,8 +243,9 @@ Partial Public Class FrmScheduler
     End Sub
 
     ''' <summary>
-    ''' The list holds the timestamp at index 0 and the text at index 1. It runs on the UI thread.
-    ''' Errors are written to the log file instead of being thrown.
+    ''' The list holds the timestamp at index 0 and the text at index 1. It runs on the UI thread,
+    ''' since X11 under Mono takes no calls from two threads at once. Errors are written to the log
+    ''' file instead of being thrown.
     ''' </summary>
     Private Sub AppendVerbose(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs)
         Dim d As List(Of String) = CType(e.Argument, List(Of String))

@@ -118,9 +118,6 @@ Public Class frmVerbose
     ''' <param name="strText">String (Entspricht Format)</param>
     ''' <remarks>Evtl. besteht auch die Möglichkeit das Format im Vorfeld bereits wunschgemäss und normgemäss einzurichten.</remarks>
     Public Sub AppendText(ByVal now As String, ByVal strText As String)
-        ' Lines come from worker threads; the list is written on the window's own thread, since X11
-        ' under Mono takes no calls from two threads at once.
-        If Me.InvokeRequired Then Me.BeginInvoke(New Action(Of String, String)(AddressOf Me.AppendText), now, strText) : Exit Sub
         If Not Me.lvVerbose Is Nothing Then
             ' SyncLock Statement
             SyncLock Me.objLock
