@@ -172,16 +172,18 @@ Public Class Calendar
                                     Command.ExecuteScalar()
 
                                     ' inserisco quello che c'è a sinistra
-                                    Command = Connection.CreateCommand()
-                                    Command.CommandText = "INSERT INTO Interval (startDate, stopDate, contactId, contactType, enableSMS, enableEmail) VALUES(@StartDate, @StopDate, @contactId, @contactType, @enableSMS, @enableEmail)"
-                                    Command.Parameters.AddWithValue("@StartDate", row("startDate"))
-                                    Command.Parameters.AddWithValue("@StopDate", StartDate)
-                                    Command.Parameters.AddWithValue("@contactId", row("contactId"))
-                                    Command.Parameters.AddWithValue("@contactType", row("contactType"))
-                                    Command.Parameters.AddWithValue("@enableSMS", row("enableSMS"))
-                                    Command.Parameters.AddWithValue("@enableEmail", row("enableEmail"))
-                                    Command.ExecuteScalar()
-                                    Command.Parameters.Clear()
+                                    If row("startDate") < StartDate Then
+                                        Command = Connection.CreateCommand()
+                                        Command.CommandText = "INSERT INTO Interval (startDate, stopDate, contactId, contactType, enableSMS, enableEmail) VALUES(@StartDate, @StopDate, @contactId, @contactType, @enableSMS, @enableEmail)"
+                                        Command.Parameters.AddWithValue("@StartDate", row("startDate"))
+                                        Command.Parameters.AddWithValue("@StopDate", StartDate)
+                                        Command.Parameters.AddWithValue("@contactId", row("contactId"))
+                                        Command.Parameters.AddWithValue("@contactType", row("contactType"))
+                                        Command.Parameters.AddWithValue("@enableSMS", row("enableSMS"))
+                                        Command.Parameters.AddWithValue("@enableEmail", row("enableEmail"))
+                                        Command.ExecuteScalar()
+                                        Command.Parameters.Clear()
+                                    End If
 
                                     ' inserisco quello che c'è a destra
                                     Command = Connection.CreateCommand()
@@ -211,9 +213,11 @@ Public Class Calendar
                             ' Third pass, over rows that touch this period at either end or
                             ' enclose it. The query excludes rows whose start equals their stop.
                             For Each row In ConflictingIntervals.Rows
-                                ' This merge checks contactId but not contactType. The row's start
-                                ' is pulled back to StartDate and the row becomes the kept one.
-                                If row("startDate") > StartDate And row("startDate") <= StopDate And row("stopDate") >= StopDate And row("contactId") = ContactId Then
+                                ' The row an earlier pass merged this period into is the kept one.
+                                If Not GoLoadData AndAlso CLng(Trim(row("id"))) = ID Then Continue For
+                                ' A row of the same contact has its start pulled back to StartDate and
+                                ' becomes the kept one.
+                                If row("startDate") > StartDate And row("startDate") <= StopDate And row("stopDate") >= StopDate And row("contactId") = ContactId And row("contactType") = ContactType Then
                                     Command = Connection.CreateCommand()
                                     Command.Parameters.Clear()
                                     Command.CommandText = "UPDATE Interval SET StartDate = @StartDate WHERE id = @id"

@@ -122,6 +122,32 @@ Public Class OnCallCalendarTests
         Assert.Equal({New Date(Now.Year, 3, 5, 14, 0, 0)}, Calendar.Instance.Intervals.Cast(Of Calendar.Interval)().Select(Function(i) i.StopDate).ToArray())
     End Sub
 
+    ' Stored over others, after Yes to the conflict prompt: another contact's shift that starts inside
+    ' it (group 1, against person 1) keeps only its part after it; an edited shift that reaches a later
+    ' one of the same contact is joined to it.
+    <Fact>
+    Public Sub Shift_StoredOverOthers_CutsAnotherContactsShift_AndJoinsTheSameContactsShift()
+        Dim strAnna As String = m_objPerson.ID.ToString()
+        Dim dtmDay As New Date(Now.Year, 3, 5)
+        StoreAndLoad(Shift(dtmDay.AddHours(10), dtmDay.AddHours(14), m_objGroup.ID.ToString(), Calendar.ContactTypeEnum.Group),
+                     Shift(dtmDay.AddHours(30), dtmDay.AddHours(32), strAnna, Calendar.ContactTypeEnum.Person),
+                     Shift(dtmDay.AddHours(34), dtmDay.AddHours(38), strAnna, Calendar.ContactTypeEnum.Person))
+        Dim objEdited As Calendar.Interval = Calendar.Instance.Intervals.Cast(Of Calendar.Interval)().First(Function(i) i.StopDate.Hour = 8)
+        objEdited.StartDate = objEdited.StartDate.AddHours(2)
+        objEdited.StopDate = objEdited.StopDate.AddHours(4)
+        Using objConnection As OleDbConnection = Open()
+            OnDialogs(New Queue(Of Action(Of Form))({Sub(objBox) objBox.DialogResult = DialogResult.Yes}))
+            Assert.Equal(1, Shift(dtmDay.AddHours(8), dtmDay.AddHours(12), strAnna, Calendar.ContactTypeEnum.Person).Store(objConnection))
+            OnDialogs(New Queue(Of Action(Of Form))({Sub(objBox) objBox.DialogResult = DialogResult.Yes}))
+            Assert.Equal(1, objEdited.Store(objConnection, True))
+        End Using
+        Calendar.Instance.LoadCalendar()
+        Dim strDay As String = dtmDay.ToString("yyyy-MM-dd ")
+        Dim strNextDay As String = dtmDay.AddDays(1).ToString("yyyy-MM-dd ")
+        Assert.Equal({strDay & "08:00 " & strDay & "12:00 Person" & strAnna & " TrueFalse", strDay & "12:00 " & strDay & "14:00 Group" & m_objGroup.ID & " TrueFalse",
+                      strNextDay & "08:00 " & strNextDay & "14:00 Person" & strAnna & " TrueFalse"}, Loaded())
+    End Sub
+
     <Fact>
     Public Sub CopiedDay_PastedOnAnother_IsStoredThere()
         StoreAndLoad(Shift(#3/4/2020 8:00:00 PM#, #3/5/2020 5:00:00 AM#, m_objGroup.ID.ToString(), Calendar.ContactTypeEnum.Group),

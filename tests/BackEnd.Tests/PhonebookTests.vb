@@ -51,21 +51,6 @@ Public Class PhonebookTests
         Return String.Join(" ", People.Instance.Gruppi("Operators").Members.OrderBy(Function(m) m.GetPriority()).Select(Function(m) m.GetMember().Name & m.GetPriority()))
     End Function
 
-    ''' <summary>
-    ''' Runs each act in turn on the newest open window, a timer apart, inside the modal loops
-    ''' that the clicks open.
-    ''' </summary>
-    Private Shared Sub OnDialogs(ByVal objActs As Queue(Of Action(Of Form)))
-        Dim objTimer As New Timer With {.Interval = 200}
-        AddHandler objTimer.Tick, Sub()
-                                      objTimer.Dispose()
-                                      Dim act As Action(Of Form) = objActs.Dequeue()
-                                      If objActs.Count > 0 Then OnDialogs(objActs)
-                                      act(Application.OpenForms(Application.OpenForms.Count - 1))
-                                  End Sub
-        objTimer.Start()
-    End Sub
-
     Private Shared Function Find(ByVal objForm As Form, ByVal strName As String) As Object
         Dim objFound() As Control = objForm.Controls.Find(strName, True)
         If objFound.Length > 0 Then Return objFound(0)

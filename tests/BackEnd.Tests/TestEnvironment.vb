@@ -35,6 +35,21 @@ Public Module TestEnvironment
         Next
     End Sub
 
+    ''' <summary>
+    ''' Runs each act in turn on the newest open window, a timer apart, inside the modal loops
+    ''' that the clicks open.
+    ''' </summary>
+    Public Sub OnDialogs(ByVal objActs As Queue(Of Action(Of Form)))
+        Dim objTimer As New Timer With {.Interval = 200}
+        AddHandler objTimer.Tick, Sub()
+                                      objTimer.Dispose()
+                                      Dim act As Action(Of Form) = objActs.Dequeue()
+                                      If objActs.Count > 0 Then OnDialogs(objActs)
+                                      act(Application.OpenForms(Application.OpenForms.Count - 1))
+                                  End Sub
+        objTimer.Start()
+    End Sub
+
     Public Function SettingsFolder() As String
         Return Path.Combine(AppDataFolder(), "SMSCVS")
     End Function
