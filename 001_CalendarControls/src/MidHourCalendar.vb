@@ -218,7 +218,7 @@ Public Class MidHourCalendar
 
                     End If
 
-                    If myInterval.StartDate.Day <> myInterval.StopDate.Day Then
+                    If myInterval.StartDate.Date <> myInterval.StopDate.Date Then
 
                         ' primo giorno
                         If idx > 0 Then
@@ -577,7 +577,7 @@ Public Class MidHourCalendar
         If VScrollBar1.Value + iDelta > VScrollBar1.Maximum Then
             iDelta = VScrollBar1.Maximum - VScrollBar1.Value
         ElseIf VScrollBar1.Value + iDelta < VScrollBar1.Minimum Then
-            iDelta = VScrollBar1.Value - VScrollBar1.Minimum
+            iDelta = VScrollBar1.Minimum - VScrollBar1.Value
         End If
 
         VScrollBar1.Value = VScrollBar1.Value + iDelta
@@ -615,7 +615,7 @@ Public Class MidHourCalendar
 
         controls = Me.Controls.Find("MidHourCalendarRecord" & CType(idx, String), True)
 
-        If interval.StartDate.Day <> interval.StopDate.Day Then
+        If interval.StartDate.Date <> interval.StopDate.Date Then
 
             If controls.Length > 0 Then
 

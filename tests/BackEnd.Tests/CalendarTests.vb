@@ -49,6 +49,8 @@ Public Class CalendarTests
                          .StartDate = New Date(Now.Year, 3, 5, 8, 0, 0), .StopDate = New Date(Now.Year, 3, 5, 10, 0, 0)}, "1")
         colIntervals.Add(New Calendar.Interval With {.ID = 2, .ContactId = "2", .ContactType = Calendar.ContactTypeEnum.Group,
                          .StartDate = New Date(Now.Year, 3, 6, 14, 30, 0), .StopDate = New Date(Now.Year, 3, 6, 16, 0, 0)}, "2")
+        colIntervals.Add(New Calendar.Interval With {.ID = 3, .ContactId = "1", .ContactType = Calendar.ContactTypeEnum.Person,
+                         .StartDate = New Date(Now.Year, 3, 14, 20, 0, 0), .StopDate = New Date(Now.Year, 4, 14, 6, 0, 0)}, "3")
         SetField(objCalendar, "m_Intervals", colIntervals)
 
         Using objForm As New HostForm(), objDay As New MidHourCalendar()
@@ -61,6 +63,15 @@ Public Class CalendarTests
             Assert.Equal(Color.White.ToArgb(), CellPixel(objDay, 10, 21).ToArgb())
             Assert.Equal(Color.Orange.ToArgb(), CellPixel(objDay, 11, 30).ToArgb())
             Assert.Equal(Color.White.ToArgb(), CellPixel(objDay, 11, 33).ToArgb())
+            ' A shift of a month, from 14 March 20:00 to 14 April: from cell 41 of row 19 on.
+            Assert.Equal(Color.White.ToArgb(), CellPixel(objDay, 19, 40).ToArgb())
+            Assert.Equal(objPerson.Color, CellPixel(objDay, 19, 41))
+            Assert.Equal(objPerson.Color, CellPixel(objDay, 20, 1))
+
+            ' The wheel turned up near the scroll bar's minimum (day 10) moves the view to it.
+            objDay.Initialize(objCalendar, objPeople, #1/12/2000#)
+            objDay.SetScrollBarValue(objDay, New MouseEventArgs(MouseButtons.None, 0, 0, 0, 120))
+            Assert.Equal(10, CType(objDay.Controls.Find("VScrollBar1", True)(0), VScrollBar).Value)
         End Using
     End Sub
 
