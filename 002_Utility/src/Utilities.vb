@@ -94,9 +94,16 @@ Public Module Utilities
                 strChar3 = strFormat.Chars(3)
                 intYear = dtDate.Year
                 ' Only "yyyy" writes the full year and consumes all four letters, e.g. 2024;
-                ' otherwise the year is taken Mod 100.
+                ' otherwise the year is taken Mod 100, and "yy" consumes both letters and
+                ' zero-pads, e.g. 05.
                 If (strChar2 <> "y") Then
                     intYear = intYear Mod 100
+                    If (strChar1 = "y") Then
+                        If (intYear < 10) Then
+                            strOutput &= "0"
+                        End If
+                        strNextFormat = Right(strNextFormat, Len(strNextFormat) - 1)
+                    End If
                 Else
                     strNextFormat = Right(strNextFormat, Len(strNextFormat) - 3)
                 End If

@@ -7,6 +7,7 @@ Public Class UtilityTests
     <Fact>
     Public Sub FormatDT_PadsDoubledLettersAndKeepsOthers()
         Assert.Equal("05/03/2024 07:09:00", FormatDT(New Date(2024, 3, 5, 7, 9, 0), "dd/MM/yyyy HH:mm:ss"))
+        Assert.Equal("05/03/05 07:09", FormatDT(New Date(2005, 3, 5, 7, 9, 0), "yy/MM/dd HH:mm"))
     End Sub
 
     <Fact>
