@@ -306,6 +306,8 @@ Friend Module Module_GSM
                         End If
                 End Select
             Catch ex As KeyNotFoundException
+                ' 7-bit parts made before the character was met are dropped: all parts are 16-bit.
+                li_Result.Clear()
                 strDataCodingScheme = My.Resources.pdu_15
                 If strOriginalMessage.Length * 2 > 140 Then
                     intNumberOfPDUs = 1 + CInt((strOriginalMessage.Length * 2) \ 134)
@@ -409,7 +411,7 @@ Friend Module Module_GSM
                     strUnusedSMSC = strServiceCenterNumber.Substring(0, (strServiceCenterNumber.Length - 1))
                     strServiceCenterNumber = strUnusedSMSC
                 End If
-                If strServiceCenterType = 91 Then
+                If strServiceCenterType = "91" Then
                     strServiceCenterNumber = My.Resources.pdu_4 & strServiceCenterNumber
                 End If
             End If

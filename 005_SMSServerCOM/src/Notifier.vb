@@ -106,11 +106,11 @@ Public Class Notifier
             Dim lstKeysToRemove As New List(Of String)
             sL = lstKeysToRemove
             For Each messageSMS As SMSAlarmInfo In s_sSMSMessages.Values
-                ' Matches any key that contains the text followed by "_", not only keys equal
-                ' to it, so one call can drop several queued SMS. Keys are gathered first
-                ' because removing from a SortedDictionary while enumerating it throws
-                ' InvalidOperationException.
-                If (messageSMS.Key.Contains(strMessage & "_")) Then lstKeysToRemove.Add(messageSMS.Key)
+                ' Matches any key that contains the text followed by "_", the phone number and
+                ' "_", so one call drops the SMS queued for this number with that text. Keys are
+                ' gathered first because removing from a SortedDictionary while enumerating it
+                ' throws InvalidOperationException.
+                If (messageSMS.Key.Contains(strMessage & "_" & strPhoneNumber & "_")) Then lstKeysToRemove.Add(messageSMS.Key)
             Next
 
             For Each ssmmKey In sL

@@ -25,6 +25,8 @@ Public Class SMSTests
         Dim objSMS As SMSInfo = Module_GSM.DecodePDU(colFrames(0))
         Assert.Equal(cstrNumber, objSMS.Number)
         Assert.Equal(strText, objSMS.Message)
+        ' The same frame behind a service centre address of national type (A1), 123456.
+        Assert.Equal(strText, Module_GSM.DecodePDU("04A1214365" & colFrames(0).Substring(2)).Message)
     End Sub
 
     <Fact>
@@ -46,6 +48,24 @@ Public Class SMSTests
         Next
         Assert.Single(colReferences)
         Assert.Equal(strText, strJoined)
+
+        ' A character outside the GSM alphabet in a later part makes every part 16-bit: 4 of 67.
+        colFrames = Module_GSM.EncodePDU(cstrNumber, strText & "Насос", 7, String.Empty)
+        Assert.Equal(8, colFrames.Count)
+        Assert.Equal(strText & "Насос", String.Concat(Enumerable.Range(0, 4).Select(Function(i) Module_GSM.DecodePDU(colFrames(i * 2)).Message.Substring(3))))
+    End Sub
+
+    ' A reply's sender takes out of the queue the resends of its own notice, not the other recipients'.
+    <Fact>
+    Public Sub RemoveSMSMessage_OfOnePhone_KeepsTheSameTextForTheOthers()
+        Dim strText As String = "Pump 3 tripped B-1" & Chr(165) & "01"
+        For Each strPhone As String In {"+39111", "+39222"}
+            Notifier.AddSMSMessage(New SMSAlarmInfo(strText, strPhone, "x", Now, Now, Now.AddHours(1), "1"))
+        Next
+        Notifier.RemoveSMSMessage("B-1" & Chr(165) & "01", "+39111")
+        Dim strLeft() As String = Notifier.SMSMessages.Where(Function(s) s.Message = strText).Select(Function(s) s.Number).ToArray()
+        Notifier.RemoveSMSMessage("B-1" & Chr(165) & "01", "+39222")
+        Assert.Equal({"+39222"}, strLeft)
     End Sub
 
     <Fact>
