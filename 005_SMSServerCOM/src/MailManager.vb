@@ -272,10 +272,10 @@ Public Class MailManager
 
             Dim client As New SmtpClient
 
-            ' In Visual Basic, comparing a string to Nothing is also true for an empty string.
+            ' In Visual Basic, comparing a string to Nothing is also true for an empty string. The
+            ' Catch below logs the error and returns the entry to the queue for the next pass.
             If IniConfig.Instance.ServerMail = Nothing Then
-                WriteToLogFile(ResourceManagerContainer.Instance.Resourcer.GetString("MsgServerMailError"), New System.Diagnostics.StackTrace().GetFrame(0).GetMethod.Name, MethodInfo.GetCurrentMethod().DeclaringType.Name, Module_Log.LogType.ErrorLog)
-                Exit Sub
+                Throw New InvalidOperationException(ResourceManagerContainer.Instance.Resourcer.GetString("MsgServerMailError"))
             End If
 
             client.Host = IniConfig.Instance.ServerMail

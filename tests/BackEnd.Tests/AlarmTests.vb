@@ -101,6 +101,22 @@ Public Class AlarmTests
         Assert.Null(NextMail(2500))
     End Sub
 
+    ' With no mail server set, the mail waits for the next pass; once one is set, it goes out.
+    <Fact>
+    Public Sub NewAlarm_WithNoMailServerYet_IsMailedOnceOneIsSet()
+        IniConfig.Instance.ServerMail = String.Empty
+        AddAlarm(11, "PUMP3_TRIP", "Pump 3 tripped", 1)
+        Dim dtmEnd As Date = Now.AddSeconds(20)
+        Do Until Now > dtmEnd
+            SyncLock Notifier.ObjLock
+                If CType(Notifier.MailMessages, IEnumerable).Cast(Of MailInfo)().Any(Function(m) m.Retry > 0) Then Exit Do
+            End SyncLock
+            Threading.Thread.Sleep(100)
+        Loop
+        IniConfig.Instance.ServerMail = "127.0.0.1"
+        Assert.Contains("Pump 3 tripped", NextMail(5000))
+    End Sub
+
     <Fact>
     Public Sub DoAcknowledge_AcksInTheScada_AndRefusesAnotherGroupAShortReplyAndOneWithoutSeparator()
         AddAlarm(11, "PUMP3_TRIP", "Pump 3 tripped", 1)
