@@ -84,6 +84,10 @@ Public Class DatabaseTests
         Assert.Equal(3, File.ReadAllLines(Path.Combine(m_strFolder, "MESSAGELOG.CSV")).Length)
         Assert.Equal(2, File.ReadAllLines(Path.Combine(m_strFolder, "MESSAGELOGRECEIVED.CSV")).Length)
         AssertNoErrorLogged()
+
+        ' A log that can't be read is an export that failed.
+        Scalar("DROP TABLE MessageLogReceived")
+        Assert.False(ExportMessageLog(m_strFolder))
     End Sub
 
     <Fact>
