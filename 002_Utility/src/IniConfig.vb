@@ -237,11 +237,11 @@ Public Class IniConfig
         End Set
     End Property
 
-    Public Property CPInternalDebug() As Integer
+    Public Property CPInternalDebug() As String
         Get
             Return m_strCPInternalDebug
         End Get
-        Set(value As Integer)
+        Set(value As String)
             m_strCPInternalDebug = value
         End Set
     End Property
@@ -972,10 +972,11 @@ Public Class IniConfig
 
             '// se è presente il file nella vecchia dir allora lo sposto nella dir applicativo
             Try
-                ' The search folder is moved only if it holds Data.DB. Then every file matching
-                ' "*" in it goes across, not just the database.
+                ' The search folder is moved only if it holds Data.DB. Then the database and the
+                ' settings file go across, and no other file of that folder.
                 If System.IO.File.Exists(strPathRicerca + "\Data.DB") = True Then
-                    arrEstensioni(0) = "*"
+                    arrEstensioni(0) = "Data.DB"
+                    arrEstensioni(1) = "SMSCVS.INI"
                     di = New System.IO.DirectoryInfo(strPathRicerca)
                     For Each str In arrEstensioni
                         ' Slots never assigned are Nothing, and in VB a Nothing string equals
@@ -1451,7 +1452,7 @@ Public Class IniConfig
     Public Function ReadParamPasswords(tipo As String) As Byte()
         Dim cmd As OleDbCommand
         Dim conn As OleDbConnection
-        Dim pwd(1) As Byte
+        Dim pwd() As Byte = Nothing
 
         Try
             Utility.Rubrica.CreateDatabase()
@@ -1471,8 +1472,8 @@ Public Class IniConfig
 
             conn.Close()
         Catch ex As Exception
-            ' On any exception the error is logged and pwd is returned as it stood. If the query
-            ' never assigned it, that is the two-byte array declared above, not Nothing.
+            ' On any exception the error is logged and pwd is returned as it stood: Nothing if the
+            ' query never assigned it.
             WriteToLogFile(ex)
         End Try
 

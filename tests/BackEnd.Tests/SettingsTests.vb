@@ -21,6 +21,39 @@ Public Class SettingsTests
         IniConfig.Instance.LeggiFileIni()
         Assert.Equal(21, IniConfig.Instance.LogMemoryDays)
         Assert.Equal("ENGLISH", IniConfig.Instance.Language)
+
+        ' A password row stored without its value is skipped, not decrypted.
+        Using objConnection As New OleDb.OleDbConnection(IniConfig.Instance.ConnectionRubrica)
+            objConnection.Open()
+            Dim objCommand As OleDb.OleDbCommand = objConnection.CreateCommand()
+            objCommand.CommandText = "INSERT INTO [Password] (tipo) VALUES ('pwd_param')"
+            objCommand.ExecuteNonQuery()
+            Dim objError As Exception = Record.Exception(Sub() IniConfig.Instance.LeggiFileIni())
+            objCommand.CommandText = "DELETE FROM [Password] WHERE [Password] IS NULL"
+            objCommand.ExecuteNonQuery()
+            Assert.Null(objError)
+        End Using
+    End Sub
+
+    ' A first start carries the old database over from the profile folder, and not the user's own files.
+    <Fact>
+    Public Sub LeggiFileIni_OnAFirstStart_MovesTheOldDatabaseAndNotTheUsersFiles()
+        Dim strProfile As String = Path.Combine(TestEnvironment.AppDataFolder(), "profile")
+        Dim strFirst As String = Path.Combine(TestEnvironment.AppDataFolder(), "first")
+        Directory.CreateDirectory(strProfile)
+        File.WriteAllText(Path.Combine(strProfile, "Data.DB"), "")
+        File.WriteAllText(Path.Combine(strProfile, "notes.txt"), "mine")
+        Environment.SetEnvironmentVariable("userprofile", strProfile)
+        Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", strFirst)
+        Try
+            IniConfig.Instance.LeggiFileIni()
+        Finally
+            Environment.SetEnvironmentVariable("userprofile", Nothing)
+            Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", TestEnvironment.AppDataFolder())
+            IniConfig.Instance.LeggiFileIni()
+        End Try
+        Assert.True(File.Exists(Path.Combine(strFirst, "SMSCVS", "Data.DB")))
+        Assert.True(File.Exists(Path.Combine(strProfile, "notes.txt")))
     End Sub
 
     <Fact>
