@@ -526,14 +526,16 @@ Public Class People
             objConnection.ConnectionString = Utility.IniConfig.Instance.ConnectionRubrica
             objConnection.Open()
 
+            ' Person and Group are Structures: the loops run over copies, and the ID that Store
+            ' gives a new entry is written back to the list.
             'Person
-            For Each objPerson In _Persone.Values
-                objPerson.Store(objConnection)
+            For Each objPerson In New List(Of Person)(_Persone.Values)
+                If objPerson.Store(objConnection) Then _Persone(objPerson.Name) = objPerson
             Next
 
             'Group
-            For Each objGroup In _Gruppi.Values
-                objGroup.Store(objConnection)
+            For Each objGroup In New List(Of Group)(_Gruppi.Values)
+                If objGroup.Store(objConnection) Then _Gruppi(objGroup.Name) = objGroup
             Next
 
             objConnection.Close()

@@ -26,41 +26,42 @@ Public Class frmCreateGroup
                 MsgBox(Utility.ResourceManagerContainer.Instance.Resourcer.GetString("CreaGruppoInserireNome"), MsgBoxStyle.Critical, Utility.ResourceManagerContainer.Instance.Resourcer.GetString("Attenzione"))
                 Exit Sub
             End If
-            Dim cn As New System.Data.OleDb.OleDbConnection
-            cn.ConnectionString = Utility.IniConfig.Instance.ConnectionRubrica
-            cn.Open()
-            Dim newGName = Me.TBName.Text
-            Dim newGDesc = Me.TBDescription.Text
-            Dim newGColor = m_Color
+            Using cn As New System.Data.OleDb.OleDbConnection
+                cn.ConnectionString = Utility.IniConfig.Instance.ConnectionRubrica
+                cn.Open()
+                Dim newGName = Me.TBName.Text
+                Dim newGDesc = Me.TBDescription.Text
+                Dim newGColor = m_Color
 
-            Dim newGroup As New SchedulerLib.People.Group
-            newGroup.Name = newGName
-            newGroup.Description = newGDesc
-            newGroup.Color = newGColor
-            ' Tag is frmRubrica, whose UpdateGroup tells an edit. The name is the key: editing
-            ' works only for a name already present, and creating only for a new one.
-            If Me.Tag.UpdateGroup And SchedulerLib.People.Instance.Gruppi.ContainsKey(newGroup.Name) Then
-                'aggiornamento
-                Dim gg As SchedulerLib.People.Group = SchedulerLib.People.Instance.Gruppi.Item(Me.TBName.Text)
-                newGroup.ID = gg.ID
-                ' Keeps the existing members so an edit does not empty the group.
-                newGroup.Members = gg.Members
-                ' Removed here and added back after Store, because Add throws on a key that
-                ' already exists.
-                SchedulerLib.People.Instance.Gruppi.Remove(newGroup.Name)
-            ElseIf Not Me.Tag.UpdateGroup And Not SchedulerLib.People.Instance.Gruppi.ContainsKey(newGroup.Name) Then
-                'inserimento
-                newGroup.Members = New List(Of SchedulerLib.People.MemberOfGroup)
-            Else
-                MsgBox(Utility.ResourceManagerContainer.Instance.Resourcer.GetString("Esistente"), MsgBoxStyle.Critical, Utility.ResourceManagerContainer.Instance.Resourcer.GetString("Attenzione"))
-                Exit Sub
-            End If
+                Dim newGroup As New SchedulerLib.People.Group
+                newGroup.Name = newGName
+                newGroup.Description = newGDesc
+                newGroup.Color = newGColor
+                ' Tag is frmRubrica, whose UpdateGroup tells an edit. The name is the key: editing
+                ' works only for a name already present, and creating only for a new one.
+                If Me.Tag.UpdateGroup And SchedulerLib.People.Instance.Gruppi.ContainsKey(newGroup.Name) Then
+                    'aggiornamento
+                    Dim gg As SchedulerLib.People.Group = SchedulerLib.People.Instance.Gruppi.Item(Me.TBName.Text)
+                    newGroup.ID = gg.ID
+                    ' Keeps the existing members so an edit does not empty the group.
+                    newGroup.Members = gg.Members
+                    ' Removed here and added back after Store, because Add throws on a key that
+                    ' already exists.
+                    SchedulerLib.People.Instance.Gruppi.Remove(newGroup.Name)
+                ElseIf Not Me.Tag.UpdateGroup And Not SchedulerLib.People.Instance.Gruppi.ContainsKey(newGroup.Name) Then
+                    'inserimento
+                    newGroup.Members = New List(Of SchedulerLib.People.MemberOfGroup)
+                Else
+                    MsgBox(Utility.ResourceManagerContainer.Instance.Resourcer.GetString("Esistente"), MsgBoxStyle.Critical, Utility.ResourceManagerContainer.Instance.Resourcer.GetString("Attenzione"))
+                    Exit Sub
+                End If
 
-            'INSERIMENTO
-            newGroup.Store(cn, Me.Tag.UpdateGroup)
-            SchedulerLib.People.Instance.Gruppi.Add(newGroup.Name, newGroup)
-            Me.DialogResult = Windows.Forms.DialogResult.OK
-            Me.Close()
+                'INSERIMENTO
+                newGroup.Store(cn, Me.Tag.UpdateGroup)
+                SchedulerLib.People.Instance.Gruppi.Add(newGroup.Name, newGroup)
+                Me.DialogResult = Windows.Forms.DialogResult.OK
+                Me.Close()
+            End Using
         Catch ex As Exception
             ' Errors are only logged; the dialog stays open with no result.
             Utility.Module_Log.WriteToLogFile(ex)
