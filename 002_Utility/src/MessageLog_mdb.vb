@@ -155,11 +155,8 @@ Public Module MessageLog_mdb
                 End Select
                 ' The order is a column name that the code gives, never a user's text.
                 If strOrder <> String.Empty Then DataSet1Adapter.SelectCommand.CommandText &= " ORDER BY [" & strOrder & "]"
-                ' On failure the exception is logged and thrown on to the caller.
+                ' On failure the exception goes on to the caller, which logs it.
                 DataSet1Adapter.Fill(dgvTable)
-            Catch ex As Exception
-                WriteToLogFile(ex)
-                Throw
             Finally
                 If oConn IsNot Nothing AndAlso oConn.State <> ConnectionState.Closed Then
                     oConn.Close()
