@@ -112,8 +112,9 @@ Public Class Calendar
                                     Command.Parameters.AddWithValue("@id", CInt(ConflictingIntervalsId))
                                     Command.ExecuteScalar()
                                     ' In edit mode the edited record is deleted, because its
-                                    ' period now lives in the row it was merged into.
-                                    If editMode = True Then
+                                    ' period now lives in the row it was merged into. Only at the
+                                    ' first merge: after it, ID names a kept row, not the record.
+                                    If editMode = True And GoLoadData Then
                                         Command = Connection.CreateCommand()
                                         Command.Parameters.Clear()
                                         Command.CommandText = "DELETE FROM Interval WHERE id = @id"
@@ -135,7 +136,7 @@ Public Class Calendar
                                     Command.Parameters.AddWithValue("@StartDate", StartDate)
                                     Command.Parameters.AddWithValue("@id", ConflictingIntervalsId)
                                     Command.ExecuteScalar()
-                                    If editMode = True Then
+                                    If editMode = True And GoLoadData Then
                                         Command = Connection.CreateCommand()
                                         Command.Parameters.Clear()
                                         Command.CommandText = "DELETE FROM Interval WHERE id = @id"
@@ -225,7 +226,7 @@ Public Class Calendar
                                     Command.Parameters.AddWithValue("@StartDate", StartDate)
                                     Command.Parameters.AddWithValue("@id", ConflictingIntervalsId)
                                     Command.ExecuteScalar()
-                                    If editMode = True Then
+                                    If editMode = True And GoLoadData Then
                                         Command = Connection.CreateCommand()
                                         Command.Parameters.Clear()
                                         Command.CommandText = "DELETE FROM Interval WHERE id = @id"
@@ -267,9 +268,9 @@ Public Class Calendar
                             Return Result
                         End If
                     End If
-                    ' This runs whether or not conflicts were found. A row of the same contact and
-                    ' type with exactly the same stop date takes this period's start and becomes
-                    ' the kept row.
+                    ' This runs whether or not conflicts were found, while no row has absorbed this
+                    ' period. A row of the same contact and type with exactly the same stop date takes
+                    ' this period's start and becomes the kept row.
                     Adapter.SelectCommand = Connection.CreateCommand()
                     Command.Parameters.Clear()
                     Adapter.SelectCommand.CommandText = "SELECT * FROM Interval WHERE stopDate = @stopDate AND contactId = @contactId AND contactType = @contactType AND id <> @id"
@@ -278,7 +279,7 @@ Public Class Calendar
                     Adapter.SelectCommand.Parameters.AddWithValue("@contactType", ContactType)
                     Adapter.SelectCommand.Parameters.AddWithValue("@id", ID)
                     Adapter.Fill(DuplicatedIntervals)
-                    If DuplicatedIntervals.Rows.Count > 0 Then
+                    If DuplicatedIntervals.Rows.Count > 0 And GoLoadData Then
                         For Each row In DuplicatedIntervals.Rows
                             Command.Parameters.Clear()
                             Command = Connection.CreateCommand()
@@ -286,7 +287,7 @@ Public Class Calendar
                             Command.Parameters.AddWithValue("@StartDate", StartDate)
                             Command.Parameters.AddWithValue("@id", Trim(row("id")))
                             Command.ExecuteScalar()
-                            If editMode = True Then
+                            If editMode = True And GoLoadData Then
                                 Command = Connection.CreateCommand()
                                 Command.Parameters.Clear()
                                 Command.CommandText = "DELETE FROM Interval WHERE id = @id"
@@ -297,8 +298,8 @@ Public Class Calendar
                             GoLoadData = False
                         Next row
                     End If
-                    ' Likewise, a row with the same start date takes this period's stop date. Both
-                    ' checks can match, and the last matching row sets ID.
+                    ' Likewise, while none has, a row with the same start date takes this period's
+                    ' stop date. The last matching row sets ID.
                     Adapter.SelectCommand = Connection.CreateCommand()
                     Command.Parameters.Clear()
                     Adapter.SelectCommand.CommandText = "SELECT * FROM Interval WHERE startDate = @startDate AND contactId = @contactId AND contactType = @contactType AND id <> @id"
@@ -307,7 +308,7 @@ Public Class Calendar
                     Adapter.SelectCommand.Parameters.AddWithValue("@contactType", ContactType)
                     Adapter.SelectCommand.Parameters.AddWithValue("@id", ID)
                     Adapter.Fill(IntervalsToDelete)
-                    If IntervalsToDelete.Rows.Count > 0 Then
+                    If IntervalsToDelete.Rows.Count > 0 And GoLoadData Then
                         For Each row In IntervalsToDelete.Rows
                             Command.Parameters.Clear()
                             Command = Connection.CreateCommand()
@@ -315,7 +316,7 @@ Public Class Calendar
                             Command.Parameters.AddWithValue("@StopDate", StopDate)
                             Command.Parameters.AddWithValue("@id", Trim(row("id")))
                             Command.ExecuteScalar()
-                            If editMode = True Then
+                            If editMode = True And GoLoadData Then
                                 Command = Connection.CreateCommand()
                                 Command.Parameters.Clear()
                                 Command.CommandText = "DELETE FROM Interval WHERE id = @id"

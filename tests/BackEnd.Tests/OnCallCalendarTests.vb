@@ -148,6 +148,33 @@ Public Class OnCallCalendarTests
                       strNextDay & "08:00 " & strNextDay & "14:00 Person" & strAnna & " TrueFalse"}, Loaded())
     End Sub
 
+    ' A shift that bridges two of the same contact's shifts, new (5 March) or edited (6 March), after Yes
+    ' to the conflict prompt: both shifts keep their hours.
+    <Fact>
+    Public Sub Shift_BridgingTwoOfTheSameContact_LosesNeither()
+        Dim strAnna As String = m_objPerson.ID.ToString()
+        Dim dtmDay As New Date(Now.Year, 3, 5)
+        StoreAndLoad(Shift(dtmDay.AddHours(8), dtmDay.AddHours(11), strAnna, Calendar.ContactTypeEnum.Person),
+                     Shift(dtmDay.AddHours(12), dtmDay.AddHours(14), strAnna, Calendar.ContactTypeEnum.Person),
+                     Shift(dtmDay.AddHours(32), dtmDay.AddHours(35), strAnna, Calendar.ContactTypeEnum.Person),
+                     Shift(dtmDay.AddHours(36), dtmDay.AddHours(38), strAnna, Calendar.ContactTypeEnum.Person),
+                     Shift(dtmDay.AddHours(42), dtmDay.AddHours(43), strAnna, Calendar.ContactTypeEnum.Person))
+        Dim objEdited As Calendar.Interval = Calendar.Instance.Intervals.Cast(Of Calendar.Interval)().First(Function(i) i.StopDate.Hour = 19)
+        objEdited.StartDate = dtmDay.AddHours(34)
+        objEdited.StopDate = dtmDay.AddHours(36)
+        Using objConnection As OleDbConnection = Open()
+            OnDialogs(New Queue(Of Action(Of Form))({Sub(objBox) objBox.DialogResult = DialogResult.Yes}))
+            Assert.Equal(1, Shift(dtmDay.AddHours(10), dtmDay.AddHours(12), strAnna, Calendar.ContactTypeEnum.Person).Store(objConnection))
+            OnDialogs(New Queue(Of Action(Of Form))({Sub(objBox) objBox.DialogResult = DialogResult.Yes}))
+            Assert.Equal(1, objEdited.Store(objConnection, True))
+        End Using
+        Calendar.Instance.LoadCalendar()
+        Dim strDay As String = dtmDay.ToString("yyyy-MM-dd ")
+        Dim strNextDay As String = dtmDay.AddDays(1).ToString("yyyy-MM-dd ")
+        Assert.Equal({strDay & "08:00 " & strDay & "12:00 Person" & strAnna & " TrueFalse", strDay & "10:00 " & strDay & "14:00 Person" & strAnna & " TrueFalse",
+                      strNextDay & "08:00 " & strNextDay & "12:00 Person" & strAnna & " TrueFalse", strNextDay & "10:00 " & strNextDay & "14:00 Person" & strAnna & " TrueFalse"}, Loaded())
+    End Sub
+
     <Fact>
     Public Sub CopiedDay_PastedOnAnother_IsStoredThere()
         StoreAndLoad(Shift(#3/4/2020 8:00:00 PM#, #3/5/2020 5:00:00 AM#, m_objGroup.ID.ToString(), Calendar.ContactTypeEnum.Group),
