@@ -53,6 +53,17 @@ Public Class OnCallCalendarTests
         Calendar.Instance.LoadCalendar()
     End Sub
 
+    ' Stores a new shift, then an edited one, each answering Yes to the conflict prompt, and reloads the calendar.
+    Private Sub StoreOverOthersAndLoad(ByVal objNew As Calendar.Interval, ByVal objEdited As Calendar.Interval)
+        Using objConnection As OleDbConnection = Open()
+            OnDialogs(New Queue(Of Action(Of Form))({Sub(objBox) objBox.DialogResult = DialogResult.Yes}))
+            Assert.Equal(1, objNew.Store(objConnection))
+            OnDialogs(New Queue(Of Action(Of Form))({Sub(objBox) objBox.DialogResult = DialogResult.Yes}))
+            Assert.Equal(1, objEdited.Store(objConnection, True))
+        End Using
+        Calendar.Instance.LoadCalendar()
+    End Sub
+
     Private Shared Function Loaded() As String()
         Return Calendar.Instance.Intervals.Cast(Of Calendar.Interval)().Select(Function(i) i.StartDate.ToString("yyyy-MM-dd HH:mm") & " " & i.StopDate.ToString("yyyy-MM-dd HH:mm") & " " & i.ContactType.ToString() & i.ContactId & " " & i.EnableSMS & i.EnableEmail).OrderBy(Function(s) s).ToArray()
     End Function
@@ -135,13 +146,7 @@ Public Class OnCallCalendarTests
         Dim objEdited As Calendar.Interval = Calendar.Instance.Intervals.Cast(Of Calendar.Interval)().First(Function(i) i.StopDate.Hour = 8)
         objEdited.StartDate = objEdited.StartDate.AddHours(2)
         objEdited.StopDate = objEdited.StopDate.AddHours(4)
-        Using objConnection As OleDbConnection = Open()
-            OnDialogs(New Queue(Of Action(Of Form))({Sub(objBox) objBox.DialogResult = DialogResult.Yes}))
-            Assert.Equal(1, Shift(dtmDay.AddHours(8), dtmDay.AddHours(12), strAnna, Calendar.ContactTypeEnum.Person).Store(objConnection))
-            OnDialogs(New Queue(Of Action(Of Form))({Sub(objBox) objBox.DialogResult = DialogResult.Yes}))
-            Assert.Equal(1, objEdited.Store(objConnection, True))
-        End Using
-        Calendar.Instance.LoadCalendar()
+        StoreOverOthersAndLoad(Shift(dtmDay.AddHours(8), dtmDay.AddHours(12), strAnna, Calendar.ContactTypeEnum.Person), objEdited)
         Dim strDay As String = dtmDay.ToString("yyyy-MM-dd ")
         Dim strNextDay As String = dtmDay.AddDays(1).ToString("yyyy-MM-dd ")
         Assert.Equal({strDay & "08:00 " & strDay & "12:00 Person" & strAnna & " TrueFalse", strDay & "12:00 " & strDay & "14:00 Group" & m_objGroup.ID & " TrueFalse",
@@ -162,13 +167,7 @@ Public Class OnCallCalendarTests
         Dim objEdited As Calendar.Interval = Calendar.Instance.Intervals.Cast(Of Calendar.Interval)().First(Function(i) i.StopDate.Hour = 19)
         objEdited.StartDate = dtmDay.AddHours(34)
         objEdited.StopDate = dtmDay.AddHours(36)
-        Using objConnection As OleDbConnection = Open()
-            OnDialogs(New Queue(Of Action(Of Form))({Sub(objBox) objBox.DialogResult = DialogResult.Yes}))
-            Assert.Equal(1, Shift(dtmDay.AddHours(10), dtmDay.AddHours(12), strAnna, Calendar.ContactTypeEnum.Person).Store(objConnection))
-            OnDialogs(New Queue(Of Action(Of Form))({Sub(objBox) objBox.DialogResult = DialogResult.Yes}))
-            Assert.Equal(1, objEdited.Store(objConnection, True))
-        End Using
-        Calendar.Instance.LoadCalendar()
+        StoreOverOthersAndLoad(Shift(dtmDay.AddHours(10), dtmDay.AddHours(12), strAnna, Calendar.ContactTypeEnum.Person), objEdited)
         Dim strDay As String = dtmDay.ToString("yyyy-MM-dd ")
         Dim strNextDay As String = dtmDay.AddDays(1).ToString("yyyy-MM-dd ")
         Assert.Equal({strDay & "08:00 " & strDay & "12:00 Person" & strAnna & " TrueFalse", strDay & "10:00 " & strDay & "14:00 Person" & strAnna & " TrueFalse",
